@@ -1,0 +1,10 @@
+Namespace TelveNix
+Partial Public Class frmCxp_MovimientosMult
+    Inherits System.Windows.Forms.Form
+
+#Region " Windows Form Designer generated code "
+
+#End Region
+
+End Class
+End Namespace
