@@ -152,7 +152,7 @@ Public Class frmCxp_ConsultarPagosMult
 #End Region
 
 #Region "Pagos"
-    Private Sub txtPag_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtPag_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPag.KeyDown
 
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             If Len(txtPag.Text) Then
@@ -197,7 +197,7 @@ Public Class frmCxp_ConsultarPagosMult
 
     End Sub
 
-    Private Sub txtPag_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtPag_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPag.KeyPress
         ' Enter, Tab and Escape are swallowed here; Enter is acted on in txtPag_KeyDown.
         If e.KeyChar = ChrW(Keys.Enter) Or e.KeyChar = ChrW(Keys.Tab) Or e.KeyChar = ChrW(Keys.Escape) Then
             e.Handled = True

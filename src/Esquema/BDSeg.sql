@@ -1,0 +1,20 @@
+-- BDSeg_<licence>: security (connection modstrCnnBDSEG).
+-- Batches are separated by GO lines.
+-- Working year of each system, 4 characters per system (Cxp is modSistema 2): SELECT by the start (Inicio.vb Leer_Seguridad), UPDATE without WHERE frmCxp_ManCieAnu.vb:433, frmCxp_TrfMovs.vb:854.
+CREATE TABLE SegAnos (
+    SegAnos_VectorAnos char(100)
+)
+GO
+-- Users: the start loads modOpciones from SegUsu_Opciones by SegUsu_Cve (Inicio.vb Leer_Seguridad); positions read in frmCxp_Movimientos.10.vb:90 (3, 4, 30), .12.vb:264 (29), .4.vb:508/518 (33, 34 deny), frmCxp_MovimientosMult.7.vb:333 (3, 4).
+CREATE TABLE SegUsu (
+    SegUsu_Cve char(3) PRIMARY KEY,
+    SegUsu_Nom varchar(60),
+    SegUsu_Opciones char(100)
+)
+GO
+-- One year vector row: 2026 in every 4-character slot.
+INSERT INTO SegAnos VALUES ('2026202620262026202620262026202620262026202620262026202620262026202620262026202620262026202620262026')
+GO
+-- The administrator: every option '1' except 33 and 34, which deny charges and credits.
+INSERT INTO SegUsu VALUES ('001', 'ADMINISTRADOR', '1111111111111111111111111111111100111111111111111111111111111111111111111111111111111111111111111111')
+GO

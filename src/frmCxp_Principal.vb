@@ -1,0 +1,38 @@
+Namespace TelveNix
+''' <summary>
+''' The main window: one menu item for each screen that no other screen opens.
+''' </summary>
+Public Class frmCxp_Principal
+    Inherits System.Windows.Forms.Form
+    Friend WithEvents mnuPrincipal As New MenuStrip
+
+    Public Sub New()
+        Text = "Sistema de Cuentas por Pagar - " & modstrBDCxp
+        ClientSize = New Size(640, 400)
+        StartPosition = FormStartPosition.CenterScreen
+        Dim mnuMov As New ToolStripMenuItem("&Movimientos")
+        Dim mnuCon As New ToolStripMenuItem("&Consultas")
+        Dim mnuCat As New ToolStripMenuItem("C&atálogos")
+        Dim mnuPro As New ToolStripMenuItem("&Procesos")
+        mnuPrincipal.Items.AddRange({mnuMov, mnuCon, mnuCat, mnuPro})
+        Agregar(mnuMov, "Borrar documentos pagados", GetType(frmCxp_ManBorDocPag))
+        Agregar(mnuCat, "Alta de departamentos", GetType(frmCxp_AltaDep))
+        Controls.Add(mnuPrincipal)
+        MainMenuStrip = mnuPrincipal
+    End Sub
+
+    Private Sub Agregar(ByVal mnu As ToolStripMenuItem, ByVal strTexto As String, ByVal tipForma As Type)
+        Dim mni As New ToolStripMenuItem(strTexto)
+        mni.Tag = tipForma
+        AddHandler mni.Click, AddressOf Abrir_Forma
+        mnu.DropDownItems.Add(mni)
+    End Sub
+
+    ''' <summary>Opens the item's screen as a dialog, the way its code expects to be opened.</summary>
+    Private Sub Abrir_Forma(ByVal sender As Object, ByVal e As EventArgs)
+        Using frm As Form = CType(Activator.CreateInstance(CType(CType(sender, ToolStripMenuItem).Tag, Type)), Form)
+            frm.ShowDialog(Me)
+        End Using
+    End Sub
+End Class
+End Namespace
