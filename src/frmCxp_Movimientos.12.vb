@@ -581,7 +581,7 @@ Partial Public Class frmCxp_Movimientos
                 If Mid(modVecCxp, 26, 1) = "1" Then
                     mStaGto = 0
                     mGto = 0
-                    Dim fcnm As New frmCxp_ConsultarCtaCnt
+                    Dim fcnm As New frmCxp_CatCtaDesMay
                     fcnm.ShowDialog()
                 Else
                     mStaGto = 1
@@ -594,7 +594,7 @@ Partial Public Class frmCxp_Movimientos
                     If Mid(modVecCxp, 26, 1) = "1" Then
                         mStaGto = 0
                         mGto = 0
-                        Dim fcnm As New frmCxp_ConsultarCtaCnt
+                        Dim fcnm As New frmCxp_CatCtaDesMay
                         fcnm.ShowDialog()
                     Else
                         mStaGto = 1

@@ -497,7 +497,7 @@ Partial Public Class frmCxp_Movimientos
     Private Sub btnIsr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnIsr.Click
         Dim frmCon1 As frmCxp_ConsultarDep
         Dim frmCon2 As frmCxp_ConsultarLoc
-        Dim frm As frmCxp_ConsultarCtaCnt
+        Dim frm As frmCxp_CatCtaDesMay
         Dim frm2 As frmCxp_CatCtaDesMay2
 
         ' With flag 22 a cost centre must be chosen first: a department when flag 26 is "1",
@@ -522,7 +522,7 @@ Partial Public Class frmCxp_Movimientos
             If Mid(modVecCxp, 26, 1) = "1" Then
                 mStaGto = 0
                 mGto = 0
-                frm = New frmCxp_ConsultarCtaCnt
+                frm = New frmCxp_CatCtaDesMay
                 frm.ShowDialog()
             Else
                 mStaGto = 1
@@ -538,7 +538,7 @@ Partial Public Class frmCxp_Movimientos
                 If Mid(modVecCxp, 26, 1) = "1" Then
                     mStaGto = 0
                     mGto = 0
-                    frm = New frmCxp_ConsultarCtaCnt
+                    frm = New frmCxp_CatCtaDesMay
                     frm.ShowDialog()
                 Else
                     mStaGto = 1

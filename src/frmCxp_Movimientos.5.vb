@@ -281,7 +281,7 @@ Partial Public Class frmCxp_Movimientos
                         If Mid(modVecCxp, 26, 1) = "1" Then
                             mStaGto = 0
                             mGto = 0
-                            Dim frmCagRef As New frmCxp_ConsultarCtaCnt
+                            Dim frmCagRef As New frmCxp_CatCtaDesMay
                             frmCagRef.ShowDialog()
                         Else
                             mGto = 1

@@ -17,20 +17,28 @@ Public Class frmCxp_Principal
         mnuPrincipal.Items.AddRange({mnuMov, mnuCon, mnuCat, mnuPro})
         Agregar(mnuMov, "Borrar documentos pagados", GetType(frmCxp_ManBorDocPag))
         Agregar(mnuCat, "Alta de departamentos", GetType(frmCxp_AltaDep))
+        Agregar(mnuCat, "Alta de localizaciones", GetType(frmCxp_AltaLoc))
+        Agregar(mnuCat, "Asignar cuentas contables", GetType(frmCxp_AsigCtaCnt), Sub()
+                                                                                 mStaGto = 0
+                                                                                 mGto = 0
+                                                                             End Sub)
         Controls.Add(mnuPrincipal)
         MainMenuStrip = mnuPrincipal
     End Sub
 
-    Private Sub Agregar(ByVal mnu As ToolStripMenuItem, ByVal strTexto As String, ByVal tipForma As Type)
+    ''' <summary>An item that opens tipForma; antes sets the globals that screen reads first.</summary>
+    Private Sub Agregar(ByVal mnu As ToolStripMenuItem, ByVal strTexto As String, ByVal tipForma As Type, Optional ByVal antes As Action = Nothing)
         Dim mni As New ToolStripMenuItem(strTexto)
-        mni.Tag = tipForma
+        mni.Tag = New Object() {tipForma, antes}
         AddHandler mni.Click, AddressOf Abrir_Forma
         mnu.DropDownItems.Add(mni)
     End Sub
 
     ''' <summary>Opens the item's screen as a dialog, the way its code expects to be opened.</summary>
     Private Sub Abrir_Forma(ByVal sender As Object, ByVal e As EventArgs)
-        Using frm As Form = CType(Activator.CreateInstance(CType(CType(sender, ToolStripMenuItem).Tag, Type)), Form)
+        Dim objDatos() As Object = CType(sender, ToolStripMenuItem).Tag
+        If objDatos(1) IsNot Nothing Then CType(objDatos(1), Action)()
+        Using frm As Form = CType(Activator.CreateInstance(CType(objDatos(0), Type)), Form)
             frm.ShowDialog(Me)
         End Using
     End Sub

@@ -199,7 +199,7 @@ Public Class frmCxp_Prorrateo
             If (Mid(modVecCxp, 26, 1) = "1") Then  'Pedir cuenta de gasto de departamento
                 mStaGto = 0
                 mGto = 0
-                Dim Frm As New frmCxp_ConsultarCtaCnt
+                Dim Frm As New frmCxp_CatCtaDesMay
                 Frm.ShowDialog()
                 Frm.Dispose()
                 ' The account picked in the dialog becomes the one checked against the budgets and
