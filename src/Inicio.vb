@@ -23,7 +23,7 @@ Public Module modInicio
             Crear_BaseDatos("BDSeg_" & modClaveLicencia, "Seg", "BDSeg.sql")
             Dim claDiot As New clase_CrearBDdiot
             claDiot.Verifica_Diot()
-            modStaCnxDot = If(Existe_BaseDatos(modstrcnnBDDot), "1", "0")
+            modStaCnxDot = If(Existe_BaseDatos("BDDot_" & modClaveLicencia), "1", "0")
             Leer_Parametros()
             Leer_Seguridad()
         Catch ex As Exception
@@ -73,15 +73,12 @@ Public Module modInicio
         Return "Data Source=" & modSvrSql & ";User ID=sa;Password=" & modPswSql & ";Initial Catalog=" & strBD & ";POOLING=FALSE"
     End Function
 
-    Private Function Existe_BaseDatos(ByVal strCnn As String) As Boolean
-        Try
-            Using cnn As New SqlConnection(strCnn)
-                cnn.Open()
-            End Using
-            Return True
-        Catch ex As SqlException
-            Return False
-        End Try
+    Private Function Existe_BaseDatos(ByVal strBD As String) As Boolean
+        Using cnn As New SqlConnection(Cadena_Conexion("master")), cmd As New SqlCommand("SELECT COUNT(*) FROM master..sysdatabases WHERE name = @BD", cnn)
+            cmd.Parameters.AddWithValue("@BD", strBD)
+            cnn.Open()
+            Return CInt(cmd.ExecuteScalar()) > 0
+        End Using
     End Function
 
     ''' <summary>
@@ -89,10 +86,7 @@ Public Module modInicio
     ''' folder (batches separated by GO lines), unless it exists already.
     ''' </summary>
     Private Sub Crear_BaseDatos(ByVal strBD As String, ByVal strCarpeta As String, ByVal strScript As String)
-        Using cnn As New SqlConnection(Cadena_Conexion("master"))
-            cnn.Open()
-        End Using
-        If Existe_BaseDatos(Cadena_Conexion(strBD)) Then Exit Sub
+        If Existe_BaseDatos(strBD) Then Exit Sub
         Dim strPath As String = modPathBD & "\" & strCarpeta
         IO.Directory.CreateDirectory(strPath)
         Ejecutar(Cadena_Conexion("master"), "CREATE DATABASE " & strBD & " ON (NAME = " & strBD & "_Data, FILENAME = '" & strPath & "\" & strBD & "_Data.MDF') LOG ON (NAME = " & strBD & "_Log, FILENAME = '" & strPath & "\" & strBD & "_Log.LDF')")
@@ -144,6 +138,13 @@ Public Module modInicio
                 mCtaIvaRetOut = Campo("CtaIvaRetOut") : mNomCtaIvaRetOut = Campo("NomIvaRetOut")
                 mIva0 = Val(Campo("Iva0"))
                 mIva1 = Val(Campo("Iva1"))
+            End Using
+            cnn.Close()
+            cnn.ConnectionString = modstrcnnBDOpe
+            cnn.Open()
+            Using cmd2 As New SqlCommand("SELECT OpeAlm_Nom FROM OpeAlm WHERE OpeAlm_Clave = @Alm", cnn)
+                cmd2.Parameters.AddWithValue("@Alm", modAlm)
+                modNomAlm = CStr(If(cmd2.ExecuteScalar(), "")).Trim
             End Using
         End Using
     End Sub

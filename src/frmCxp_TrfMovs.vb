@@ -342,6 +342,39 @@ Namespace TelveNix
         End Sub
 
         ''' <summary>
+        ''' Copies into this year (strCnnBDnva) the documents of last year (strCnnBDant) that this
+        ''' year lacks, then the movements it lacks; Actualizar_Docs and Actualizar_Movs count them in
+        ''' intKont.
+        ''' </summary>
+        Private Sub Actualizar_Movimientos()
+            strCxpAnt = "SELECT * FROM CxpDoc"
+            Carga_DocsAnt()
+            cnnBDCxpAct.ConnectionString = strCnnBDnva
+            cnnBDCxpAct.Open()
+            For Each drDoc As DataRow In datCxpAnt.Select()
+                strClave = drDoc("CxpDoc_Cve").ToString.Trim
+                Leer_Mov()
+                If bolExisteDoc Then datCxpAnt.Rows.Remove(drDoc)
+            Next
+            cnnBDCxpAct.Close()
+            Actualizar_Docs()
+
+            strCxpAnt = "SELECT * FROM CxpCdx"
+            Carga_DocsAnt()
+            Using cnn As New SqlConnection(strCnnBDnva), cmd As New SqlCommand("SELECT COUNT(*) FROM CxpCdx WHERE CxpCdx_Cve = @Cve AND CxpCdx_Nat = @Nat AND CxpCdx_Fec = @Fec AND CxpCdx_Deb = @Deb AND CxpCdx_Hab = @Hab", cnn)
+                cnn.Open()
+                For Each drMov As DataRow In datCxpAnt.Select()
+                    cmd.Parameters.Clear()
+                    For Each strCol As String In New String() {"Cve", "Nat", "Fec", "Deb", "Hab"}
+                        cmd.Parameters.AddWithValue("@" & strCol, drMov("CxpCdx_" & strCol))
+                    Next
+                    If CInt(cmd.ExecuteScalar()) > 0 Then datCxpAnt.Rows.Remove(drMov)
+                Next
+            End Using
+            Actualizar_Movs()
+        End Sub
+
+        ''' <summary>
         ''' strCxpAnt must hold the SELECT to run before calling. Fill loads every row into memory,
         ''' so the view stays readable after the connection is closed in Finally.
         ''' </summary>

@@ -56,7 +56,7 @@ Namespace My
                 Return Valor("modSistema")
             End Get
         End Property
-        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("\SierraBD")>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("\c\SierraBD")>
         Public ReadOnly Property modPathBD() As String
             Get
                 Return Valor("modPathBD")
@@ -68,7 +68,7 @@ Namespace My
                 Return Valor("modPathImag")
             End Get
         End Property
-        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("\SierraBD")>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("\c\SierraBD")>
         Public ReadOnly Property modPathDirZalvirio() As String
             Get
                 Return Valor("modPathDirZalvirio")

@@ -1,9 +1,10 @@
 Imports System.Diagnostics
 Namespace TelveNix.Pruebas
 ''' <summary>
-''' Starts the SQL Server replacement of stubs/SqlServer on a free port with an empty data
-''' folder, then runs the program's own start (modInicio.Iniciar) against it with the settings of
-''' App.config (key T00001): the databases are created as on a new machine.
+''' Starts the SQL Server replacement of stubs/SqlServer on port 14331 with an empty data
+''' folder, then runs the program's own start (modInicio.Iniciar) against it, with the settings
+''' pointed at that port, key T00001 and /tmp/CxpPruebas: the databases are created as on a new
+''' machine.
 ''' </summary>
 Public Class AmbienteBD
     Implements IDisposable
@@ -11,10 +12,12 @@ Public Class AmbienteBD
     Public ReadOnly Carpeta As String = "/tmp/CxpPruebas"
     Private ReadOnly prcServidor As Process
     Public ReadOnly Iniciado As Boolean
+    Public ReadOnly MensajesInicio As String
 
     Public Sub New()
         If IO.Directory.Exists(Carpeta) Then IO.Directory.Delete(Carpeta, True)
-        For Each strArchivo In IO.Directory.GetFiles("/SierraBD/Dot", "BDDot_T00001_*")
+        IO.Directory.CreateDirectory("/c/SierraBD/Dot")
+        For Each strArchivo In IO.Directory.GetFiles("/c/SierraBD/Dot", "BDDot_T00001_*")
             IO.File.Delete(strArchivo)
         Next
         IO.Directory.CreateDirectory(Carpeta & "/data")
@@ -23,10 +26,21 @@ Public Class AmbienteBD
         info.RedirectStandardOutput = True
         prcServidor = Process.Start(info)
         Dim strLinea As String = prcServidor.StandardOutput.ReadLine()
-        If strLinea Is Nothing OrElse Not strLinea.StartsWith("listening") Then Throw New Exception("SQL Server replacement did not start: " & strLinea)
-        ' The code builds folders as Mid(CurDir(), 1, 2) & "\SierraBD": from "/" that is /SierraBD.
-        ChDir("/")
-        Iniciado = modInicio.Iniciar()
+        If strLinea Is Nothing OrElse Not strLinea.Contains("listening") Then
+            Dispose()
+            Throw New Exception("SQL Server replacement did not start: " & strLinea)
+        End If
+        ' The code builds folders as Mid(CurDir(), 1, 2) & "\SierraBD": from /c, /c/SierraBD.
+        ChDir("/c")
+        With Global.My.MySettings.Default
+            .Item("modSvrSql") = "127.0.0.1,14331"
+            .Item("modClaveLicencia") = "T00001"
+            .Item("modPathBD") = "\tmp\CxpPruebas"
+        End With
+        Using msj As New Mensajes
+            Iniciado = modInicio.Iniciar()
+            MensajesInicio = msj.ToString
+        End Using
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -1,0 +1,29 @@
+Imports System.Data.SqlClient
+Namespace TelveNix.Pruebas
+''' <summary>The program's start on a new machine: databases, DIOT database and the globals it loads.</summary>
+<Collection("BD")>
+Public Class InicioTests
+    Private ReadOnly amb As AmbienteBD
+    Public Sub New(ByVal a As AmbienteBD)
+        amb = a
+    End Sub
+
+    <Fact>
+    Public Sub Iniciar_CreaBasesDatos_DiotYCargaParametros()
+        Assert.True(amb.Iniciado, amb.MensajesInicio)
+        Assert.Equal("BDCxp_T00001_2026", modstrBDCxp)
+        Assert.True(IO.File.Exists("/tmp/CxpPruebas/Cxp/BDCxp_T00001_2026_Data.MDF"))
+        Assert.True(IO.File.Exists("/c/SierraBD/Dot/BDDot_T00001_Data.MDF"))
+        Assert.Equal("1", modStaCnxDot)
+        Assert.Equal(100, modVecCxp.Length)
+        Assert.Equal(8, modintDigDoc)
+        Assert.Equal(16D, modPiva)
+        Assert.Equal("PC", modPolCar)
+        Assert.Equal("0", Mid(modOpciones, 33, 1))
+        Using cnn As New SqlConnection(modstrcnnBDDot), cmd As New SqlCommand("SELECT COUNT(*) FROM DotPai", cnn)
+            cnn.Open()
+            Assert.Equal(241, CInt(cmd.ExecuteScalar()))
+        End Using
+    End Sub
+End Class
+End Namespace
