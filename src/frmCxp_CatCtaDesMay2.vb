@@ -341,7 +341,7 @@ Public Class frmCxp_CatCtaDesMay2
 
         Next
 
-        If grdCuenta.CurrentRowIndex <> -1 Then
+        If davCuenta.Count > 0 Then
             grdCuenta.CurrentRowIndex = 0
             grdCuenta.Select(grdCuenta.CurrentRowIndex)
         End If

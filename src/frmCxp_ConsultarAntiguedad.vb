@@ -846,7 +846,7 @@ Public Class frmCxp_ConsultarAntiguedad
         grdPrv.DataSource = davPrv
         Call Exhibe_Totales()
 
-        If grdPrv.CurrentRowIndex <> -1 Then grdPrv.CurrentRowIndex = 0
+        If davPrv.Count > 0 Then grdPrv.CurrentRowIndex = 0
     End Sub
 
     Private Sub Ejecuta_Proceso()

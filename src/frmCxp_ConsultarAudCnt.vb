@@ -340,7 +340,7 @@ Public Class frmCxp_ConsultarAudCnt
         Ejecuta_Proceso()
         grdDoc.DataSource = davDoc
         Exhibe_Totales()
-        If grdDoc.CurrentRowIndex <> -1 Then
+        If davDoc.Count > 0 Then
             grdDoc.CurrentRowIndex = 0
         End If
     End Sub

@@ -515,7 +515,7 @@ Public Class frmCxp_ConsultarCdx
         Ejecuta_Proceso()
         grdDoc.DataSource = davDoc
         Exhibe_Totales()
-        If grdDoc.CurrentRowIndex = -1 Then Exit Sub
+        If davDoc.Count = 0 Then Exit Sub
         grdDoc.CurrentRowIndex = 0
 
     End Sub

@@ -521,7 +521,7 @@ Public Class frmCxp_ConsultarDocs
         grdDoc.DataSource = davDoc
         Exhibe_Totales()
         ' Once a filter has been applied, the first visible row becomes current.
-        If grdDoc.CurrentRowIndex <> -1 Then
+        If davDoc.Count > 0 Then
             grdDoc.CurrentRowIndex = 0
         End If
     End Sub

@@ -443,7 +443,7 @@ Public Class frmCxp_ConsultarPagosMult
         Ejecuta_Proceso()
         grdDoc.DataSource = davDoc
         Exhibe_Totales()
-        If grdDoc.CurrentRowIndex <> -1 Then
+        If davDoc.Count > 0 Then
             grdDoc.CurrentRowIndex = 0
             grdDoc.Select(0)
         End If

@@ -306,8 +306,9 @@ Partial Public Class frmCxp_ManBorCdx
         Ejecuta_Proceso()
         grdDoc.DataSource = davDoc
         Exhibe_Totales()
-        ' The grid returns to the first row only when a current row exists.
-        If grdDoc.CurrentRowIndex <> -1 Then
+        ' The grid returns to the first row only when the view has rows (Mono's DataGrid reports
+        ' CurrentRowIndex 0, not -1, on an empty list).
+        If davDoc.Count > 0 Then
             grdDoc.CurrentRowIndex = 0
             grdDoc.Select(0)
 

@@ -508,8 +508,9 @@ Partial Public Class frmCxp_ManModCdx
         grdDoc.DataSource = davDoc
         Call Exhibe_Totales()
 
-        ' CurrentRowIndex is -1 when the grid has no rows, so nothing is selected then.
-        If grdDoc.CurrentRowIndex <> -1 Then
+        ' The grid returns to the first row only when the view has rows (Mono's DataGrid reports
+        ' CurrentRowIndex 0, not -1, on an empty list).
+        If davDoc.Count > 0 Then
             grdDoc.CurrentRowIndex = 0
             grdDoc.Select(0)
         End If
