@@ -1,15 +1,16 @@
 Imports System.Diagnostics
 Namespace TelveNix.Pruebas
 ''' <summary>
-''' Starts the SQL Server replacement of stubs/SqlServer on port 14331 with an empty data
-''' folder, then runs the program's own start (modInicio.Iniciar) against it, with the settings
-''' pointed at that port, key T00001 and /tmp/CxpPruebas: the databases are created as on a new
-''' machine.
+''' Starts the SQL Server replacement of stubs/SqlServer on port 14331 (or $CXP_PUERTO) with an
+''' empty data folder, then runs the program's own start (modInicio.Iniciar) against it, with the
+''' settings pointed at that port, key T + port and /tmp/CxpPruebas + port: the databases are
+''' created as on a new machine.
 ''' </summary>
 Public Class AmbienteBD
     Implements IDisposable
     Public ReadOnly Raiz As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../.."))
-    Public ReadOnly Carpeta As String = "/tmp/CxpPruebas"
+    Public Shared ReadOnly Puerto As String = If(Environment.GetEnvironmentVariable("CXP_PUERTO"), "14331")
+    Public ReadOnly Carpeta As String = "/tmp/CxpPruebas" & Puerto
     Private ReadOnly prcServidor As Process
     Public ReadOnly Iniciado As Boolean
     Public ReadOnly MensajesInicio As String
@@ -17,11 +18,11 @@ Public Class AmbienteBD
     Public Sub New()
         If IO.Directory.Exists(Carpeta) Then IO.Directory.Delete(Carpeta, True)
         IO.Directory.CreateDirectory("/c/SierraBD/Dot")
-        For Each strArchivo In IO.Directory.GetFiles("/c/SierraBD/Dot", "BDDot_T00001_*")
+        For Each strArchivo In IO.Directory.GetFiles("/c/SierraBD/Dot", "BDDot_T" & Puerto & "_*")
             IO.File.Delete(strArchivo)
         Next
         IO.Directory.CreateDirectory(Carpeta & "/data")
-        Dim info As New ProcessStartInfo("dotnet", """" & Raiz & "/stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll"" --port 14331 --data " & Carpeta & "/data")
+        Dim info As New ProcessStartInfo("dotnet", """" & Raiz & "/stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll"" --port " & Puerto & " --data " & Carpeta & "/data")
         info.UseShellExecute = False
         info.RedirectStandardOutput = True
         prcServidor = Process.Start(info)
@@ -33,9 +34,9 @@ Public Class AmbienteBD
         ' The code builds folders as Mid(CurDir(), 1, 2) & "\SierraBD": from /c, /c/SierraBD.
         ChDir("/c")
         With Global.My.MySettings.Default
-            .Item("modSvrSql") = "127.0.0.1,14331"
-            .Item("modClaveLicencia") = "T00001"
-            .Item("modPathBD") = "\tmp\CxpPruebas"
+            .Item("modSvrSql") = "127.0.0.1," & Puerto
+            .Item("modClaveLicencia") = "T" & Puerto
+            .Item("modPathBD") = Carpeta.Replace("/", "\")
         End With
         Using msj As New Mensajes
             Iniciado = modInicio.Iniciar()

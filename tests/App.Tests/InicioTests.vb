@@ -11,9 +11,9 @@ Public Class InicioTests
     <Fact>
     Public Sub Iniciar_CreaBasesDatos_DiotYCargaParametros()
         Assert.True(amb.Iniciado, amb.MensajesInicio)
-        Assert.Equal("BDCxp_T00001_2026", modstrBDCxp)
-        Assert.True(IO.File.Exists("/tmp/CxpPruebas/Cxp/BDCxp_T00001_2026_Data.MDF"))
-        Assert.True(IO.File.Exists("/c/SierraBD/Dot/BDDot_T00001_Data.MDF"))
+        Assert.Equal("BDCxp_T" & AmbienteBD.Puerto & "_2026", modstrBDCxp)
+        Assert.True(IO.File.Exists(amb.Carpeta & "/Cxp/" & modstrBDCxp & "_Data.MDF"))
+        Assert.True(IO.File.Exists("/c/SierraBD/Dot/BDDot_T" & AmbienteBD.Puerto & "_Data.MDF"))
         Assert.Equal("1", modStaCnxDot)
         Assert.Equal(100, modVecCxp.Length)
         Assert.Equal(8, modintDigDoc)
