@@ -110,7 +110,7 @@ Public Class frmCxp_CatCtaDesMay
                 ByVal sender As System.Object, _
                 ByVal e As System.EventArgs) _
                 Handles grdCuenta.DoubleClick
-        If grdCuenta.CurrentRowIndex <> -1 Then
+        If davCuenta.Count > 0 Then
             ''''Asineación de campos seleccionados/
             Asigna_campos()
 

@@ -148,7 +148,7 @@ Public Class frmCxp_CatCtaDesMay2
     End Sub
 
     Private Sub grdCuenta_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdCuenta.DoubleClick
-        If grdCuenta.CurrentRowIndex <> -1 Then
+        If davCuenta.Count > 0 Then
             grdCuenta.Select(grdCuenta.CurrentRowIndex)
             strCtaCnt = davCuenta.Item(grdCuenta.CurrentRowIndex).Item("aCta").ToString.Trim
 

@@ -412,7 +412,7 @@ Partial Class frmCxp_ConsultarAntiguedad
         '
         'txtSel
         '
-        Me.txtSel.ContextMenu = Me.cmnuConPrv
+        Me.txtSel.ContextMenu = Me.cmnuSel
         Me.txtSel.Location = New System.Drawing.Point(40, 24)
         Me.txtSel.MaxLength = 3
         Me.txtSel.Name = "txtSel"
