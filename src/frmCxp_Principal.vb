@@ -15,6 +15,8 @@ Public Class frmCxp_Principal
         Dim mnuCat As New ToolStripMenuItem("C&atálogos")
         Dim mnuPro As New ToolStripMenuItem("&Procesos")
         mnuPrincipal.Items.AddRange({mnuMov, mnuCon, mnuCat, mnuPro})
+        Agregar(mnuMov, "Registrar movimientos", GetType(frmCxp_Movimientos))
+        Agregar(mnuMov, "Registrar abonos múltiples", GetType(frmCxp_MovimientosMult))
         Agregar(mnuMov, "Modificar movimientos", GetType(frmCxp_ManModCdx))
         Agregar(mnuMov, "Borrar movimientos", GetType(frmCxp_ManBorCdx))
         Agregar(mnuMov, "Borrar documentos pagados", GetType(frmCxp_ManBorDocPag))

@@ -1,17 +1,17 @@
 // The rest of the partial class frmCxp_ALtaBancos (its designer part is ../frmCxp_ALtaBancos.cs):
-// the controls the designer creates, the constructor and Dispose.
+// the controls the designer creates, the constructor and Dispose. The designer's
+// this.ClientSize/AutoScaleBaseSize are the form's own properties (no fields of those names here,
+// or the form would keep the default size). The handlers are in frmCxp_ALtaBancos.Codigo.cs.
 namespace TelveNix
 {
 	public partial class frmCxp_ALtaBancos
 	{
 		private System.ComponentModel.IContainer components;
-		internal System.Drawing.Size AutoScaleBaseSize;
 		internal System.Windows.Forms.ToolBarButton BorraCtaContab;
 		internal System.Windows.Forms.ToolBarButton Borrar;
 		internal System.Windows.Forms.ToolBarButton BorrarCtaComp;
 		internal System.Windows.Forms.ToolBarButton BorrarLogo;
 		internal System.Windows.Forms.ToolBarButton Cancelar;
-		internal System.Drawing.Size ClientSize;
 		internal System.Windows.Forms.ToolBarButton ConsultarCuentas;
 		internal System.Windows.Forms.ErrorProvider ErrorProv;
 		internal System.Windows.Forms.ToolBarButton Grabar;
@@ -100,6 +100,7 @@ namespace TelveNix
 		public frmCxp_ALtaBancos()
 		{
 			InitializeComponent();
+			Conectar_eventos();
 		}
 
 		protected override void Dispose(bool disposing)

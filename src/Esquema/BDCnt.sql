@@ -221,3 +221,10 @@ GO
 -- The accounting parameter row: no month audited (12 '0'), blank address fields (read with GetString, so not NULL).
 INSERT INTO CntPrm VALUES ('0001', '', '000000000000', '', '', '', '', '', '', '')
 GO
+-- The voucher types the program names and cannot open frmCxp_Movimientos without (frmCxp_Movimientos.10.vb:284-316).
+INSERT INTO CntTipPol VALUES ('PC', 'POLIZA DE COMPRAS', 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+GO
+INSERT INTO CntTipPol VALUES ('PE', 'POLIZA DE EGRESOS', 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+GO
+INSERT INTO CntTipPol VALUES ('TF', 'POLIZA DE TRANSFERENCIA', 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+GO

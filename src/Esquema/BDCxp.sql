@@ -253,3 +253,8 @@ GO
 -- The parameter row the start loads: modVecCxp positions 1 (accounting interface on) and 6 (cancel the voucher when a movement is deleted) set; 8 document digits, exchange rate 1, IVA 16, vouchers PC/PE, retentions ISR 10 %, IVA 2/3, freight 4 %, outsourcing 6 %, DIOT rates 16/8.
 INSERT INTO CxpPrm VALUES ('0001', '1000010000000000000000000000000000000000000000000000000000000000000000000000000000000000000000000000', 8, 1.0000, 16.0000, '', '', '001', '001', '', 'PC', 'PE', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', 0, 0.00, 0.100000, 0.666667, 4.0000, 6.0000, '', '', 16.0000, 8.0000)
 GO
+-- The two natures of a movement type (CxpTip_Nat), whose names frmCxp_Movimientos and frmCxp_MovimientosMult show (Leer_Nat, lblNat) and frmCxp_AltaTipos offers: '0' cargo = payment, '1' abono = purchase or document.
+INSERT INTO CxpNat VALUES ('0', 'CARGO')
+GO
+INSERT INTO CxpNat VALUES ('1', 'ABONO')
+GO
