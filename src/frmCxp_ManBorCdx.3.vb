@@ -365,9 +365,13 @@ Partial Public Class frmCxp_ManBorCdx
         Dim exfec2 As Exception
 
         intCRI = grdDoc.CurrentRowIndex
-        grdDoc.CurrentRowIndex = intCRI
+        ' Mono's DataGrid throws when the current row is set on an empty list.
+        If davDoc.Count > 0 Then grdDoc.CurrentRowIndex = intCRI
         'Activación de Edición en Doc y Cdx.
         If davDoc.Count > 0 Then
+            ' Delete waits for this row's checks, so a refused row never leaves it enabled with the
+            ' previous row's values.
+            BorrarToolStripButton1.Enabled = False
             datFecX = davDoc.Item(grdDoc.CurrentRowIndex)("aFec")
             intAno = Year(datFecX.Date)
 

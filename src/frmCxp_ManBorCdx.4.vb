@@ -62,11 +62,11 @@ Partial Public Class frmCxp_ManBorCdx
             Catch e As Exception
                 decAbono = 0.0
             End Try
-            ' The document row in CxpDoc is removed only when the payment amount is nonzero. A
-            ' blank or unparseable amount counts as 0, so the document stays.
+            ' The document row in CxpDoc (this installment only) is removed only when the credit
+            ' amount is nonzero. A blank or unparseable amount counts as 0, so the document stays.
             If decAbono <> 0 Then
                 Try
-                    strDoc = "DELETE CxpDoc WHERE CxpDoc_Prv = " & PreparaStr(strNumPrv.Trim) & " AND CxpDoc_Doc = " & PreparaStr(lblDocX.Text.Trim)
+                    strDoc = "DELETE CxpDoc WHERE CxpDoc_Prv = " & PreparaStr(strNumPrv.Trim) & " AND CxpDoc_Doc = " & PreparaStr(lblDocX.Text.Trim) & " AND CxpDoc_Num = " & PreparaStr(lblNumX.Text.Trim)
                     ' Only strDatos is executed, by Actualiza_datos. The command put on the
                     ' adapter is never run by this code.
                     dapDoc.DeleteCommand = New SqlClient.SqlCommand(strDoc, cnnBDCxp)
@@ -123,6 +123,7 @@ Partial Public Class frmCxp_ManBorCdx
             dtpFecX.Value.ToShortDateString & " " & _
             dtpVenX.Value.ToShortDateString & ", " & _
             strNumPrv & " " & strNomPrv
+            Registra_seguridad()
             If modStaCnx = "1" Then
                 Proceso_BorrarPoliza()
             End If
@@ -556,8 +557,7 @@ Partial Public Class frmCxp_ManBorCdx
             grdDoc.CurrentRowIndex = intI + 1
         Next
 
-        ' With an empty view the labels are left unchanged, not set to zero.
-        If davDoc.Count > 0 Then
+        ' With an empty view the labels show zeros.
             ' Balance is credits minus debits. Example: debits 1,500.00 and credits 2,000.00 give
             ' 500.00.
             decTotSal = decTotHab - decTotDeb
@@ -565,7 +565,6 @@ Partial Public Class frmCxp_ManBorCdx
             lblCar.Text = Format(decTotDeb, "#,##0.00")
             lblAbo.Text = Format(decTotHab, "#,##0.00")
             lblSal.Text = Format(decTotSal, "#,##0.00")
-        End If
 
         If davDoc.Count > 0 Then
             grdDoc.CurrentRowIndex = 0

@@ -247,10 +247,11 @@ Partial Public Class frmCxp_ManBorCdx : Inherits System.Windows.Forms.Form
             cnnBDCxpPol.ConnectionString = modstrcnnBDCxp
             cnnBDCxpPol.Open()
 
-            strPol = "SELECT * FROM CxpDoc WHERE CxpDoc_Doc = @aDoc"
+            strPol = "SELECT * FROM CxpDoc WHERE CxpDoc_Doc = @aDoc AND CxpDoc_Prv = @aPrv"
             cmdPol = New SqlCommand(strPol, cnnBDCxpPol)
             ' A Nothing key is sent as "".
             cmdPol.Parameters.AddWithValue("@aDoc", If(strClave, ""))
+            cmdPol.Parameters.AddWithValue("@aPrv", If(strNumPrv, ""))
 
             dapPol.SelectCommand = New SqlCommand(strPol, cnnBDCxpPol)
             dapPol.SelectCommand.Parameters.AddWithValue("@aDoc", If(strClave, ""))

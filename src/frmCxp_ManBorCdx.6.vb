@@ -43,8 +43,9 @@ Partial Public Class frmCxp_ManBorCdx
         'Imprimir autorización para pagar
         If chkRec.Checked = True Then
 
-            ' The amount is taken from modClaveAbo and converted to words with currency code "P";
+            ' The current row's amount (modClaveAbo) is converted to words with currency code "P";
             ' this step is outside any Try.
+            If davDoc.Count > 0 Then Asigna_campos()
             claImpTxt.Clase_DblImporte = Convert.ToDouble(modClaveAbo)
             claImpTxt.Clase_StrImporte = ""
             claImpTxt.Clase_StrMoneda = "P"

@@ -43,8 +43,8 @@ Public Class frmCxp_ManBorDocPag
 
         lblFinProceso.Text = ""
 
-        ' The documents are read once, here. The dataset is not reloaded after deletions, so a
-        ' second run works from the same rows.
+        ' The documents are read once, here. The dataset is not reloaded after deletions: Iniciar
+        ' clears the status of each row it deletes, so a second run does not count it again.
         strDoc = "SELECT * FROM vwDoc "
         Exhibe_grid()
 
@@ -294,18 +294,19 @@ Public Class frmCxp_ManBorDocPag
 
     Private Sub Calcular_DebHab()
         Try
-            ' HAVING filters after grouping, so at most one row comes back for the
-            ' supplier/document pair.
+            ' Only the movements of this installment's key (strClave) are summed; HAVING filters
+            ' after grouping, so at most one row comes back.
             strCdx = "SELECT CxpCdx_Doc AS aDoc, CxpCdx_Prv AS aPrv, " & _
             "SUM(CxpCdx_Deb) AS aDeb, " & _
             "SUM(CxpCdx_Hab) AS aHab " & _
-            "FROM CxpCdx GROUP BY CxpCdx_Doc, CxpCdx_Prv " & _
+            "FROM CxpCdx WHERE CxpCdx_Cve = @Cve GROUP BY CxpCdx_Doc, CxpCdx_Prv " & _
             "HAVING CxpCdx_Prv = @Prv" & _
             " AND CxpCdx_Doc = @Doc"
 
             dapCdx.SelectCommand = New SqlClient.SqlCommand(strCdx, cnnBDCxp)
             dapCdx.SelectCommand.Parameters.AddWithValue("@Prv", ValorParametro(strClavePrv))
             dapCdx.SelectCommand.Parameters.AddWithValue("@Doc", ValorParametro(strClaveDoc))
+            dapCdx.SelectCommand.Parameters.AddWithValue("@Cve", ValorParametro(strClave))
             dasCdx = New DataSet
             dapCdx.Fill(dasCdx, "tabCdx")
             datCdx = dasCdx.Tables("tabCdx")
@@ -367,6 +368,7 @@ Public Class frmCxp_ManBorDocPag
                         Actualiza_datos2()
                         ' intBor counts only documents that passed both the status and date tests.
                         intBor = intBor + 1
+                        dr1.Item("aSta") = 0
                     End If
                 End If
             Next

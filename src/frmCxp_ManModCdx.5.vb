@@ -10,9 +10,13 @@ Partial Public Class frmCxp_ManModCdx
     ''' </summary>
     Private Sub grdDoc_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdDoc.DoubleClick, grdDoc.Click
         intCRI = grdDoc.CurrentRowIndex
-        grdDoc.CurrentRowIndex = intCRI
+        ' Mono's DataGrid throws when the current row is set on an empty list.
+        If davDoc.Count > 0 Then grdDoc.CurrentRowIndex = intCRI
 
         If davDoc.Count > 0 Then
+            ' Save waits for this row's checks, so a refused row is never saved with the
+            ' previous row's values.
+            GuardarToolStripButton2.Enabled = False
             datFecX = CDate(davDoc(grdDoc.CurrentRowIndex).Item("aFec"))
             intAno = Year(datFecX.Date)
             If modStaCnx = "1" Then
@@ -198,7 +202,7 @@ Partial Public Class frmCxp_ManModCdx
                 dtpVenX.Enabled = False
                 txtCarX.Focus()
             End If
-            GuardarToolStripButton.Enabled = True
+            GuardarToolStripButton2.Enabled = True
 
             If modErp = "COM" Then
                 ' When flag 18 is "1", editing goes ahead, but only the due date stays enabled.

@@ -206,15 +206,13 @@ Partial Public Class frmCxp_ManModCdx
             grdDoc.UnSelect(grdDoc.CurrentRowIndex())
             grdDoc.CurrentRowIndex() = intI + 1
         Next
-        If davDoc.Count > 0 Then
             ' The balance is credits minus debits, e.g. charges 100.00 and payments 250.00 give
-            ' 150.00. With no rows the labels keep their previous text.
+            ' 150.00. With no rows the labels show zeros.
             decTotSal = decTotHab - decTotDeb
             lblDocs.Text = Format(davDoc.Count, "##0")
             lblCar.Text = Format(decTotDeb, "#,##0.00")
             lblAbo.Text = Format(decTotHab, "#,##0.00")
             lblSal.Text = Format(decTotSal, "#,##0.00")
-        End If
         If davDoc.Count > 0 Then grdDoc.CurrentRowIndex() = 0
     End Sub
     Private Sub Inicializar_filtros()
@@ -245,7 +243,7 @@ Partial Public Class frmCxp_ManModCdx
         lblReg2.Text = ""
         lblDebe.Text = ""
         lblHaber.Text = ""
-        GuardarToolStripButton.Enabled = False
+        GuardarToolStripButton2.Enabled = False
         ActivarInactivar_Campos(False)
     End Sub
     Private Sub ActivarInactivar_Campos(ByVal bolValor As Boolean)

@@ -69,10 +69,11 @@ Partial Public Class frmCxp_ManModCdx
         Try
             cnnBDCxpPol.ConnectionString = modstrcnnBDCxp
             cnnBDCxpPol.Open()
-            strPol = "SELECT * FROM CxpDoc WHERE CxpDoc_Doc = @Doc"
+            strPol = "SELECT * FROM CxpDoc WHERE CxpDoc_Doc = @Doc AND CxpDoc_Prv = @Prv"
             cmdPol = New SqlCommand(strPol, cnnBDCxpPol)
             ' A Nothing key is sent as an empty string.
             cmdPol.Parameters.AddWithValue("@Doc", If(strClave, ""))
+            cmdPol.Parameters.AddWithValue("@Prv", If(strCvePrv, ""))
             dapPol.SelectCommand = New SqlCommand(strPol, cnnBDCxpPol)
             dapPol.SelectCommand.Parameters.AddWithValue("@Doc", If(strClave, ""))
             darPol = cmdPol.ExecuteReader
@@ -114,19 +115,23 @@ Partial Public Class frmCxp_ManModCdx
         ' from the same trimmed parts wherever it is matched.
         strClave = strCvePrv & lblDocX.Text.Trim & lblNumX.Text.Trim
         Proceso_grabar()
-        ' The accounting entry is created and then written only when staCnx is "1"; both run after
-        ' the movement itself is saved.
-        If staCnx = "1" Then
+        ' The accounting entry is created and then written only when staCnx is "1" and the movement
+        ' has one (with no key its lines would be written with a NULL key); both run after the
+        ' movement itself is saved.
+        If staCnx = "1" And strClavePol <> "" Then
             Crear_PolizaContab()
             Grabar_poliza()
         End If
         Exhibe_grid()
         Procesa_grid()
         ' Exhibe_grid rebuilds the grid, so the row saved in intCRI is selected again to keep the
-        ' user's position.
-        grdDoc.UnSelect(grdDoc.CurrentRowIndex)
-        grdDoc.CurrentRowIndex = intCRI
-        grdDoc.Select(grdDoc.CurrentRowIndex)
+        ' user's position, when the filtered list still reaches it (a changed date can move the
+        ' row out of the date range, and Mono's DataGrid throws on a row it does not have).
+        If davDoc.Count > intCRI Then
+            grdDoc.UnSelect(grdDoc.CurrentRowIndex)
+            grdDoc.CurrentRowIndex = intCRI
+            grdDoc.Select(grdDoc.CurrentRowIndex)
+        End If
         Inicializa_Registro()
         System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
@@ -181,6 +186,7 @@ Partial Public Class frmCxp_ManModCdx
             'Asignar el SQL y Configurar el Adaptador
             strPag = "SELECT * FROM vwCdx " & _
                     "WHERE aDoc = " & PreparaStr(lblDocX.Text.Trim) & _
+                      " AND aPrv = " & PreparaStr(strCvePrv) & _
                       " AND aNat = " & PreparaStr("1")
             cmdPag = New SqlCommand(strPag, cnnBDCxpPag)
             dapPag.SelectCommand = New SqlCommand(strPag, cnnBDCxpPag)
@@ -311,9 +317,10 @@ Partial Public Class frmCxp_ManModCdx
             Case 3
                 strMsg = "Total documentos"
         End Select
-        ' Receipt path: the amount in modClaveAbo is turned into words in currency "P" and report
-        ' 25 is shown; the date, amount and supplier filters are skipped.
+        ' Receipt path: the current row's amount (modClaveAbo) is turned into words in currency "P"
+        ' and report 25 is shown; the date, amount and supplier filters are skipped.
         If chkRec.Checked Then
+            If davDoc.Count > 0 Then Asigna_campos()
             claImpTxt.Clase_DblImporte = Convert.ToDouble(modClaveAbo)
             claImpTxt.Clase_StrImporte = ""
             claImpTxt.Clase_StrMoneda = "P"
