@@ -85,7 +85,7 @@ Public Module modInicio
     ''' Creates the database strBD in modPathBD\strCarpeta and runs its script of the Esquema
     ''' folder (batches separated by GO lines), unless it exists already.
     ''' </summary>
-    Private Sub Crear_BaseDatos(ByVal strBD As String, ByVal strCarpeta As String, ByVal strScript As String)
+    Friend Sub Crear_BaseDatos(ByVal strBD As String, ByVal strCarpeta As String, ByVal strScript As String)
         If Existe_BaseDatos(strBD) Then Exit Sub
         Dim strPath As String = modPathBD & "\" & strCarpeta
         IO.Directory.CreateDirectory(strPath)

@@ -207,10 +207,11 @@ Public Class frmCxp_ManCieAnu
                         '
                         Beep()
                         '
+                        If bolCierreAnual = True Then   'False when the year vector could not be saved
                         lblFinProceso.Text = "Fin de proceso..."
                         MessageBox.Show("Listo para trabajar con el año " & modAno & vbCr & _
                                          "Se cerrará la aplicación...", "Fin de proceso...", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        bolCierreAnual = True
+                        End If
                     End If
                 End If
             End If
@@ -614,6 +615,7 @@ Public Class frmCxp_ManCieAnu
                 End Try
                 decSal = decAbo - decCar
             Catch ex As Exception
+                Continue For    'No amount or due date: the row keeps aSta 0 instead of the previous row's balance
             End Try
             'Actualiza datatable Saldo
             dr1("aAbo") = decCar

@@ -118,7 +118,8 @@ class Server
         lock (lk) { var s = new Session(this) { Spid = nextSpid++ }; sessions.Add(s); return s; }
     }
     public void EndSession(Session s) { lock (lk) sessions.Remove(s); }
-    public List<Session> Sessions() { lock (lk) return sessions.ToList(); }
+    /// <summary>The sessions in use: not those whose client has closed its connection but whose thread has not noticed yet.</summary>
+    public List<Session> Sessions() { lock (lk) return sessions.Where(x => !x.Closed()).ToList(); }
 
     /// <summary>Opens a SQLite connection with everything the translated T-SQL needs.</summary>
     public SqliteConnection Open(string path, Session s)
@@ -152,6 +153,7 @@ class Session
     public long LastRowCount;        // @@ROWCOUNT
     public bool NoCount, FmtOnly, DayFirst;
     public string Cmd = "AWAITING COMMAND";
+    public Func<bool> Closed = () => false;   // true once the client has closed the connection
     public readonly HashSet<string> Attached = new HashSet<string>(StringComparer.OrdinalIgnoreCase);
     public Meta Meta;
 

@@ -200,6 +200,7 @@ class TdsConnection
         string host = LoginString(d, 36), user = LoginString(d, 40), app = LoginString(d, 48), database = LoginString(d, 68);
         if (string.IsNullOrEmpty(database)) database = "master";
         s = srv.NewSession();
+        s.Closed = () => { try { return tcp.Client.Poll(0, SelectMode.SelectRead) && tcp.Client.Available == 0; } catch (Exception) { return true; } };
         s.Host = host; s.App = app; s.Login = string.IsNullOrEmpty(user) ? "sa" : user;
         var w = new W();
         try { s.Use(database); }
