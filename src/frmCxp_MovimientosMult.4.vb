@@ -69,7 +69,17 @@ Partial Public Class frmCxp_MovimientosMult
     End Sub
 
     Private Sub Proceso_GrabarCargosMultiples()
+        ' Cleared first, so Imprimir prints only what this call saves.
+        Respuesta = DialogResult.No
         If ValidaCampos() = False Then Exit Sub
+        ' The amounts and the rate are read from the boxes as Enter reads them, so a value typed
+        ' without Enter is saved as shown.
+        Try : decImp = txtImp.Text : Catch ex As Exception : decImp = 0 : End Try
+        If txtImpA.Text <> "" Then
+            Try : decImpA = txtImpA.Text : Catch ex As Exception : decImpA = 0 : End Try
+        End If
+        Try : decTca = txtTca.Text : Catch ex As Exception : decTca = 1 : End Try
+        If decTca = 0 Then decTca = 1
         strNum = cmbNum.SelectedItem
         strClave = txtDoc.Text.Trim & strNum
         strDocX = txtDoc.Text
@@ -117,8 +127,9 @@ Partial Public Class frmCxp_MovimientosMult
         ' DialogResult.Yes and MsgBoxResult.Yes share the value 6, so this matches the Yes button.
         If Respuesta = MsgBoxResult.Yes Then
             strClavePol = ""
-            ' strNumA was taken from cmbNumA when the advance number reached full length.
-            strClave = txtDocA.Text.Trim & strNumA
+            ' strNumA was taken from cmbNumA when the advance number reached full length. The key is
+            ' supplier + document + number, as the other movement screens build it.
+            strClave = txtPrv.Text.Trim & txtDocA.Text.Trim & strNumA
             'grabar anticipo
             If txtImpA.Text <> "" Then
                 strFechaG = Format(CDate(dtpFecA.Text), "yyyyMMdd").ToString
@@ -131,9 +142,9 @@ Partial Public Class frmCxp_MovimientosMult
             strFechaG = Format(CDate(dtpFec.Text), "yyyyMMdd").ToString
             For intDoc = 1 To intDocs
                 ' Two-digit suffix for the installment number, so 7 becomes "07" and the key is
-                ' the document number followed by "07".
+                ' the supplier and the document number followed by "07".
                 strNumTem = StrDup(2 - Len(intDoc.ToString), "0") & intDoc.ToString
-                strClave = txtDoc.Text.Trim & strNumTem
+                strClave = txtPrv.Text.Trim & txtDoc.Text.Trim & strNumTem
                 strDesc = lblTip.Text.Trim & " " & txtDoc.Text.Trim & "/" & strNumTem & " " & lblPrv.Text.Trim
                 If rad1.Checked = True Then
                     ' Same day each month: the first installment falls on the due date itself and
@@ -142,11 +153,10 @@ Partial Public Class frmCxp_MovimientosMult
                     datTem = datVen.AddMonths(intDoc - 1)
                     strFechaG2 = Format(datTem.Date, "yyyyMMdd").ToString
                 Else
-                    ' Credit days: installment n falls n times the chosen days after the due date,
-                    ' so the first one is already one period out. With 30 days, installment 2
-                    ' falls 60 days after dtpVen. The combo item is converted to a number
-                    ' implicitly.
-                    datTem = datVen.AddDays(intDoc * cmbDias.SelectedItem)
+                    ' Credit days: the first installment falls on the due date itself and each
+                    ' later one the chosen days further on, so with 30 days installment 2 falls 30
+                    ' days after dtpVen. The combo item is converted to a number implicitly.
+                    datTem = datVen.AddDays((intDoc - 1) * cmbDias.SelectedItem)
                     strFechaG2 = Format(datTem.Date, "yyyyMMdd").ToString
                 End If
                 Grabar_Doc()
@@ -473,10 +483,10 @@ Partial Public Class frmCxp_MovimientosMult
             ' Text that cannot be read counts as 0 days.
             Try : intDias = txtDias.Text : Catch ex As Exception : intDias = 0 : End Try
             If intDias > 0 Then
-                ' The days are counted from today, so 15 gives today plus 15 days.
-                dtpVenA.Value = Today.AddDays(intDias).ToShortDateString
+                ' The days are counted from the advance's date, so 15 gives that date plus 15 days.
+                dtpVenA.Value = dtpFecA.Value.Date.AddDays(intDias).ToShortDateString
             Else
-                dtpVenA.Value = Today.ToShortDateString
+                dtpVenA.Value = dtpFecA.Value.Date.ToShortDateString
             End If
             txtDesA.Focus() : Exit Sub
         End If

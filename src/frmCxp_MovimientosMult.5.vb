@@ -13,7 +13,7 @@ Partial Public Class frmCxp_MovimientosMult
             Exit Sub
         ElseIf Len(txtDoc.Text) = modintDigDoc Then
             strNum = CStr(cmbNum.SelectedItem)
-            strClave = txtDoc.Text.Trim & strNum
+            strClave = txtPrv.Text.Trim & txtDoc.Text.Trim & strNum
             Select Case strNatu
                 Case "0"
                     strDoc = "SELECT * FROM vwDoc WHERE aCve = " & PreparaStr(strClave) & " AND aPrv = " & PreparaStr(txtPrv.Text)
@@ -73,7 +73,7 @@ Partial Public Class frmCxp_MovimientosMult
     Private Sub cmbNum_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbNum.SelectedIndexChanged
 
         strNum = CStr(cmbNum.SelectedItem)
-        strClave = txtDoc.Text.Trim & strNum
+        strClave = txtPrv.Text.Trim & txtDoc.Text.Trim & strNum
         Select Case strNatu
             Case "0"
                 strDoc = "SELECT * FROM vwDoc WHERE aCve = " & PreparaStr(strClave) & " AND aPrv = " & PreparaStr(txtPrv.Text)
