@@ -208,8 +208,9 @@ class TdsConnection
         {
             if (!(ex is SqlErr)) Log.Write($"cannot open database '{database}': {ex.Message}");
             Log.Write($"login to unknown database '{database}' refused");
-            w.Message(0xAA, 4060, 1, 11, $"Cannot open database \"{database}\" requested by the login. The login failed.");
-            w.Message(0xAA, 18456, 1, 14, $"Login failed for user '{s.Login}'.");
+            // SQL Server sends 4060 and then 18456; Mono's SqlClient takes 4060 for a transient
+            // error and retries the login 10 s later, so only 18456 goes, with 4060's text.
+            w.Message(0xAA, 18456, 1, 14, $"Cannot open database \"{database}\" requested by the login. The login failed for user '{s.Login}'.");
             w.Done(0xFD, 0x0002, 0, 0);
             Send(w);
             return false;
