@@ -310,8 +310,11 @@ Public Class frmCxp_AsigCtaCnt
         End Try
     End Sub
     Private Sub Procesa_grid()
+        ' Under Mono a read-only DataGrid whose bound list turns from empty to filled can no longer
+        ' move its current row: the grid lets go of the view while the filter changes.
+        grdCuenta.DataSource = Nothing
         Ejecuta_Proceso()
-        grdCuenta.DataSource = davCuenta
+        If davCuenta.Count > 0 Then grdCuenta.DataSource = davCuenta
     End Sub
     ''' <summary>
     ''' Builds a DataView RowFilter over the catalog already in memory, so filtering never queries

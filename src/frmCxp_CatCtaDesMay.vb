@@ -120,9 +120,12 @@ Public Class frmCxp_CatCtaDesMay
     End Sub
     Private Sub Procesa_grid()
 
+        ' Under Mono a read-only DataGrid whose bound list turns from empty to filled can no longer
+        ' move its current row: the grid lets go of the view while the filter changes.
+        grdCuenta.DataSource = Nothing
         ''''Construye el filtro/
         Ejecuta_Proceso()
-        grdCuenta.DataSource = davCuenta
+        If davCuenta.Count > 0 Then grdCuenta.DataSource = davCuenta
     End Sub
     Private Sub Ejecuta_Proceso()
         'Campo Cta

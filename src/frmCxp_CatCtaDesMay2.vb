@@ -170,7 +170,8 @@ Public Class frmCxp_CatCtaDesMay2
                     davCuenta.Item(grdCuenta.CurrentRowIndex).Item("aSta") = "0"
                 End If
                 ' The whole vector is written back, so the flags for every other department keep
-                ' their read values.
+                ' their read values; the row keeps the new vector for the next change.
+                davCuenta.Item(grdCuenta.CurrentRowIndex).Item("aCec") = strVecCec
                 strTip = "UPDATE CntCat SET CntCat_Cen = @Cen WHERE CntCat_Clave = @Clave"
 
                 dapTip.UpdateCommand = New SqlCommand(strTip, cnnBDCnt)
@@ -232,8 +233,11 @@ Public Class frmCxp_CatCtaDesMay2
     End Sub
 
     Private Sub Procesa_grid()
+        ' Under Mono a read-only DataGrid whose bound list turns from empty to filled can no longer
+        ' move its current row: the grid lets go of the view while the filter changes.
+        grdCuenta.DataSource = Nothing
         Ejecuta_Proceso()
-        grdCuenta.DataSource = davCuenta
+        If davCuenta.Count > 0 Then grdCuenta.DataSource = davCuenta
         lblTot2.Text = davCuenta.Count.ToString
         Calcular_Sta()
     End Sub

@@ -840,10 +840,13 @@ Public Class frmCxp_ConsultarAntiguedad
     End Sub
 
     Private Sub Procesa_grid()
+        ' Under Mono a read-only DataGrid whose bound list turns from empty to filled can no longer
+        ' move its current row: the grid lets go of the view while the filter changes.
+        grdPrv.DataSource = Nothing
         Call Ejecuta_Proceso()
         ' The grid is rebound after the filter changes so Exhibe_Totales reads the filtered rows
         ' through the grid's current row.
-        grdPrv.DataSource = davPrv
+        If davPrv.Count > 0 Then grdPrv.DataSource = davPrv
         Call Exhibe_Totales()
 
         If davPrv.Count > 0 Then grdPrv.CurrentRowIndex = 0
@@ -1119,9 +1122,8 @@ Public Class frmCxp_ConsultarAntiguedad
         For intI = 0 To davPrv.Count - 1
             grdPrv.UnSelect(intI)
             Try
-                ' Rows are again taken from tabPrv by position, not through davPrv, up to the
-                ' filtered count.
-                dr1 = dasPrv.Tables("tabPrv").Rows(intI)
+                ' The rows are those of the filtered view, the same ones lblSal adds up.
+                dr1 = davPrv(intI).Row
                 strClave = dr1("aPrv")
                 decPor = (dr1("aSal") / decSaldo) * 100
             Catch ex As Exception
@@ -1559,6 +1561,8 @@ Public Class frmCxp_ConsultarAntiguedad
 
 
         If Mid(modVecCxp, 16, 1) <> "1" Then
+            ' A fresh, unfiltered tabPrv, because Calcular_Saldo walks the table by davPrv.Count.
+            Call Exhibe_grid()
             Call Calcular_Saldo()
             Call Procesa_grid()
             CalcularToolStripButton1.Enabled = False

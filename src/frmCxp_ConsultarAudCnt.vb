@@ -337,8 +337,11 @@ Public Class frmCxp_ConsultarAudCnt
     ''' change.
     ''' </summary>
     Private Sub Procesa_grid()
+        ' Under Mono a read-only DataGrid whose bound list turns from empty to filled can no longer
+        ' move its current row: the grid lets go of the view while the filter changes.
+        grdDoc.DataSource = Nothing
         Ejecuta_Proceso()
-        grdDoc.DataSource = davDoc
+        If davDoc.Count > 0 Then grdDoc.DataSource = davDoc
         Exhibe_Totales()
         If davDoc.Count > 0 Then
             grdDoc.CurrentRowIndex = 0
@@ -527,7 +530,7 @@ Public Class frmCxp_ConsultarAudCnt
     ''' <summary>
     ''' Totals cover only the rows visible through the current filter. It walks them by moving
     ''' CurrentRowIndex. Saldo is abonos minus cargos: cargos 1,500.00 and abonos 2,000.00 give
-    ''' 500.00. The labels change only when rows exist, so an empty view keeps the previous totals.
+    ''' 500.00. An empty view shows 0.
     ''' </summary>
     Private Sub Exhibe_Totales()
         decTotDeb = 0
@@ -542,13 +545,11 @@ Public Class frmCxp_ConsultarAudCnt
             grdDoc.UnSelect(grdDoc.CurrentRowIndex)
             grdDoc.CurrentRowIndex = intI + 1
         Next
-        If davDoc.Count > 0 Then
             decTotSal = decTotHab - decTotDeb
             lblDocs.Text = Format(davDoc.Count, "##0")
             lblCar.Text = Format(decTotDeb, "#,##0.00")
             lblAbo.Text = Format(decTotHab, "#,##0.00")
             lblSal.Text = Format(decTotSal, "#,##0.00")
-        End If
         If davDoc.Count > 0 Then
             grdDoc.CurrentRowIndex = 0
         End If
@@ -686,6 +687,8 @@ Public Class frmCxp_ConsultarAudCnt
         Cursor.Current = Cursors.WaitCursor
         Inicializar_filtros()
         Exhibe_grid()
+        ' The reloaded rows come with aCnt "-": they are checked against accounting again.
+        Carga_Subtotal()
         Procesa_grid()
         Cursor.Current = Cursors.Default
     End Sub

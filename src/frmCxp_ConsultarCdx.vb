@@ -331,6 +331,9 @@ Public Class frmCxp_ConsultarCdx
 
     Private Sub mnuConDoc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConDoc.Click
 
+        ' Docs pre-filters on modClavePrv, which every row move overwrites (Asigna_campos), so it
+        ' gets this screen's supplier, as frmCxp_Movimientos gives it.
+        modClavePrv = txtPrv.Text
         Dim consPed As New frmCxp_ConsultarDocs
         consPed.ShowDialog()
         ' Setting txtDoc.Text runs the lookup only when its length equals modintDigDoc.
@@ -424,7 +427,8 @@ Public Class frmCxp_ConsultarCdx
     ''' <summary>
     ''' Marks every loaded movement whose key aCve has more than two rows in vwCdx. For example, one
     ''' charge and two credits make three rows, so aSta = 1. This makes one query per row on a
-    ''' single connection opened for the whole loop.
+    ''' single connection opened for the whole loop. It walks the table, not davDoc: when it runs,
+    ''' the view is already filtered on aSta = 1 (chk2 is checked).
     ''' </summary>
     Private Sub Asignar_Status()
 
@@ -432,7 +436,7 @@ Public Class frmCxp_ConsultarCdx
         Parametros_ProgressBar()
         cnnBDCxpMov.ConnectionString = modstrcnnBDCxp
         cnnBDCxpMov.Open()
-        For intI = 0 To davDoc.Count - 1
+        For intI = 0 To datDoc.Rows.Count - 1
             PBar1.PerformStep()
             Try
                 dr1 = dasDoc.Tables("tabDoc").Rows(intI)
@@ -512,8 +516,11 @@ Public Class frmCxp_ConsultarCdx
     ''' </summary>
     Private Sub Procesa_grid()
 
+        ' Under Mono a read-only DataGrid whose bound list turns from empty to filled can no longer
+        ' move its current row: the grid lets go of the view while the filter changes.
+        grdDoc.DataSource = Nothing
         Ejecuta_Proceso()
-        grdDoc.DataSource = davDoc
+        If davDoc.Count > 0 Then grdDoc.DataSource = davDoc
         Exhibe_Totales()
         If davDoc.Count = 0 Then Exit Sub
         grdDoc.CurrentRowIndex = 0
@@ -772,8 +779,7 @@ Public Class frmCxp_ConsultarCdx
 
     ''' <summary>
     ''' Sums aDeb and aHab by stepping the grid's current row across the view. Saldo is abonos minus
-    ''' cargos; for example, cargos 1,500.00 and abonos 600.00 give -900.00. With no rows the labels
-    ''' keep their previous text.
+    ''' cargos; for example, cargos 1,500.00 and abonos 600.00 give -900.00. With no rows they show 0.
     ''' </summary>
     Private Sub Exhibe_Totales()
 
@@ -787,13 +793,11 @@ Public Class frmCxp_ConsultarCdx
             grdDoc.UnSelect(grdDoc.CurrentRowIndex)
             grdDoc.CurrentRowIndex = intI + 1
         Next intI
-        If davDoc.Count > 0 Then
             decTotSal = decTotHab - decTotDeb
             lblDocs.Text = Format(davDoc.Count, "##0")
             lblCar.Text = Format(decTotDeb, "#,##0.00")
             lblAbo.Text = Format(decTotHab, "#,##0.00")
             lblSal.Text = Format(decTotSal, "#,##0.00")
-        End If
         If davDoc.Count > 0 Then grdDoc.CurrentRowIndex = 0
 
     End Sub
@@ -1088,12 +1092,12 @@ Public Class frmCxp_ConsultarCdx
             strDoc = "SELECT * FROM vwCdx WHERE aPrv = " + PreparaStr(txtPrv.Text) + " AND " + strFilFecha + " ORDER BY aFec"
         End If
         Exhibe_grid()
-        ' Status marks are computed after Exhibe_grid loads the rows they are written into. Totals
-        ' and the filter are then applied again so the aSta condition takes effect.
+        ' Status marks are computed after Exhibe_grid loads the rows they are written into. The
+        ' filter and the totals (Procesa_grid, which binds the grid first) are then applied again
+        ' so the aSta condition takes effect.
         If chk2.Checked = True Then
             Asignar_Status()
         End If
-        Exhibe_Totales()
         Procesa_grid()
         NuevoToolStripButton.Enabled = True
         ' Insertar is enabled only when modStaRep is not 1.

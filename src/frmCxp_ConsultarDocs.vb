@@ -517,8 +517,11 @@ Public Class frmCxp_ConsultarDocs
     End Sub
 
     Private Sub Procesa_grid()
+        ' Under Mono a read-only DataGrid whose bound list turns from empty to filled can no longer
+        ' move its current row: the grid lets go of the view while the filter changes.
+        grdDoc.DataSource = Nothing
         Ejecuta_Proceso()
-        grdDoc.DataSource = davDoc
+        If davDoc.Count > 0 Then grdDoc.DataSource = davDoc
         Exhibe_Totales()
         ' Once a filter has been applied, the first visible row becomes current.
         If davDoc.Count > 0 Then
@@ -607,8 +610,7 @@ Public Class frmCxp_ConsultarDocs
         ' davDoc.
         modClaveDoc = davDoc(grdDoc.CurrentRowIndex)("aDoc").ToString.Trim
         modClaveNum = davDoc(grdDoc.CurrentRowIndex)("aNum").ToString.Trim
-        ' aAbo holds whatever the last load put there: the credit sum from Exhibe_grid2, or the
-        ' cardex debit sum after Calcular_Saldo.
+        ' aAbo holds the cardex debit sum, from Exhibe_grid2 or from Calcular_Saldo.
         modDecPagos = CDec(davDoc(grdDoc.CurrentRowIndex)("aAbo").ToString.Trim)
     End Sub
 
@@ -672,7 +674,8 @@ Public Class frmCxp_ConsultarDocs
             ' without movements 0 for both. Here aSal is credits minus debits, and aDia is 0 when
             ' the due date is today or later, otherwise the days past it. The INNER JOIN on CxpTip
             ' keeps only documents whose type exists there. The constant columns only give the
-            ' table the shape the reports read.
+            ' table the shape the reports read. aAbo is the debits (payments), as Calcular_Saldo, the
+            ' "Cargos" column and modDecPagos take it.
             strDoc = "WITH MovCardex AS (SELECT CxpCdx_Cve, SUM(ISNULL(CxpCdx_Deb, 0)) AS aTotDeb, SUM(ISNULL(CxpCdx_Hab, 0)) AS aTotHab " &
                         "FROM dbo.CxpCdx AS m GROUP BY CxpCdx_Cve) " &
                         "SELECT TOP (100) PERCENT d.CxpDoc_Cve AS aCve, d.CxpDoc_Doc AS aDoc, d.CxpDoc_Num AS aNum, d.CxpDoc_Prv AS aPrv, " &
@@ -680,7 +683,7 @@ Public Class frmCxp_ConsultarDocs
                         "d.CxpDoc_Tca AS aTca, d.CxpDoc_Tip AS aTip, dbo.CxpTip.CxpTip_Des AS aDti, d.CxpDoc_Pol AS aPol, 0 AS aSta, " &
                         "0.00 AS aPago, dbo.CxpTip.CxpTip_Gpo AS aGpo, '-' AS aGpoCorp, '-' AS aNomCom, '-' AS aDes, d.CxpDoc_Erp AS aErp, " &
                         "0 AS aDiaVen, 0 AS aDiaPorVen, 0.00 AS aTotVen, 0.00 AS aTotPorVen, " &
-                        "ISNULL(m.aTotDeb, 0) AS aDeb, ISNULL(m.aTotHab, 0) AS aAbo, " &
+                        "ISNULL(m.aTotDeb, 0) AS aDeb, ISNULL(m.aTotDeb, 0) AS aAbo, " &
                         "ISNULL(m.aTotHab, 0) - ISNULL(m.aTotDeb, 0) AS aSal, CASE WHEN d .CxpDoc_Ven >= CAST(GETDATE() AS date) THEN 0 ELSE DATEDIFF(day, " &
                         "d .CxpDoc_Ven, CAST(GETDATE() AS date)) " &
                         "END AS aDia " &
@@ -739,9 +742,9 @@ Public Class frmCxp_ConsultarDocs
 
         For intI = 0 To davDoc.Count - 1
             ' The view is walked by moving the grid's current row, so grdDoc must be bound to
-            ' davDoc for these reads to follow the view order. aImp is added as charges and aAbo
-            ' as payments.
-            decTotDeb = decTotDeb + CDec(davDoc(grdDoc.CurrentRowIndex())("aImp"))   ' Cargos antes: aImp
+            ' davDoc for these reads to follow the view order. aImp is added as charges (a document
+            ' without an amount adds 0) and aAbo as payments.
+            decTotDeb = decTotDeb + CDec(If(IsDBNull(davDoc(grdDoc.CurrentRowIndex())("aImp")), 0, davDoc(grdDoc.CurrentRowIndex())("aImp")))   ' Cargos antes: aImp
             decTotHab = decTotHab + CDec(davDoc(grdDoc.CurrentRowIndex())("aAbo"))   ' Abonos antes: aDeb
             decTotSal = decTotSal + CDec(davDoc(grdDoc.CurrentRowIndex())("aSal"))
 
@@ -749,16 +752,13 @@ Public Class frmCxp_ConsultarDocs
             grdDoc.CurrentRowIndex = intI + 1
         Next
 
-        If davDoc.Count > 0 Then
             ' The displayed balance is charges minus payments, replacing the summed aSal. For
-            ' example, charges 1,000.00 and payments 250.00 show 750.00. With an empty view the
-            ' labels keep their previous text.
+            ' example, charges 1,000.00 and payments 250.00 show 750.00. An empty view shows 0.
             decTotSal = decTotDeb - decTotHab
             lblDocs.Text = Format(davDoc.Count, "##0")
             lblCar.Text = Format(decTotDeb, "#,##0.00")
             lblAbo.Text = Format(decTotHab, "#,##0.00")
             lblSal.Text = Format(decTotSal, "#,##0.00")
-        End If
 
         If davDoc.Count > 0 Then grdDoc.CurrentRowIndex = 0
     End Sub

@@ -1,0 +1,124 @@
+Namespace TelveNix.Pruebas
+''' <summary>frmCxp_ConsultarDocs: documents with balance and overdue days; lookup; reports.</summary>
+<Collection("BD")>
+Public Class ConsultarDocsTests
+    Inherits Consultas
+
+    Public Sub New(a As AmbienteBD)
+    End Sub
+
+    ''' <summary>Opened as the main menu and frmCxp_Movimientos open it (no supplier given).</summary>
+    Private Shared Function Abrir() As frmCxp_ConsultarDocs
+        modClavePrv = ""
+        Dim frm As New frmCxp_ConsultarDocs
+        frm.Show()
+        Return frm
+    End Function
+
+    ''' <summary>Columns of document strDoc in the view: "aAbo aSal ..." as whole numbers.</summary>
+    Private Shared Function Doc(dav As DataView, strDoc As String, ParamArray cols() As String) As String
+        Dim r As DataRowView = Mios(dav).Single(Function(x) x!aDoc = strDoc)
+        Return String.Join(" ", cols.Select(Function(c) CDec(r(c)).ToString("0")))
+    End Function
+
+    Private Shared Function Totales(frm As frmCxp_ConsultarDocs) As String()
+        Return Textos(frm.lblDocs, frm.lblCar, frm.lblAbo, frm.lblSal)
+    End Function
+
+    <Fact>
+    Public Sub Abrir_CadaDocumentoConPagosSaldoYDiasVencidos()
+        Using frm = Abrir()
+            Dim dav As DataView = Campo(frm)
+            Assert.Equal(6, Mios(dav).Count)
+            Assert.Equal("400 600 40", Doc(dav, "Q1000001", "aAbo", "aSal", "aDia"))
+            Assert.Equal(Format(dav.Cast(Of DataRowView).Sum(Function(r) CDec(r!aAbo)), "#,##0.00"), frm.lblAbo.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Proveedor_SusDocumentosYTotales()
+        Using frm = Abrir()
+            frm.txtPrv.Text = "10002"
+            Assert.Equal({"Q2000001", "Q2000002"}, Col(Campo(frm)))
+            Assert.Equal({"2", "2,300.00", "2,000.00", "300.00"}, Totales(frm))
+            frm.txtPrv.Text = "10999"
+            Assert.Equal("No existe el proveedor", frm.ErrorProv.GetError(frm.txtPrv))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FechaFinal_RecalculaConLosPagosDelRango()
+        Using frm = Abrir()
+            frm.txtPrv.Text = "10001"
+            frm.dtpFechaFin.Value = F(-25)
+            Assert.Equal({"Q1000001"}, Col(Campo(frm)))
+            Assert.Equal("0 1000 1 40", Doc(Campo(frm), "Q1000001", "aAbo", "aSal", "aSta", "aDia"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Filtros_NombreVencidosSaldoYFechas_RangoSinDocumentosNoMuestraNada()
+        Using frm = Abrir()
+            frm.txtNombre.Text = "QPRV"
+            frm.chkVen.Checked = True
+            Assert.Equal({"Q1000001", "Q2000002", "Q3000001", "Q3000002"}, Col(Campo(frm)))
+            frm.cmbSigno.SelectedIndex = 1
+            frm.txtImp.Text = "500"
+            Invoca(frm, "txtImp_KeyDown", frm.txtImp, New KeyEventArgs(Keys.Enter))
+            Assert.Equal({"Q1000001", "Q3000001"}, Col(Campo(frm)))
+            frm.dtpFechaIni.Value = F(-50)
+            Assert.Equal({"0", "0.00", "0.00", "0.00"}, Totales(frm))
+            frm.dtpFechaIni.Value = F(-71)
+            Assert.Equal({"1", "1,000.00", "400.00", "600.00"}, Totales(frm))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Nuevo_QuitaFiltrosYRecalculaTodos()
+        Using frm = Abrir()
+            frm.txtNombre.Text = "QPRV ALFA"
+            frm.chkVen.Checked = True
+            frm.NuevoToolStripButton.PerformClick()
+            Assert.True(frm.txtNombre.Text = "" And Not frm.chkVen.Checked)
+            Assert.Equal(6, Mios(Campo(frm)).Count)
+            Assert.Equal("400", Doc(Campo(frm), "Q1000001", "aAbo"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DobleClic_EntregaDocumentoNumeroYPagos()
+        Using frm = Abrir()
+            frm.txtPrv.Text = "10001"
+            Fila(frm, frm.grdDoc, "davDoc", "aDoc", "Q1000001")
+            Invoca(frm, "grdDoc_DoubleClick", frm.grdDoc, EventArgs.Empty)
+            Assert.True(frm.IsDisposed)
+            Assert.Equal({"Q1000001", "01", "400"}, {modClaveDoc, modClaveNum, modDecPagos.ToString("0")})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Imprimir_CadaAgrupacionSuReporte_AntiguedadPorProveedor()
+        Using frm = Abrir()
+            frm.txtNombre.Text = "QPRV"
+            Dim lstRep As New List(Of Integer)
+            For intRep As Integer = 0 To 3
+                frm.cmbRep.SelectedIndex = intRep
+                Assert.Contains(Imprimir(Sub() frm.ImprimirToolStripButton.PerformClick()), Function(l) l.StartsWith("Total general  (6 registros)") And l.Contains("4,700.00 2,400.00 2,300.00"))
+                lstRep.Add(modRep)
+            Next
+            Assert.Equal({9, 12, 13, 4}, lstRep)
+            Assert.Equal("TODOS  LOS  DOCUMENTOS", modMsg)
+            frm.cmbRep.SelectedIndex = 1
+            frm.chkAnt.Checked = True
+            Imprimir(Sub() frm.ImprimirToolStripButton.PerformClick())
+            Assert.Equal(1, mTipRep)
+            Dim cols As String() = {"aPv", "aV1", "aV2", "aV3", "aV4", "aV5"}
+            Assert.Equal({"500 0 0 0 0 0", "0 300 0 0 0 0", "0 0 0 600 0 0", "0 0 0 0 800 0", "0 0 0 0 0 100"},
+                         {"Q1000002", "Q2000002", "Q1000001", "Q3000001", "Q3000002"}.Select(Function(d) Doc(modDataView, d, cols)))
+            frm.chkVen.Checked = True
+            Assert.Contains(Imprimir(Sub() frm.ImprimirToolStripButton.PerformClick()), Function(l) l.StartsWith("Total general  (4 registros)"))
+            Assert.Equal("DOCUMENTOS  VENCIDOS", modMsg)
+        End Using
+    End Sub
+End Class
+End Namespace
