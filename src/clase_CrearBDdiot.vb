@@ -123,28 +123,17 @@ Public Class clase_CrearBDdiot
             Call Actualiza_BDDot()
 
             'Tabla para almacenar los documentos que se incluiran en la aclaracion de la DIOT
-            strVersion = "CREATE TABLE DotDoc (DotDocDiot_Cve char(17), " & _
-                                           "DotDoc_Prv char(5), " & _
-                                           "DotDoc_Doc char(12), " & _
-                                           "DotDoc_Fec datetime, " & _
-                                           "DotDoc_Sub decimal (18,2), " & _
-                                           "DotDoc_Iva decimal (18,2), " & _
-                                           "DotDoc_DedIsr decimal (18,2), " & _
-                                           "DotDoc_Pago15 decimal (18,2), " & _
-                                           "DotDoc_IvaA15 decimal (18,2), " & _
-                                           "DotDoc_IvaN15 decimal (18,2), " & _
-                                           "DotDoc_Pago10 decimal (18,2), " & _
-                                           "DotDoc_IvaA10 decimal (18,2), " & _
-                                           "DotDoc_IvaN10 decimal (18,2), " & _
-                                           "DotDoc_Pago00 decimal (18,2), " & _
-                                           "DotDoc_IvaA00 decimal (18,2), " & _
-                                           "DotDoc_IvaN00 decimal (18,2), " & _
-                                           "DotDoc_PagoEx decimal (18,2), " & _
-                                           "DotDoc_IvaAEx decimal (18,2), " & _
-                                           "DotDoc_IvaNEx decimal (18,2), " & _
-                                           "DotDoc_IvaRet decimal (18,2), " & _
-                                           "DotDoc_IvaDev decimal (18,2), " & _
-                                           "DotDoc_Erp char(3))"
+            ' The 41 columns frmCxp_Movimientos.11.vb writes (Grabar_Diot2, INSERT without a column
+            ' list) and reads by position (Leer_Fac): key tip+prv+doc, tip '0' purchase / '1'
+            ' payment, the amounts by VAT group (national, then imported) and the voucher key that
+            ' frmCxp_ManBorCdx deletes by.
+            strVersion = "CREATE TABLE DotDoc (DotDoc_Cve char(18), DotDoc_Tip char(1), DotDoc_Prv char(5), DotDoc_Doc varchar(12), DotDoc_Fec datetime, DotDoc_Ded decimal (18,2), " & _
+                                           "DotDoc_Va15 decimal (18,2), DotDoc_Iva15 decimal (18,2), DotDoc_IvaNa15 decimal (18,2), DotDoc_Va10 decimal (18,2), DotDoc_Iva10 decimal (18,2), DotDoc_IvaNa10 decimal (18,2), " & _
+                                           "DotDoc_Va0 decimal (18,2), DotDoc_Iva0 decimal (18,2), DotDoc_IvaNa0 decimal (18,2), DotDoc_VaEx decimal (18,2), DotDoc_IvaEx decimal (18,2), DotDoc_IvaNaEx decimal (18,2), " & _
+                                           "DotDoc_VaTot decimal (18,2), DotDoc_IvaTot decimal (18,2), DotDoc_IvaNaTot decimal (18,2), DotDoc_IvaRet decimal (18,2), DotDoc_OtrRet decimal (18,2), " & _
+                                           "DotDoc_VaIm15 decimal (18,2), DotDoc_IvaIm15 decimal (18,2), DotDoc_IvaNaIm15 decimal (18,2), DotDoc_VaIm10 decimal (18,2), DotDoc_IvaIm10 decimal (18,2), DotDoc_IvaNaIm10 decimal (18,2), " & _
+                                           "DotDoc_VaIm0 decimal (18,2), DotDoc_IvaIm0 decimal (18,2), DotDoc_IvaNaIm0 decimal (18,2), DotDoc_VaImEx decimal (18,2), DotDoc_IvaImEx decimal (18,2), DotDoc_IvaNaImEx decimal (18,2), " & _
+                                           "DotDoc_VaImTot decimal (18,2), DotDoc_IvaImTot decimal (18,2), DotDoc_IvaNaImTot decimal (18,2), DotDoc_IvaDevDsc decimal (18,2), DotDoc_Erp char(3), DotDoc_Pol char(10))"
             Call Actualiza_BDDot()
             'Creamos la tabla de la Version
             strVersion = "CREATE TABLE DotVersion (DotVersion_Vector char(100))"

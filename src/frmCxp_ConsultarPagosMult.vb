@@ -57,7 +57,7 @@ Public Class frmCxp_ConsultarPagosMult
     Private intDoc As Integer
     Private intDocX As Integer
     Private intKont As Integer
-    Private decPagoX As Integer
+    Private decPagoX As Decimal
     Private bolExistePrv As Boolean
     Private bLoad As Boolean
     Private bolNuevoDoc As Boolean

@@ -17,7 +17,9 @@ Partial Public Class frmCxp_Movimientos
         strFechaG = Format(CDate(dtpFec.Text), "yyyyMMdd").ToString
         Select Case strNatu
             Case "0"
-                If modDavDoc.Count > 0 Then
+                ' A payment spread over documents (option 13, as Grabar_Doc decides): modDavDoc is
+                ' not this payment's otherwise, and is Nothing until a first spread.
+                If Mid(modVecCxp, 13, 1) = "1" Then
                     grdDoc.CurrentRowIndex = 0
                     For intDocs = 0 To modDavDoc.Count - 1
                         Try

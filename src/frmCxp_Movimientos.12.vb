@@ -92,8 +92,8 @@ Partial Public Class frmCxp_Movimientos
     End Sub
 
     Private Sub Asignar_Valores2()   'Cuando solo se indica el porciento  iva
-        ' Any decPivaPrv other than 10 or 15 skips the reset, so the existing 15 and 10 groups are
-        ' kept. The 0 and exempt groups are cleared in every case.
+        ' Any decPivaPrv other than 10, 15, mIva0 or mIva1 skips the reset, so the existing 15 and
+        ' 10 groups are kept. The 0 and exempt groups are cleared in every case.
         Select Case decPivaPrv
             Case 10
                 Inicializar_Valores()
@@ -108,6 +108,18 @@ Partial Public Class frmCxp_Movimientos
                 decIva15 = (decVa15 * mIva0) / 100
                 decIvaRet = (decVa15 * mIva1) / 100
                 decOtrRet = (decVa15 * mIva1) / 100
+            Case mIva0
+                ' The rates in force (CxpPrm Iva0, Iva1): base and VAT of the amount in their group.
+                ' decVaTot above 0 keeps Calcular_Totales on the national groups.
+                Inicializar_Valores()
+                decVa15 = decTot / (1 + (mIva0 / 100))
+                decIva15 = decTot - decVa15
+                decVaTot = decVa15
+            Case mIva1
+                Inicializar_Valores()
+                decVa10 = decTot / (1 + (mIva1 / 100))
+                decIva10 = decTot - decVa10
+                decVaTot = decVa10
         End Select
         decVa0 = 0
         decIva0 = 0
@@ -273,9 +285,9 @@ Partial Public Class frmCxp_Movimientos
         cnnBDCnt.Open()
         For intI = 0 To davCdx2.Count - 1
             Try
-                ' The account is read from the grid's current row rather than from row intI. The
-                ' loop moves CurrentRowIndex forward after each check.
-                strCtaContab = CStr(davCdx2(grdCdx2.CurrentRowIndex).Item("aCta"))
+                ' The account is read from row intI: the grid's current row is left on the last
+                ' line by Calcula_total2. The loop moves CurrentRowIndex along after each check.
+                strCtaContab = CStr(davCdx2(intI).Item("aCta"))
                 Leer_CtaContab2()
                 If Not bolExisteCnt Then
                     MessageBox.Show("No existe la cuenta contable " & strCtaContab.Trim, "Error en datos...", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -383,6 +395,44 @@ Partial Public Class frmCxp_Movimientos
             bolFolFis = True
         End If
         txtUuid.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' The "0" button: a document without CFDI gets 36 zeros, the UUID Validar_Info lets through
+    ''' without the CFDI checks (the tooltip's "16" is a slip of the tooltip).
+    ''' </summary>
+    Private Sub btnZro_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnZro.Click
+        txtUuid.Text = StrDup(36, "0")
+        txtUuid.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' Enter or Down takes the UUID as typed, without the blanks around it, and moves on to the
+    ''' amount, which must match the CFDI's total.
+    ''' </summary>
+    Private Sub txtUuid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtUuid.KeyDown
+        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
+            txtUuid.Text = txtUuid.Text.Trim
+            txtImp.Focus()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' A whole UUID (36 characters) other than the last one taken rebuilds the voucher, whose
+    ''' supplier line carries it in its concept ("Uuid:"). Any other length forgets the last one.
+    ''' </summary>
+    Private Sub txtUuid_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtUuid.TextChanged
+        If Len(txtUuid.Text) <> 36 Then
+            _ultimoUuidProcesado = ""
+        ElseIf txtUuid.Text <> _ultimoUuidProcesado Then
+            _ultimoUuidProcesado = txtUuid.Text
+            'Prepara poliza
+            If davCdx2.Count > 0 Then
+                If staCnx = "1" Then
+                    If ValidaCtaContab() = True Then Crear_PolizaContab()
+                End If
+            End If
+        End If
     End Sub
 
     Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click

@@ -479,9 +479,60 @@ Partial Public Class frmCxp_Movimientos
             Actualizar_Uuid()
         End If
         Grabar_Registro()
-        Finalizar_registro()
+        ' bolStaImp stays True when Grabar_Registro stopped at a check: the entry stays on screen.
+        If Not bolStaImp Then Finalizar_registro()
         '-----------------------------------------------------------------------------------------
         Cursor.Current = Cursors.Default
+    End Sub
+
+    ''' <summary>
+    ''' Saves the movement as Guardar does and, once saved, prints it as frmCxp_MovimientosMult
+    ''' prints its own: report 15 of the vwCdx rows of its voucher, or of its supplier and document
+    ''' when no voucher was posted.
+    ''' </summary>
+    Private Sub ImprimirToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImprimirToolStripButton.Click
+        Dim strPrvImp As String = txtPrv.Text.Trim
+        Dim strDocImp As String = txtDoc.Text.Trim
+        bolStaImp = True
+        GuardarToolStripButton_Click(sender, e)
+        If bolStaImp Then Exit Sub
+        Dim dasImp As New DataSet
+        Try
+            cnnBDCxp.ConnectionString = modstrcnnBDCxp
+            cnnBDCxp.Open()
+            strCdx = "SELECT * FROM vwCdx WHERE " & If(strClavePol = "", "aPrv = @Prv AND aDoc = @Doc", "aPol = @Pol") & " ORDER BY aDoc, aNat, aFec"
+            dapCdx.SelectCommand = New SqlCommand(strCdx, cnnBDCxp)
+            dapCdx.SelectCommand.Parameters.AddWithValue("@Prv", strPrvImp)
+            dapCdx.SelectCommand.Parameters.AddWithValue("@Doc", strDocImp)
+            dapCdx.SelectCommand.Parameters.AddWithValue("@Pol", strClavePol)
+            dapCdx.Fill(dasImp, "tabImp")
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
+            Exit Sub
+        Finally
+            dapCdx.Dispose()
+            cnnBDCxp.Close()
+            cnnBDCxp.Dispose()
+        End Try
+        modFiltros = "MOVIMIENTO " & strDocImp & " " & strClavePol
+        modRep = 15
+        modDataView = dasImp.Tables("tabImp").DefaultView
+        Dim f As New frmCxp_ImpReportes
+        f.ShowDialog()
+        Module1.strTipo = "R"
+        strActividad = "Reporte: Movimiento " & strDocImp & ", " & strPrvImp & ", " & strClavePol
+        Registra_seguridad()
+        txtPrv.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' Transferir, as its tooltip says: last year's documents and movements into this year's
+    ''' database, through the year-transfer screen (also in the main menu).
+    ''' </summary>
+    Private Sub TransferirToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TransferirToolStripButton.Click
+        Dim frmTrf As New frmCxp_TrfMovs
+        frmTrf.ShowDialog()
+        txtPrv.Focus()
     End Sub
 
     Private Sub NuevoToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NuevoToolStripButton.Click

@@ -116,6 +116,9 @@ Partial Public Class frmCxp_Movimientos
         mResize.ResizeForm(Me, mWidht, mHeight)
         mGrd = Me.grdCdx2
         mResize.ResizeGrid()
+        ' grdDoc is hidden, and Mono gives a hidden control no handle, without which its DataGrid
+        ' refuses a current row: the handle is made here for the loops that walk modDavDoc by it.
+        grdDoc.Handle.ToString()
         CenterToScreen()
 
         Dim mLogoSierra As New claseLogoSierra
@@ -419,6 +422,16 @@ Partial Public Class frmCxp_Movimientos
     End Sub
 
     Private Sub Finalizar_registro()
+        ' The log text is built before Inicializar_Campos clears the fields it names. The log's
+        ' type is Module1's strTipo: the form's own strTipo is the voucher type.
+        Module1.strTipo = "A"
+        strActividad = "Alta: Documento " & txtDoc.Text.Trim & ", " _
+                     & dtpFec.Value.ToShortDateString & ", " _
+                     & txtPrv.Text.Trim & "  " _
+                     & lblPrv.Text.Trim & ", " _
+                     & strClavePol
+        Registra_seguridad()
+
         ' Supplier and type are kept before Inicializar_Campos clears them, so that with chkPagMul
         ' checked the next payment reuses them.
         strCvePrv = txtPrv.Text
@@ -436,14 +449,6 @@ Partial Public Class frmCxp_Movimientos
             txtTip.Text = strCveTip
             txtDoc.Focus()
         End If
-
-        strTipo = "A"
-        strActividad = "Alta: Documento " & txtDoc.Text.Trim & ", " _
-                     & dtpFec.Value.ToShortDateString & ", " _
-                     & txtPrv.Text.Trim & "  " _
-                     & lblPrv.Text.Trim & ", " _
-                     & strClavePol
-        Registra_seguridad()
     End Sub
 #End Region
 

@@ -391,6 +391,44 @@ Partial Public Class frmCxp_Movimientos
         If VB.Len(txtImp.Text) <> 0 Then ActivarInactivar_Grabar(True)
         txtDes.Focus()
     End Sub
+    ''' <summary>
+    ''' Enter or Down takes the amount into decImp, and into decGto, the expense that Guardar's
+    ''' budget checks test, as frmCxp_MovimientosMult.5.vb and frmCxp_Prorrateo do. A payment
+    ''' spread over several documents (option 13) is spread first in frmCxp_ConsultarPagosMult,
+    ''' which reads the supplier and the amount in modClavePrv, modNomPrv and moddecImp and hands
+    ''' the documents back in modDavDoc, modDecFalta and modConcepto. Then the voucher is built and
+    ''' saving enabled.
+    ''' </summary>
+    Private Sub txtImp_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtImp.KeyDown
+        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
+            If Val(txtImp.Text) = 0 Then
+                Beep()
+                ErrorProv.SetError(txtImp, "Debe ser diferente de cero")
+                txtImp.Focus()
+                Exit Sub
+            End If
+            Try
+                decImp = txtImp.Text
+            Catch ex As Exception
+                decImp = 0
+            End Try
+            decGto = decImp
+            txtImp.Text = Format(decImp, "#,##0.00")
+            ErrorProv.SetError(txtImp, "")
+            If strNatu = "0" And Mid(modVecCxp, 13, 1) = "1" Then
+                ' moddecImp is also the default amount of the query screens' filters: it is put
+                ' back once the dialog closes.
+                Dim decImpAnt As Decimal = moddecImp
+                modClavePrv = txtPrv.Text.Trim
+                modNomPrv = lblPrv.Text.Trim
+                moddecImp = decImp
+                Dim frmPag As New frmCxp_ConsultarPagosMult
+                frmPag.ShowDialog()
+                moddecImp = decImpAnt
+            End If
+            Exhibe_Importe()
+        End If
+    End Sub
     Private Sub txtImp_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtImp.KeyPress
         If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
             e.Handled = True

@@ -76,7 +76,7 @@ Partial Public Class frmCxp_Movimientos
                 End Try
                 Grabar_Cdx()
         End Select
-        strTipo = "A"
+        Module1.strTipo = "A"
         strActividad = "Alta: " & lblNat.Text & ":  " & txtDoc.Text.Trim & ", " & dtpFec.Value.ToShortDateString & ", " & txtImp.Text & ", " & txtPrv.Text.Trim & "  " & lblPrv.Text.Trim & ", " & strClavePol
         Registra_seguridad()
     End Sub

@@ -136,6 +136,7 @@ Partial Public Class frmCxp_Movimientos
                     End Try
 
                     'obtiene la zona del proveedor
+                    decPivaPrv = 0
                     Try
                         strZonPrv = darPrv.GetString(20).Trim
                         ' Leer_Zon runs while darPrv is still open and calls Leer_IvaPrv in turn.
@@ -146,8 +147,9 @@ Partial Public Class frmCxp_Movimientos
                         strZonPrv = ""
                     End Try
 
-                    ' A zero here means the zone's VAT table had no row, had no readable rate, or
-                    ' stored zero. In those cases the rate from modPiva is used.
+                    ' A zero here means the supplier has no zone or an unknown one, or the zone's
+                    ' VAT table had no row, had no readable rate, or stored zero. In those cases
+                    ' the rate from modPiva is used, not the previous supplier's.
                     If decPivaPrv = 0 Then
                         decPivaPrv = modPiva
                     End If

@@ -465,7 +465,9 @@ Partial Public Class frmCxp_Movimientos
             dapCdx2.Fill(dasCdx2, "tabCdx2")
             davCdx2 = New DataView
             davCdx2 = dasCdx2.Tables("tabCdx2").DefaultView
-            grdCdx2.DataSource = davCdx2                                   '   CARGA DATOS EN EL GRID
+            ' Unbound while the lines are added: Mono's DataGrid, bound to an empty list, locks
+            ' its current row for good on the first row added. Calcula_total2 binds it again.
+            grdCdx2.DataSource = Nothing
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString)
         Finally

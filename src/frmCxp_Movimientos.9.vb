@@ -119,6 +119,7 @@ Partial Public Class frmCxp_Movimientos
         decDebe = 0
         decHaber = 0
         intReg = davCdx2.Count.ToString
+        grdCdx2.DataSource = davCdx2
         grdCdx2.CurrentRowIndex = 0
         ' Walks the rows by moving the grid's current row, so with 3 rows it reads 0, 1 and 2.
         ' With no rows the loop does not run and both totals show 0.00.

@@ -327,8 +327,8 @@ Public Class frmCxp_Prorrateo
             'Grabar a la tabla
             Registra_EnGrid()
 
-            'Incrementar el importe registrado
-            decImpReg = decImpReg + decImp
+            'Incrementar el importe registrado (only when Registra_EnGrid added the row)
+            If modClaveCnt <> "" Then decImpReg = decImpReg + decImp
             Exhibir_Saldos()
 
             'Limpiar el texto del importe
@@ -382,12 +382,16 @@ Public Class frmCxp_Prorrateo
 
     Private Sub Registra_EnGrid()
         If modClaveCnt <> "" Then
+            ' Unbound while the row is added: Mono's DataGrid locks its current row for good when
+            ' a row is added to the list it shows, and the double-click would remove another row.
+            grdCdx.DataSource = Nothing
             Dim drw As DataRowView = davCdx.AddNew()
             drw.BeginEdit()
             drw("aCta") = modClaveCnt
             drw("aNom") = modNomCta
             drw("aImp") = decImp
             drw.EndEdit()
+            grdCdx.DataSource = davCdx
         Else
             Beep()
             MessageBox.Show("No existe la cuenta contable", "No autorizado.", MessageBoxButtons.OK, MessageBoxIcon.Warning)
