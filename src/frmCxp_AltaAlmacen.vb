@@ -13,8 +13,6 @@ Public Class frmCxp_AltaAlmacen
     Dim cnnBDOpe As New SqlConnection
     Dim cmdAlm As New SqlCommand
     Dim darAlm As SqlDataReader
-    Dim dapAlm As New SqlDataAdapter
-    Dim dasAlm As New DataSet
     Dim davAlm As New DataView
     Dim strAlm As String
     Dim strDatos As String
@@ -29,22 +27,9 @@ Public Class frmCxp_AltaAlmacen
         Inicializar_Campos()
         Exhibe_grid()
         bLoad = False
-        Dim objResizeForm As New claseResizeForm
-        objResizeForm.ResizeForm(Me, mWidht, mHeight)
-        mGrd = grdAlm
-        objResizeForm.ResizeGrid()
+        Ajusta_pantalla(Me, grdAlm)
         Me.CenterToScreen()
-        Dim objLogoSierra As New claseLogoSierra
-        objLogoSierra.clase_ExhibeLogo()
-        ' A missing logo or icon is ignored, so the form still opens.
-        Try
-            If objLogoSierra.clase_picLogo1c IsNot Nothing Then PicLogo.Image = objLogoSierra.clase_picLogo1c
-        Catch ex As Exception
-        End Try
-        Try
-            If objLogoSierra.clase_icon IsNot Nothing Then Me.Icon = objLogoSierra.clase_icon
-        Catch ex As Exception
-        End Try
+        Exhibe_logo_sierra(Me, PicLogo)
         txtAlm.Focus()
     End Sub
 
@@ -56,51 +41,30 @@ Public Class frmCxp_AltaAlmacen
     End Sub
 
     Private Sub txtAlm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAlm.KeyDown
-        If e.KeyCode <> Keys.Enter And e.KeyCode <> Keys.Down Then Return
-        If Len(txtAlm.Text) = 0 Then
-            Valida_clave()
-            Return
-        End If
         ' Pads "7" to "007"; the new text raises TextChanged, which runs the lookup.
-        txtAlm.Text = Rellena_ceros(txtAlm.Text, txtAlm.MaxLength)
+        Pide_clave(txtAlm, e, AddressOf Valida_clave)
     End Sub
 
     Private Sub txtAlm_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAlm.KeyPress
-        ' Only digits and control keys such as Backspace reach the box.
-        If Char.IsNumber(e.KeyChar) Or Char.IsControl(e.KeyChar) Then
-            If e.KeyChar = ChrW(Keys.Enter) Then e.Handled = True
-        Else
-            e.Handled = True
-        End If
+        Filtra_digitos(e)
     End Sub
 
     Private Sub txtCta_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCta.KeyDown
-        If e.KeyCode = Keys.Enter Then Exhibe_cuenta()
+        If e.KeyCode = Keys.Enter Then Exhibe_cuenta(ErrorProv, txtCta, lblNomCta)
     End Sub
 
     Private Sub txtCta_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCta.Leave
-        Exhibe_cuenta()
+        Exhibe_cuenta(ErrorProv, txtCta, lblNomCta)
     End Sub
 
     Private Sub mniConCta_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mniConCta.Click
-        ' frmCxp_CatCtaDesMay lists every account when mGto is 0 and hands back modClaveCnt.
-        mGto = 0
-        modClaveCnt = ""
-        modNomCta = ""
-        Dim frmCat As New frmCxp_CatCtaDesMay
-        frmCat.ShowDialog()
-        If modClaveCnt IsNot Nothing AndAlso modClaveCnt.Trim <> "" Then
-            txtCta.Text = modClaveCnt.Trim
-            Exhibe_cuenta()
-        End If
-        txtCta.Focus()
+        Consulta_cuenta(ErrorProv, txtCta, lblNomCta)
     End Sub
 
     Private Sub grdAlm_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdAlm.Click
-        If grdAlm.DataSource Is Nothing Or grdAlm.CurrentRowIndex < 0 Or grdAlm.CurrentRowIndex >= davAlm.Count Then Return
-        grdAlm.Select(grdAlm.CurrentRowIndex)
+        Dim strClave As String = Clave_renglon(grdAlm, davAlm, "aCve")
+        If strClave Is Nothing Then Return
         ' The key is copied after a reset, so its TextChanged reads the whole row.
-        Dim strClave As String = davAlm(grdAlm.CurrentRowIndex).Item("aCve").ToString.Trim
         Inicializar_Campos()
         txtAlm.Text = Rellena_ceros(strClave, txtAlm.MaxLength)
     End Sub
@@ -118,13 +82,7 @@ Public Class frmCxp_AltaAlmacen
 
     ''' <summary>An empty or zero key gives the form's message and returns False.</summary>
     Private Function Valida_clave() As Boolean
-        If Val(txtAlm.Text) = 0 Then
-            Beep()
-            MessageBox.Show("La clave del almacén debe ser > 0", "No autorizado..", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            txtAlm.Focus()
-            Return False
-        End If
-        Return True
+        Return modAltas.Valida_clave(txtAlm, "La clave del almacén debe ser > 0")
     End Function
 
     ''' <summary>
@@ -159,59 +117,11 @@ Public Class frmCxp_AltaAlmacen
         End Try
     End Sub
 
-    Private Function Campo(ByVal dr As SqlDataReader, ByVal intOrd As Integer) As String
-        If dr.IsDBNull(intOrd) Then Return ""
-        Return dr.GetValue(intOrd).ToString.Trim
-    End Function
-
     ''' <summary>Lists the warehouses (aCve, aDes, aCta) in grdAlm and counts them in lblReg.</summary>
     Private Sub Exhibe_grid()
-        Try
-            cnnBDOpe.ConnectionString = modstrcnnBDOpe
-            cnnBDOpe.Open()
-            strAlm = "SELECT OpeAlm_Clave AS aCve, OpeAlm_Nom AS aDes, OpeAlm_Cta AS aCta FROM OpeAlm ORDER BY OpeAlm_Clave"
-            dapAlm.SelectCommand = New SqlCommand(strAlm, cnnBDOpe)
-            dasAlm = New DataSet
-            ' The table name must match DataGridTableStyle1.MappingName.
-            dapAlm.Fill(dasAlm, "tabAlm")
-            davAlm = dasAlm.Tables("tabAlm").DefaultView
-        Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        Finally
-            dapAlm.Dispose()
-            cnnBDOpe.Close()
-            cnnBDOpe.Dispose()
-        End Try
-        ' Under Mono a read-only DataGrid bound to an empty list can no longer move its current
-        ' row, so an empty list is not bound.
-        If davAlm.Count > 0 Then
-            grdAlm.DataSource = davAlm
-        Else
-            grdAlm.DataSource = Nothing
-        End If
-        lblReg.Text = davAlm.Count.ToString
+        strAlm = "SELECT OpeAlm_Clave AS aCve, OpeAlm_Nom AS aDes, OpeAlm_Cta AS aCta FROM OpeAlm ORDER BY OpeAlm_Clave"
+        Exhibe_tabla(modstrcnnBDOpe, strAlm, "tabAlm", davAlm, grdAlm, lblReg)
     End Sub
-
-    ''' <summary>Shows the name of the account in txtCta, or the reason it can't be used.</summary>
-    Private Function Exhibe_cuenta() As Boolean
-        lblNomCta.Text = ""
-        ErrorProv.SetError(txtCta, "")
-        If txtCta.Text.Trim = "" Then Return True
-        Dim claCta As New claseCuentaContable
-        Try
-            claCta.Leer(txtCta.Text)
-        Catch ex As Exception
-            ErrorProv.SetError(txtCta, ex.Message)
-            Return False
-        End Try
-        lblNomCta.Text = claCta.Nombre
-        If claCta.Mensaje(txtCta.Text) <> "" Then
-            Beep()
-            ErrorProv.SetError(txtCta, claCta.Mensaje(txtCta.Text))
-            Return False
-        End If
-        Return True
-    End Function
 
     Private Function ValidaCampos() As Boolean
         Dim bolValido As Boolean = True
@@ -220,7 +130,7 @@ Public Class frmCxp_AltaAlmacen
             ErrorProv.SetError(txtNom, "Este campo requiere información")
             bolValido = False
         End If
-        If Not Exhibe_cuenta() Then bolValido = False
+        If Not Exhibe_cuenta(ErrorProv, txtCta, lblNomCta) Then bolValido = False
         If Not bolValido Then Beep()
         Return bolValido
     End Function
@@ -253,7 +163,7 @@ Public Class frmCxp_AltaAlmacen
             strTipo = "A"
             strActividad = "Alta almacén: " & strClave & " " & strNom & " " & strCta
         End If
-        If Not Actualiza_datos(New SqlParameter("@Clave", strClave), New SqlParameter("@Nom", PreparaParam(strNom)), _
+        If Not Actualiza_datos(modstrcnnBDOpe, strDatos, New SqlParameter("@Clave", strClave), New SqlParameter("@Nom", PreparaParam(strNom)), _
                                New SqlParameter("@Cta", PreparaParam(strCta)), New SqlParameter("@CtaNom", PreparaParam(strNomCta))) Then
             Return False
         End If
@@ -281,7 +191,7 @@ Public Class frmCxp_AltaAlmacen
                                     "Borrar almacén...", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
         If Respuesta <> DialogResult.Yes Then Return
         strDatos = "DELETE FROM OpeAlm WHERE OpeAlm_Clave = @Clave"
-        If Not Actualiza_datos(New SqlParameter("@Clave", strClave)) Then Return
+        If Not Actualiza_datos(modstrcnnBDOpe, strDatos, New SqlParameter("@Clave", strClave)) Then Return
         strTipo = "B"
         strActividad = "Baja almacén: " & strClave & " " & txtNom.Text.Trim
         Registra_seguridad()
@@ -291,44 +201,11 @@ Public Class frmCxp_AltaAlmacen
     End Sub
 
     Private Function Existe_almacen(ByVal strClave As String) As Boolean
-        Using cnn As New SqlConnection(modstrcnnBDOpe), cmd As New SqlCommand("SELECT COUNT(*) FROM OpeAlm WHERE OpeAlm_Clave = @Clave", cnn)
-            cmd.Parameters.AddWithValue("@Clave", strClave)
-            cnn.Open()
-            Return CInt(cmd.ExecuteScalar()) > 0
-        End Using
-    End Function
-
-    ''' <summary>Runs strDatos with its parameters; an error is shown and gives False.</summary>
-    Private Function Actualiza_datos(ByVal ParamArray parametros() As SqlParameter) As Boolean
-        Try
-            Using cnn As New SqlConnection(modstrcnnBDOpe), cmd As New SqlCommand(strDatos, cnn)
-                cmd.Parameters.AddRange(parametros)
-                cnn.Open()
-                cmd.ExecuteNonQuery()
-            End Using
-            Return True
-        Catch ex As Exception
-            MessageBox.Show("Error al actualizar datos: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Return False
-        End Try
-    End Function
-
-    ''' <summary>Blank text becomes DBNull (a NULL column); any other text goes trimmed.</summary>
-    Private Function PreparaParam(ByVal strValor As String) As Object
-        If strValor.Trim = "" Then Return DBNull.Value
-        Return strValor.Trim
-    End Function
-
-    ''' <summary>Left-pads a key with zeros: ("7", 3) gives "007"; an empty key stays empty.</summary>
-    Private Function Rellena_ceros(ByVal strValor As String, ByVal intDig As Integer) As String
-        strValor = strValor.Trim
-        If strValor = "" Or Len(strValor) >= intDig Then Return strValor
-        Return StrDup(intDig - Len(strValor), "0") & strValor
+        Return Cuenta_registros(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeAlm WHERE OpeAlm_Clave = @Clave", "@Clave", strClave) > 0
     End Function
 
     Private Sub ActivarInactivar_campos(ByVal bolValor As Boolean)
-        txtNom.Enabled = bolValor
-        txtCta.Enabled = bolValor
+        Habilita_controles(bolValor, txtNom, txtCta)
     End Sub
 
     ''' <summary>Back to key entry: fields cleared and locked, Borrar disabled.</summary>

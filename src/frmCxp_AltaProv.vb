@@ -18,8 +18,6 @@ Public Class frmCxp_AltaProv
     Dim cnnBDOpe As New SqlConnection
     Dim cmdPrv As New SqlCommand
     Dim darPrv As SqlDataReader
-    Dim dapPrv As New SqlDataAdapter
-    Dim dasPrv As New DataSet
     Dim davPrv As New DataView
     Dim strPrv As String
     Dim strDatos As String
@@ -42,22 +40,9 @@ Public Class frmCxp_AltaProv
         Inicializar_Campos()
         Exhibe_grid()
         bLoad = False
-        Dim objResizeForm As New claseResizeForm
-        objResizeForm.ResizeForm(Me, mWidht, mHeight)
-        mGrd = grdPrv
-        objResizeForm.ResizeGrid()
+        Ajusta_pantalla(Me, grdPrv)
         Me.CenterToScreen()
-        Dim objLogoSierra As New claseLogoSierra
-        objLogoSierra.clase_ExhibeLogo()
-        ' A missing logo or icon is ignored, so the form still opens.
-        Try
-            If objLogoSierra.clase_picLogo1c IsNot Nothing Then PicLogo.Image = objLogoSierra.clase_picLogo1c
-        Catch ex As Exception
-        End Try
-        Try
-            If objLogoSierra.clase_icon IsNot Nothing Then Me.Icon = objLogoSierra.clase_icon
-        Catch ex As Exception
-        End Try
+        Exhibe_logo_sierra(Me, PicLogo)
         txtPrv.Focus()
     End Sub
 
@@ -92,22 +77,12 @@ Public Class frmCxp_AltaProv
     End Sub
 
     Private Sub txtPrv_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPrv.KeyDown
-        If e.KeyCode <> Keys.Enter And e.KeyCode <> Keys.Down Then Return
-        If Len(txtPrv.Text) = 0 Then
-            Valida_clave()
-            Return
-        End If
         ' Pads "42" to "00042"; the new text raises TextChanged, which runs the lookup.
-        txtPrv.Text = Rellena_ceros(txtPrv.Text, txtPrv.MaxLength)
+        Pide_clave(txtPrv, e, AddressOf Valida_clave)
     End Sub
 
     Private Sub Solo_digitos(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPrv.KeyPress, txtDia.KeyPress, txtBanSat.KeyPress
-        ' Only digits and control keys such as Backspace reach the box.
-        If Char.IsNumber(e.KeyChar) Or Char.IsControl(e.KeyChar) Then
-            If e.KeyChar = ChrW(Keys.Enter) Then e.Handled = True
-        Else
-            e.Handled = True
-        End If
+        Filtra_digitos(e)
     End Sub
 
     Private Sub txtCre_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCre.KeyPress
@@ -133,11 +108,11 @@ Public Class frmCxp_AltaProv
     End Sub
 
     Private Sub txtCta_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCta.Leave
-        Exhibe_cuenta(txtCta, lblNomCta)
+        Exhibe_cuenta(ErrorProv, txtCta, lblNomCta)
     End Sub
 
     Private Sub txtCt2_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCt2.Leave
-        Exhibe_cuenta(txtCt2, lblNomCt2)
+        Exhibe_cuenta(ErrorProv, txtCt2, lblNomCt2)
     End Sub
 
     ''' <summary>Enter in a field with a catalogue key shows the name behind it at once.</summary>
@@ -146,8 +121,8 @@ Public Class frmCxp_AltaProv
         If sender Is txtCiu Then Exhibe_ciudad()
         If sender Is txtZon Then Exhibe_zona()
         If sender Is txtGpo Then txtGpo_Leave(sender, e)
-        If sender Is txtCta Then Exhibe_cuenta(txtCta, lblNomCta)
-        If sender Is txtCt2 Then Exhibe_cuenta(txtCt2, lblNomCt2)
+        If sender Is txtCta Then Exhibe_cuenta(ErrorProv, txtCta, lblNomCta)
+        If sender Is txtCt2 Then Exhibe_cuenta(ErrorProv, txtCt2, lblNomCt2)
     End Sub
 
     Private Sub mniConGpo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mniConGpo.Click
@@ -161,32 +136,17 @@ Public Class frmCxp_AltaProv
     End Sub
 
     Private Sub mniConCta_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mniConCta.Click
-        Consulta_cuenta(txtCta, lblNomCta)
+        Consulta_cuenta(ErrorProv, txtCta, lblNomCta)
     End Sub
 
     Private Sub mniConCt2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mniConCt2.Click
-        Consulta_cuenta(txtCt2, lblNomCt2)
-    End Sub
-
-    ''' <summary>The account picker frmCxp_CatCtaDesMay (every account: mGto 0) → modClaveCnt.</summary>
-    Private Sub Consulta_cuenta(ByVal txtCuenta As TextBox, ByVal lblNombre As Label)
-        mGto = 0
-        modClaveCnt = ""
-        modNomCta = ""
-        Dim frmCat As New frmCxp_CatCtaDesMay
-        frmCat.ShowDialog()
-        If modClaveCnt IsNot Nothing AndAlso modClaveCnt.Trim <> "" Then
-            txtCuenta.Text = modClaveCnt.Trim
-            Exhibe_cuenta(txtCuenta, lblNombre)
-        End If
-        txtCuenta.Focus()
+        Consulta_cuenta(ErrorProv, txtCt2, lblNomCt2)
     End Sub
 
     Private Sub grdPrv_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdPrv.Click
-        If grdPrv.DataSource Is Nothing Or grdPrv.CurrentRowIndex < 0 Or grdPrv.CurrentRowIndex >= davPrv.Count Then Return
-        grdPrv.Select(grdPrv.CurrentRowIndex)
+        Dim strClave As String = Clave_renglon(grdPrv, davPrv, "aPrv")
+        If strClave Is Nothing Then Return
         ' The key is copied after a reset, so its TextChanged reads the whole row.
-        Dim strClave As String = davPrv(grdPrv.CurrentRowIndex).Item("aPrv").ToString.Trim
         Inicializar_Campos()
         txtPrv.Text = Rellena_ceros(strClave, txtPrv.MaxLength)
     End Sub
@@ -204,13 +164,7 @@ Public Class frmCxp_AltaProv
 
     ''' <summary>An empty or zero key gives the form's message and returns False.</summary>
     Private Function Valida_clave() As Boolean
-        If Val(txtPrv.Text) = 0 Then
-            Beep()
-            MessageBox.Show("El número de proveedor debe ser > 0", "No autorizado..", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            txtPrv.Focus()
-            Return False
-        End If
-        Return True
+        Return modAltas.Valida_clave(txtPrv, "El número de proveedor debe ser > 0")
     End Function
 
     ''' <summary>SELECT * of the supplier in txtPrv into the fields; bolExistePrv says whether Guardar updates.</summary>
@@ -269,12 +223,6 @@ Public Class frmCxp_AltaProv
         End If
     End Sub
 
-    Private Function Campo(ByVal dr As SqlDataReader, ByVal strColumna As String) As String
-        Dim intOrd As Integer = dr.GetOrdinal(strColumna)
-        If dr.IsDBNull(intOrd) Then Return ""
-        Return dr.GetValue(intOrd).ToString.Trim
-    End Function
-
     ''' <summary>Selects the item of cmbTipo that starts with strClave; an unlisted code is added.</summary>
     Private Sub Selecciona_tipo(ByVal cmbTipo As ComboBox, ByVal strClave As String)
         If strClave = "" Then Return
@@ -326,30 +274,8 @@ Public Class frmCxp_AltaProv
 
     ''' <summary>Lists the suppliers (aPrv, aNom, aRfc) in grdPrv; count in lblReg.</summary>
     Private Sub Exhibe_grid()
-        Try
-            cnnBDOpe.ConnectionString = modstrcnnBDOpe
-            cnnBDOpe.Open()
-            strPrv = "SELECT OpePrv_Cve AS aPrv, OpePrv_Nom AS aNom, OpePrv_Rfc AS aRfc FROM OpePrv ORDER BY OpePrv_Cve"
-            dapPrv.SelectCommand = New SqlCommand(strPrv, cnnBDOpe)
-            dasPrv = New DataSet
-            ' The table name must match DataGridTableStyle1.MappingName.
-            dapPrv.Fill(dasPrv, "tabPrv")
-            davPrv = dasPrv.Tables("tabPrv").DefaultView
-        Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        Finally
-            dapPrv.Dispose()
-            cnnBDOpe.Close()
-            cnnBDOpe.Dispose()
-        End Try
-        ' Under Mono a read-only DataGrid bound to an empty list can no longer move its current
-        ' row, so an empty list is not bound.
-        If davPrv.Count > 0 Then
-            grdPrv.DataSource = davPrv
-        Else
-            grdPrv.DataSource = Nothing
-        End If
-        lblReg.Text = davPrv.Count.ToString
+        strPrv = "SELECT OpePrv_Cve AS aPrv, OpePrv_Nom AS aNom, OpePrv_Rfc AS aRfc FROM OpePrv ORDER BY OpePrv_Cve"
+        Exhibe_tabla(modstrcnnBDOpe, strPrv, "tabPrv", davPrv, grdPrv, lblReg)
     End Sub
 
     ''' <summary>Reads one row of a catalogue by its key; Nothing when it doesn't exist.</summary>
@@ -436,27 +362,6 @@ Public Class frmCxp_AltaProv
         Return True
     End Function
 
-    ''' <summary>Shows the name of the account in txtCuenta, or the reason it can't be used.</summary>
-    Private Function Exhibe_cuenta(ByVal txtCuenta As TextBox, ByVal lblNombre As Label) As Boolean
-        lblNombre.Text = ""
-        ErrorProv.SetError(txtCuenta, "")
-        If txtCuenta.Text.Trim = "" Then Return True
-        Dim claCta As New claseCuentaContable
-        Try
-            claCta.Leer(txtCuenta.Text)
-        Catch ex As Exception
-            ErrorProv.SetError(txtCuenta, ex.Message)
-            Return False
-        End Try
-        lblNombre.Text = claCta.Nombre
-        If claCta.Mensaje(txtCuenta.Text) <> "" Then
-            Beep()
-            ErrorProv.SetError(txtCuenta, claCta.Mensaje(txtCuenta.Text))
-            Return False
-        End If
-        Return True
-    End Function
-
     ''' <summary>An amount typed with or without thousands commas; blank is 0.</summary>
     Private Function Lee_importe(ByVal strValor As String, ByRef decValor As Decimal) As Boolean
         strValor = strValor.Replace(",", "").Trim
@@ -497,8 +402,8 @@ Public Class frmCxp_AltaProv
         If Not Exhibe_ciudad() Then bolValido = False
         If Not Exhibe_zona() Then bolValido = False
         If Not Exhibe_grupo() Then bolValido = False
-        If Not Exhibe_cuenta(txtCta, lblNomCta) Then bolValido = False
-        If Not Exhibe_cuenta(txtCt2, lblNomCt2) Then bolValido = False
+        If Not Exhibe_cuenta(ErrorProv, txtCta, lblNomCta) Then bolValido = False
+        If Not Exhibe_cuenta(ErrorProv, txtCt2, lblNomCt2) Then bolValido = False
         If Not bolValido Then Beep()
         Return bolValido
     End Function
@@ -515,7 +420,7 @@ Public Class frmCxp_AltaProv
         Dim strClave As String = txtPrv.Text
         Dim bolExiste As Boolean
         Try
-            bolExiste = Cuenta_registros(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpePrv WHERE OpePrv_Cve = @Cve", strClave) > 0
+            bolExiste = Cuenta_registros(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpePrv WHERE OpePrv_Cve = @Cve", "@Cve", strClave) > 0
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
@@ -547,7 +452,7 @@ Public Class frmCxp_AltaProv
             strTipo = "A"
             strActividad = "Alta proveedor: " & strClave & " " & txtNom.Text.Trim & " " & txtRfc.Text.Trim
         End If
-        If Not Actualiza_datos(New SqlParameter("@Cve", strClave), _
+        If Not Actualiza_datos(modstrcnnBDOpe, strDatos, New SqlParameter("@Cve", strClave), _
                                New SqlParameter("@Rfc", PreparaParam(txtRfc.Text)), _
                                New SqlParameter("@Nom", PreparaParam(txtNom.Text)), _
                                New SqlParameter("@Dom", PreparaParam(txtDom.Text)), _
@@ -586,7 +491,7 @@ Public Class frmCxp_AltaProv
         If Not Valida_clave() Then Return
         Dim strClave As String = txtPrv.Text
         Try
-            If Cuenta_registros(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpePrv WHERE OpePrv_Cve = @Cve", strClave) = 0 Then
+            If Cuenta_registros(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpePrv WHERE OpePrv_Cve = @Cve", "@Cve", strClave) = 0 Then
                 MessageBox.Show("El proveedor no existe", "Aviso!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Return
             End If
@@ -600,7 +505,7 @@ Public Class frmCxp_AltaProv
                                     "Borrar proveedor...", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
         If Respuesta <> DialogResult.Yes Then Return
         strDatos = "DELETE FROM OpePrv WHERE OpePrv_Cve = @Cve"
-        If Not Actualiza_datos(New SqlParameter("@Cve", strClave)) Then Return
+        If Not Actualiza_datos(modstrcnnBDOpe, strDatos, New SqlParameter("@Cve", strClave)) Then Return
         strTipo = "B"
         strActividad = "Baja proveedor: " & strClave & " " & txtNom.Text.Trim
         Registra_seguridad()
@@ -609,52 +514,13 @@ Public Class frmCxp_AltaProv
         Exhibe_grid()
     End Sub
 
-    ''' <summary>Runs a COUNT(*) whose only parameter is @Cve.</summary>
-    Private Function Cuenta_registros(ByVal strCnn As String, ByVal strSql As String, ByVal strClave As String) As Integer
-        Using cnn As New SqlConnection(strCnn), cmd As New SqlCommand(strSql, cnn)
-            cmd.Parameters.AddWithValue("@Cve", strClave)
-            cnn.Open()
-            Return CInt(cmd.ExecuteScalar())
-        End Using
-    End Function
-
-    ''' <summary>Runs strDatos with its parameters on the operations database; an error is shown and gives False.</summary>
-    Private Function Actualiza_datos(ByVal ParamArray parametros() As SqlParameter) As Boolean
-        Try
-            Using cnn As New SqlConnection(modstrcnnBDOpe), cmd As New SqlCommand(strDatos, cnn)
-                cmd.Parameters.AddRange(parametros)
-                cnn.Open()
-                cmd.ExecuteNonQuery()
-            End Using
-            Return True
-        Catch ex As Exception
-            MessageBox.Show("Error al actualizar datos: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Return False
-        End Try
-    End Function
-
-    ''' <summary>Blank text becomes DBNull (a NULL column); any other text goes trimmed.</summary>
-    Private Function PreparaParam(ByVal strValor As String) As Object
-        If strValor.Trim = "" Then Return DBNull.Value
-        Return strValor.Trim
-    End Function
-
-    ''' <summary>Left-pads a key with zeros: ("42", 5) gives "00042"; an empty key stays empty.</summary>
-    Private Function Rellena_ceros(ByVal strValor As String, ByVal intDig As Integer) As String
-        strValor = strValor.Trim
-        If strValor = "" Or Len(strValor) >= intDig Then Return strValor
-        Return StrDup(intDig - Len(strValor), "0") & strValor
-    End Function
-
     Private Function Campos_edicion() As Control()
         Return New Control() {txtNom, txtDom, txtCol, txtCp, txtCiu, txtZon, txtTel, txtFax, txtEma, txtFol, txtRfc, txtCur, _
                               txtGpo, txtDia, txtCre, cmbTte, cmbTop, txtBanSat, txtCtaBan, txtCta, txtCt2, clbSel}
     End Function
 
     Private Sub ActivarInactivar_campos(ByVal bolValor As Boolean)
-        For Each ctl As Control In Campos_edicion()
-            ctl.Enabled = bolValor
-        Next
+        Habilita_controles(bolValor, Campos_edicion())
     End Sub
 
     ''' <summary>Empties every field but the key; the DIOT types go back to "04" and "85".</summary>

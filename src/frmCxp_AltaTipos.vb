@@ -15,8 +15,6 @@ Public Class frmCxp_AltaTipos
     Dim cnnBDCxp As New SqlConnection
     Dim cmdTip As New SqlCommand
     Dim darTip As SqlDataReader
-    Dim dapTip As New SqlDataAdapter
-    Dim dasTip As New DataSet
     Dim davTip As New DataView
     Dim strTip As String
     Dim strDatos As String
@@ -32,22 +30,9 @@ Public Class frmCxp_AltaTipos
         Inicializar_Campos()
         Exhibe_grid()
         bLoad = False
-        Dim objResizeForm As New claseResizeForm
-        objResizeForm.ResizeForm(Me, mWidht, mHeight)
-        mGrd = grdTip
-        objResizeForm.ResizeGrid()
+        Ajusta_pantalla(Me, grdTip)
         Me.CenterToScreen()
-        Dim objLogoSierra As New claseLogoSierra
-        objLogoSierra.clase_ExhibeLogo()
-        ' A missing logo or icon is ignored, so the form still opens.
-        Try
-            If objLogoSierra.clase_picLogo1c IsNot Nothing Then PicLogo.Image = objLogoSierra.clase_picLogo1c
-        Catch ex As Exception
-        End Try
-        Try
-            If objLogoSierra.clase_icon IsNot Nothing Then Me.Icon = objLogoSierra.clase_icon
-        Catch ex As Exception
-        End Try
+        Exhibe_logo_sierra(Me, PicLogo)
         txtTip.Focus()
     End Sub
 
@@ -83,67 +68,42 @@ Public Class frmCxp_AltaTipos
     End Sub
 
     Private Sub txtTip_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtTip.KeyDown
-        If e.KeyCode <> Keys.Enter And e.KeyCode <> Keys.Down Then Return
-        If Len(txtTip.Text) = 0 Then
-            Valida_clave()
-            Return
-        End If
         ' Pads "21" to "021"; the new text raises TextChanged, which runs the lookup.
-        txtTip.Text = Rellena_ceros(txtTip.Text, txtTip.MaxLength)
+        Pide_clave(txtTip, e, AddressOf Valida_clave)
     End Sub
 
     Private Sub txtTip_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTip.KeyPress
-        ' Only digits and control keys such as Backspace reach the box.
-        If Char.IsNumber(e.KeyChar) Or Char.IsControl(e.KeyChar) Then
-            If e.KeyChar = ChrW(Keys.Enter) Then e.Handled = True
-        Else
-            e.Handled = True
-        End If
+        Filtra_digitos(e)
     End Sub
 
     Private Sub txtCta_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCta.KeyDown
-        If e.KeyCode = Keys.Enter Then Exhibe_cuenta(txtCta, lblNomCta)
+        If e.KeyCode = Keys.Enter Then Exhibe_cuenta(ErrorProv, txtCta, lblNomCta)
     End Sub
 
     Private Sub txtCta_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCta.Leave
-        Exhibe_cuenta(txtCta, lblNomCta)
+        Exhibe_cuenta(ErrorProv, txtCta, lblNomCta)
     End Sub
 
     Private Sub txtCt2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCt2.KeyDown
-        If e.KeyCode = Keys.Enter Then Exhibe_cuenta(txtCt2, lblNomCt2)
+        If e.KeyCode = Keys.Enter Then Exhibe_cuenta(ErrorProv, txtCt2, lblNomCt2)
     End Sub
 
     Private Sub txtCt2_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCt2.Leave
-        Exhibe_cuenta(txtCt2, lblNomCt2)
+        Exhibe_cuenta(ErrorProv, txtCt2, lblNomCt2)
     End Sub
 
     Private Sub mniConCta_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mniConCta.Click
-        Consulta_cuenta(txtCta, lblNomCta)
+        Consulta_cuenta(ErrorProv, txtCta, lblNomCta)
     End Sub
 
     Private Sub mniConCt2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mniConCt2.Click
-        Consulta_cuenta(txtCt2, lblNomCt2)
-    End Sub
-
-    ''' <summary>The account picker frmCxp_CatCtaDesMay (every account: mGto 0) → modClaveCnt.</summary>
-    Private Sub Consulta_cuenta(ByVal txtCuenta As TextBox, ByVal lblNombre As Label)
-        mGto = 0
-        modClaveCnt = ""
-        modNomCta = ""
-        Dim frmCat As New frmCxp_CatCtaDesMay
-        frmCat.ShowDialog()
-        If modClaveCnt IsNot Nothing AndAlso modClaveCnt.Trim <> "" Then
-            txtCuenta.Text = modClaveCnt.Trim
-            Exhibe_cuenta(txtCuenta, lblNombre)
-        End If
-        txtCuenta.Focus()
+        Consulta_cuenta(ErrorProv, txtCt2, lblNomCt2)
     End Sub
 
     Private Sub grdTip_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdTip.Click
-        If grdTip.DataSource Is Nothing Or grdTip.CurrentRowIndex < 0 Or grdTip.CurrentRowIndex >= davTip.Count Then Return
-        grdTip.Select(grdTip.CurrentRowIndex)
+        Dim strClave As String = Clave_renglon(grdTip, davTip, "aCve")
+        If strClave Is Nothing Then Return
         ' The key is copied after a reset, so its TextChanged reads the whole row.
-        Dim strClave As String = davTip(grdTip.CurrentRowIndex).Item("aCve").ToString.Trim
         Inicializar_Campos()
         txtTip.Text = Rellena_ceros(strClave, txtTip.MaxLength)
     End Sub
@@ -161,13 +121,7 @@ Public Class frmCxp_AltaTipos
 
     ''' <summary>An empty or zero key gives the form's message and returns False.</summary>
     Private Function Valida_clave() As Boolean
-        If Val(txtTip.Text) = 0 Then
-            Beep()
-            MessageBox.Show("La clave del tipo debe ser > 0", "No autorizado..", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            txtTip.Focus()
-            Return False
-        End If
-        Return True
+        Return modAltas.Valida_clave(txtTip, "La clave del tipo debe ser > 0")
     End Function
 
     ''' <summary>
@@ -223,60 +177,12 @@ Public Class frmCxp_AltaTipos
         Return Mid(strItem, 1, intPos - 1).Trim
     End Function
 
-    Private Function Campo(ByVal dr As SqlDataReader, ByVal intOrd As Integer) As String
-        If dr.IsDBNull(intOrd) Then Return ""
-        Return dr.GetValue(intOrd).ToString.Trim
-    End Function
-
     ''' <summary>Lists the types (aCve, aDes, aNat = nature name) in grdTip; count in lblReg.</summary>
     Private Sub Exhibe_grid()
-        Try
-            cnnBDCxp.ConnectionString = modstrcnnBDCxp
-            cnnBDCxp.Open()
-            strTip = "SELECT CxpTip_Tip AS aCve, CxpTip_Des AS aDes, CxpNat_Des AS aNat " & _
-                     "FROM CxpTip LEFT OUTER JOIN CxpNat ON CxpTip_Nat = CxpNat_Nat ORDER BY CxpTip_Tip"
-            dapTip.SelectCommand = New SqlCommand(strTip, cnnBDCxp)
-            dasTip = New DataSet
-            ' The table name must match DataGridTableStyle1.MappingName.
-            dapTip.Fill(dasTip, "tabTip")
-            davTip = dasTip.Tables("tabTip").DefaultView
-        Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        Finally
-            dapTip.Dispose()
-            cnnBDCxp.Close()
-            cnnBDCxp.Dispose()
-        End Try
-        ' Under Mono a read-only DataGrid bound to an empty list can no longer move its current
-        ' row, so an empty list is not bound.
-        If davTip.Count > 0 Then
-            grdTip.DataSource = davTip
-        Else
-            grdTip.DataSource = Nothing
-        End If
-        lblReg.Text = davTip.Count.ToString
+        strTip = "SELECT CxpTip_Tip AS aCve, CxpTip_Des AS aDes, CxpNat_Des AS aNat " & _
+                 "FROM CxpTip LEFT OUTER JOIN CxpNat ON CxpTip_Nat = CxpNat_Nat ORDER BY CxpTip_Tip"
+        Exhibe_tabla(modstrcnnBDCxp, strTip, "tabTip", davTip, grdTip, lblReg)
     End Sub
-
-    ''' <summary>Shows the name of the account in txtCuenta, or the reason it can't be used.</summary>
-    Private Function Exhibe_cuenta(ByVal txtCuenta As TextBox, ByVal lblNombre As Label) As Boolean
-        lblNombre.Text = ""
-        ErrorProv.SetError(txtCuenta, "")
-        If txtCuenta.Text.Trim = "" Then Return True
-        Dim claCta As New claseCuentaContable
-        Try
-            claCta.Leer(txtCuenta.Text)
-        Catch ex As Exception
-            ErrorProv.SetError(txtCuenta, ex.Message)
-            Return False
-        End Try
-        lblNombre.Text = claCta.Nombre
-        If claCta.Mensaje(txtCuenta.Text) <> "" Then
-            Beep()
-            ErrorProv.SetError(txtCuenta, claCta.Mensaje(txtCuenta.Text))
-            Return False
-        End If
-        Return True
-    End Function
 
     Private Function ValidaCampos() As Boolean
         Dim bolValido As Boolean = True
@@ -290,8 +196,8 @@ Public Class frmCxp_AltaTipos
             ErrorProv.SetError(cmbNat, "Seleccione la naturaleza")
             bolValido = False
         End If
-        If Not Exhibe_cuenta(txtCta, lblNomCta) Then bolValido = False
-        If Not Exhibe_cuenta(txtCt2, lblNomCt2) Then bolValido = False
+        If Not Exhibe_cuenta(ErrorProv, txtCta, lblNomCta) Then bolValido = False
+        If Not Exhibe_cuenta(ErrorProv, txtCt2, lblNomCt2) Then bolValido = False
         If Not bolValido Then Beep()
         Return bolValido
     End Function
@@ -309,7 +215,7 @@ Public Class frmCxp_AltaTipos
         Dim strNat As String = Naturaleza_de(cmbNat.Text)
         Dim bolExiste As Boolean
         Try
-            bolExiste = Cuenta_registros("SELECT COUNT(*) FROM CxpTip WHERE CxpTip_Tip = @Tip", strClave) > 0
+            bolExiste = Cuenta_registros(modstrcnnBDCxp, "SELECT COUNT(*) FROM CxpTip WHERE CxpTip_Tip = @Tip", "@Tip", strClave) > 0
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
@@ -325,7 +231,7 @@ Public Class frmCxp_AltaTipos
             strTipo = "A"
             strActividad = "Alta tipo: " & strClave & " " & strDes & " " & cmbNat.Text
         End If
-        If Not Actualiza_datos(New SqlParameter("@Tip", strClave), New SqlParameter("@Des", PreparaParam(strDes)), _
+        If Not Actualiza_datos(modstrcnnBDCxp, strDatos, New SqlParameter("@Tip", strClave), New SqlParameter("@Des", PreparaParam(strDes)), _
                                New SqlParameter("@Nat", strNat), _
                                New SqlParameter("@Cta", PreparaParam(txtCta.Text)), New SqlParameter("@CtaNom", PreparaParam(lblNomCta.Text)), _
                                New SqlParameter("@Ct2", PreparaParam(txtCt2.Text)), New SqlParameter("@Ct2Nom", PreparaParam(lblNomCt2.Text))) Then
@@ -344,7 +250,7 @@ Public Class frmCxp_AltaTipos
         If Not Valida_clave() Then Return
         Dim strClave As String = txtTip.Text
         Try
-            If Cuenta_registros("SELECT COUNT(*) FROM CxpTip WHERE CxpTip_Tip = @Tip", strClave) = 0 Then
+            If Cuenta_registros(modstrcnnBDCxp, "SELECT COUNT(*) FROM CxpTip WHERE CxpTip_Tip = @Tip", "@Tip", strClave) = 0 Then
                 MessageBox.Show("El tipo de cargo o abono, no existe", "Aviso!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Return
             End If
@@ -358,7 +264,7 @@ Public Class frmCxp_AltaTipos
                                     "Borrar tipo...", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
         If Respuesta <> DialogResult.Yes Then Return
         strDatos = "DELETE FROM CxpTip WHERE CxpTip_Tip = @Tip"
-        If Not Actualiza_datos(New SqlParameter("@Tip", strClave)) Then Return
+        If Not Actualiza_datos(modstrcnnBDCxp, strDatos, New SqlParameter("@Tip", strClave)) Then Return
         strTipo = "B"
         strActividad = "Baja tipo: " & strClave & " " & txtDes.Text.Trim
         Registra_seguridad()
@@ -367,48 +273,8 @@ Public Class frmCxp_AltaTipos
         Exhibe_grid()
     End Sub
 
-    ''' <summary>Runs a COUNT(*) whose only parameter is @Tip.</summary>
-    Private Function Cuenta_registros(ByVal strSql As String, ByVal strClave As String) As Integer
-        Using cnn As New SqlConnection(modstrcnnBDCxp), cmd As New SqlCommand(strSql, cnn)
-            cmd.Parameters.AddWithValue("@Tip", strClave)
-            cnn.Open()
-            Return CInt(cmd.ExecuteScalar())
-        End Using
-    End Function
-
-    ''' <summary>Runs strDatos with its parameters; an error is shown and gives False.</summary>
-    Private Function Actualiza_datos(ByVal ParamArray parametros() As SqlParameter) As Boolean
-        Try
-            Using cnn As New SqlConnection(modstrcnnBDCxp), cmd As New SqlCommand(strDatos, cnn)
-                cmd.Parameters.AddRange(parametros)
-                cnn.Open()
-                cmd.ExecuteNonQuery()
-            End Using
-            Return True
-        Catch ex As Exception
-            MessageBox.Show("Error al actualizar datos: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Return False
-        End Try
-    End Function
-
-    ''' <summary>Blank text becomes DBNull (a NULL column); any other text goes trimmed.</summary>
-    Private Function PreparaParam(ByVal strValor As String) As Object
-        If strValor.Trim = "" Then Return DBNull.Value
-        Return strValor.Trim
-    End Function
-
-    ''' <summary>Left-pads a key with zeros: ("21", 3) gives "021"; an empty key stays empty.</summary>
-    Private Function Rellena_ceros(ByVal strValor As String, ByVal intDig As Integer) As String
-        strValor = strValor.Trim
-        If strValor = "" Or Len(strValor) >= intDig Then Return strValor
-        Return StrDup(intDig - Len(strValor), "0") & strValor
-    End Function
-
     Private Sub ActivarInactivar_campos(ByVal bolValor As Boolean)
-        txtDes.Enabled = bolValor
-        cmbNat.Enabled = bolValor
-        txtCta.Enabled = bolValor
-        txtCt2.Enabled = bolValor
+        Habilita_controles(bolValor, txtDes, cmbNat, txtCta, txtCt2)
     End Sub
 
     ''' <summary>Back to key entry: fields cleared and locked, Borrar disabled.</summary>

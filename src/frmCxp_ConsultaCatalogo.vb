@@ -49,20 +49,9 @@ Public Class frmCxp_ConsultaCatalogo
         Exhibe_grid()
         Tool_tips()
 
-        Dim slogo As claseLogoSierra : Dim slo As New claseResizeForm
-        slo.ResizeForm(Me, mWidht, mHeight)
-        ' ResizeGrid takes no argument, so mGrd must point to this grid before the call.
-        mGrd = grdCat : slo.ResizeGrid() : Me.CenterToScreen()
-        slogo = New claseLogoSierra : slogo.clase_ExhibeLogo()
-        ' A missing logo or icon is ignored; the form keeps its own.
-        Try
-            If slogo.clase_picLogo1c IsNot Nothing Then PicLogo.Image = slogo.clase_picLogo1c
-        Catch exc As Exception
-        End Try
-        Try
-            If slogo.clase_icon IsNot Nothing Then Me.Icon = slogo.clase_icon
-        Catch exc As Exception
-        End Try
+        Ajusta_pantalla(Me, grdCat)
+        Me.CenterToScreen()
+        Exhibe_logo_sierra(Me, PicLogo)
         txtNombre.Focus()
     End Sub
 
@@ -201,12 +190,5 @@ Public Class frmCxp_ConsultaCatalogo
             ToolTip1.SetToolTip(Me.grdCat, "Click en columna para ordenar")
         End If
     End Sub
-
-    ''' <summary>Left-pads a key with zeros to intDig characters: ("7", 3) gives "007".</summary>
-    Protected Shared Function Rellena_ceros(ByVal strValor As String, ByVal intDig As Integer) As String
-        strValor = strValor.Trim
-        If Len(strValor) >= intDig Then Return strValor
-        Return StrDup(intDig - Len(strValor), "0") & strValor
-    End Function
 End Class
 End Namespace
