@@ -17,15 +17,16 @@ Public Module modInicio
         Dim frmMsg As New frmCxp_MsgConecSql
         frmMsg.Show("Conectando a servidor SQL")
         Try
+            Crear_BaseDatos("BDSeg_" & modClaveLicencia, "Seg", "BDSeg.sql")
+            Leer_Seguridad()
+            Nombrar_BasesDatos()
             Crear_BaseDatos(modstrBDCxp, "Cxp", "BDCxp.sql")
             Crear_BaseDatos(modstrBDCnt, "Cnt", "BDCnt.sql")
             Crear_BaseDatos(modstrBDOpe, "Ope", "BDOpe.sql")
-            Crear_BaseDatos("BDSeg_" & modClaveLicencia, "Seg", "BDSeg.sql")
             Dim claDiot As New clase_CrearBDdiot
             claDiot.Verifica_Diot()
             modStaCnxDot = If(Existe_BaseDatos("BDDot_" & modClaveLicencia), "1", "0")
             Leer_Parametros()
-            Leer_Seguridad()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "No hay conexión al servidor SQL", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
@@ -59,14 +60,18 @@ Public Module modInicio
         modLogoGrande = modPathImag & "\Sierra1.png"
         modLogoSolo = modPathImag & "\Sierra6.jpg"
         modLogoSierra = modPathImag & "\Sierra4.jpg"
+        modstrCnnBDSEG = Cadena_Conexion("BDSeg_" & modClaveLicencia)
+        modstrcnnBDDot = Cadena_Conexion("BDDot_" & modClaveLicencia)
+    End Sub
+
+    ''' <summary>The names and connection strings of the databases of the working year modAno.</summary>
+    Private Sub Nombrar_BasesDatos()
         modstrBDCxp = "BDCxp_" & modClaveLicencia & "_" & modAno
         modstrBDCnt = "BDCnt_" & modClaveLicencia & "_" & modAno
         modstrBDOpe = "BDOpe_" & modClaveLicencia
         modstrcnnBDCxp = Cadena_Conexion(modstrBDCxp)
         modstrcnnBDCnt = Cadena_Conexion(modstrBDCnt)
         modstrcnnBDOpe = Cadena_Conexion(modstrBDOpe)
-        modstrCnnBDSEG = Cadena_Conexion("BDSeg_" & modClaveLicencia)
-        modstrcnnBDDot = Cadena_Conexion("BDDot_" & modClaveLicencia)
     End Sub
 
     Private Function Cadena_Conexion(ByVal strBD As String) As String
@@ -149,13 +154,19 @@ Public Module modInicio
         End Using
     End Sub
 
-    ''' <summary>The year vector of SegAnos and the options of the session's user.</summary>
+    ''' <summary>
+    ''' The year vector of SegAnos and the options of the session's user. This system's slot of the
+    ''' vector (modSistema), once an annual close has written it, is the working year; until then
+    ''' the setting modAno is.
+    ''' </summary>
     Private Sub Leer_Seguridad()
         Using cnn As New SqlConnection(modstrCnnBDSEG)
             cnn.Open()
             Using cmd As New SqlCommand("SELECT SegAnos_VectorAnos FROM SegAnos", cnn)
                 modVectorAnos = CStr(cmd.ExecuteScalar())
             End Using
+            Dim strAno As String = Mid(modVectorAnos, 4 * (modSistema - 1) + 1, 4)
+            If Val(strAno) > 0 Then modAno = strAno
             Using cmd As New SqlCommand("SELECT SegUsu_Opciones FROM SegUsu WHERE SegUsu_Cve = @Cve", cnn)
                 cmd.Parameters.AddWithValue("@Cve", modClaveUsuarioAcceso)
                 modOpciones = CStr(If(cmd.ExecuteScalar(), ""))

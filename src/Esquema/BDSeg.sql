@@ -12,8 +12,9 @@ CREATE TABLE SegUsu (
     SegUsu_Opciones char(100)
 )
 GO
--- One year vector row: 2026 in every 4-character slot.
-INSERT INTO SegAnos VALUES ('2026202620262026202620262026202620262026202620262026202620262026202620262026202620262026202620262026')
+-- One year vector row, '0000' (no year yet) in every slot: the start takes the working year from
+-- the setting modAno until an annual close writes the next year into this system's slot.
+INSERT INTO SegAnos VALUES ('0000000000000000000000000000000000000000000000000000000000000000000000000000000000000000000000000000')
 GO
 -- The administrator: every option '1' except 33 and 34, which deny charges and credits.
 INSERT INTO SegUsu VALUES ('001', 'ADMINISTRADOR', '1111111111111111111111111111111100111111111111111111111111111111111111111111111111111111111111111111')

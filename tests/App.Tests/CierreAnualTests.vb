@@ -7,11 +7,11 @@ Namespace TelveNix.Pruebas
 ''' </summary>
 Friend Class AnoDeTrabajo
     Implements IDisposable
-    Private ReadOnly strAno, strBD, strCnn, strVector, strCnnSeg, strDir As String
+    Private ReadOnly strAno, strBD, strCnn, strVector, strCnnSeg, strDir, strBDCnt, strCnnCnt As String
 
     Public Sub New()
         strAno = modAno : strBD = modstrBDCxp : strCnn = modstrcnnBDCxp : strVector = modVectorAnos
-        strCnnSeg = modstrCnnBDSEG : strDir = CurDir()
+        strCnnSeg = modstrCnnBDSEG : strDir = CurDir() : strBDCnt = modstrBDCnt : strCnnCnt = modstrcnnBDCnt
     End Sub
 
     ''' <summary>The name of the working year's database with another year.</summary>
@@ -26,7 +26,7 @@ Friend Class AnoDeTrabajo
     ''' <summary>Back to the working year, as when the program starts again.</summary>
     Public Sub Restaurar()
         modAno = strAno : modstrBDCxp = strBD : modstrcnnBDCxp = strCnn : modVectorAnos = strVector
-        modstrCnnBDSEG = strCnnSeg : mCieAnu = 0
+        modstrCnnBDSEG = strCnnSeg : mCieAnu = 0 : modstrBDCnt = strBDCnt : modstrcnnBDCnt = strCnnCnt
         ChDir(strDir)
     End Sub
 
@@ -127,6 +127,9 @@ Public Class CierreAnualTests
             Assert.Equal("2027", Mid(CStr(Escalar(modstrCnnBDSEG, "SELECT SegAnos_VectorAnos FROM SegAnos")), 4 * (modSistema - 1) + 1, 4))
             ' 2026 is attached again, unchanged.
             Assert.Equal(4, Claves(strCnn26, "CxpDoc", "30001", "30002").Split(" "c).Length)
+            ' Started again, the program works in the year the close wrote into SegAnos.
+            Assert.True(modInicio.Iniciar(), msj.ToString)
+            Assert.Equal(ano.BD(2027), modstrBDCxp)
             ' The program started again on 2026: the close is refused.
             ano.Restaurar()
             msj.Textos.Clear()
