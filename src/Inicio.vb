@@ -69,6 +69,7 @@ Public Module modInicio
         modstrBDCxp = "BDCxp_" & modClaveLicencia & "_" & modAno
         modstrBDCnt = "BDCnt_" & modClaveLicencia & "_" & modAno
         modstrBDOpe = "BDOpe_" & modClaveLicencia
+        modstrBDDot = "BDDot_" & modClaveLicencia
         modstrcnnBDCxp = Cadena_Conexion(modstrBDCxp)
         modstrcnnBDCnt = Cadena_Conexion(modstrBDCnt)
         modstrcnnBDOpe = Cadena_Conexion(modstrBDOpe)

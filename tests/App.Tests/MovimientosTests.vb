@@ -157,6 +157,23 @@ Public Class MovimientosTests
         End Using
     End Sub
 
+    ''' <summary>Started again on the same data, the program names its DIOT database: a purchase still writes its DIOT row.</summary>
+    <Fact>
+    Public Sub Compra_TrasUnSegundoInicio_EscribeSuDiot()
+        modstrBDDot = Nothing           ' as in a new process
+        Using msj As New Mensajes
+            Assert.True(modInicio.Iniciar(), msj.ToString)
+        End Using
+        Opcion(15)
+        Using msj As New Mensajes, frm = Abrir()
+            Dim intFol As Integer = Folio("PC")
+            Compra(frm, "50002", "V5103", "1160")
+            frm.GuardarToolStripButton.PerformClick()
+            Assert.Equal("", msj.ToString)
+            Assert.Equal("050002V5103 0 1000.00 160.00", Dots("PC" & Format(Today.Month, "00") & Format(intFol + 1, "000000")))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Pago_DeUnDocumento_BajaSuSaldoPolizaConTraspasoDeIvaYDiot()
         Opcion(8) : Opcion(15)
