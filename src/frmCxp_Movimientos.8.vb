@@ -44,6 +44,9 @@ Partial Public Class frmCxp_Movimientos
 
                 If Mid(modVecCxp, 8, 1) = "1" Then
                     If Mid(modVecCxp, 13, 1) = "1" Then
+                        ' Closed with Insertar before any spread, frmCxp_ConsultarPagosMult hands
+                        ' back no documents: no VAT is moved, as with option 13 alone.
+                        If modDavDoc Is Nothing Then Exit Select
                         decTotIvaX = 0 : decTotDoc = 0
                         grdDoc.DataSource = modDavDoc
                         ' With an empty list no current row is set and the loop does not run.

@@ -244,6 +244,23 @@ Public Class MovimientosTests
         End Using
     End Sub
 
+    ''' <summary>Options 8 and 13, the spread closed with Insertar before any spread: the payment is refused by the screen's own message.</summary>
+    <Fact>
+    Public Sub PagoMultiple_CerradoConInsertar_DaElMensajeDeLaSuma()
+        Opcion(8) : Opcion(13)
+        modDavDoc = Nothing             ' as before any spread
+        Using msj As New Mensajes, frm = Abrir()
+            Compra(frm, "50002", "V5401", "1160")
+            frm.GuardarToolStripButton.PerformClick()
+            Pago(frm, "50002")
+            frm.txtImp.Text = "700"
+            EnDialogo(Sub() Enter(frm, frm.txtImp),
+                      Sub(d) Invoca(d, "tbaPrincipal_ButtonClick", Nothing, New ToolBarButtonClickEventArgs(DirectCast(d, frmCxp_ConsultarPagosMult).tbaPrincipal.Buttons(4))))
+            frm.GuardarToolStripButton.PerformClick()
+            Assert.Equal("La suma de documentos no es igual al importe del pago", msj.ToString)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Prorrateo_GastoRepartidoEnDosCuentas_UnCargoPorCuenta()
         Opcion(26) : Opcion(28)
