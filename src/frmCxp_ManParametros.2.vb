@@ -491,6 +491,23 @@ Partial Public Class frmCxp_ManParametros
             txtTca.Focus()
         End If
     End Sub
+    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
+        Dim ofrmConAlm As New frmCxp_ConsultaAlmacen
+
+        ofrmConAlm.ShowDialog()
+        If modClaveAlm = "" Then
+            txtAlm.Focus()
+            Exit Sub
+        Else
+            ' Raises TextChanged, which looks the warehouse up as typing it does.
+            txtAlm.Text = modClaveAlm
+        End If
+    End Sub
+    Private Sub mnuAltAlm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAltAlm.Click
+        Dim ofrmAltAlm As New frmCxp_AltaAlmacen
+        ofrmAltAlm.ShowDialog()
+        txtAlm.Focus()
+    End Sub
     Private Sub cmnuGpo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnuGpo.Click
         Dim ofrmConGpo As New frmCxp_ConsultarGrupos
 

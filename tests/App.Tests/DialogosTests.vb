@@ -80,13 +80,15 @@ Public Class DialogosTests
     End Sub
 
     <Fact>
-    Public Sub Parametros_ConsultasDeBancoTipoDePolizaYCuenta_LlenanSuCampo()
+    Public Sub Parametros_ConsultasDeBancoTipoDePolizaCuentaYAlmacen_LlenanSuCampo()
         Ejecutar(modstrcnnBDCnt, "DELETE FROM ChpBan WHERE ChpBan_Num = @p0", "41")
         Ejecutar(modstrcnnBDCnt, "INSERT INTO ChpBan (ChpBan_Num, ChpBan_Nom) VALUES (@p0, @p1)", "41", "DLG2 BANCO")
         Ejecutar(modstrcnnBDCnt, "DELETE FROM CntTipPol WHERE CntTipPol_Clave = @p0", "ZD")
         Ejecutar(modstrcnnBDCnt, "INSERT INTO CntTipPol (CntTipPol_Clave, CntTipPol_Nombre) VALUES (@p0, @p1)", "ZD", "DLG2 POLIZA")
         Ejecutar(modstrcnnBDCnt, "DELETE FROM CntCat WHERE CntCat_Clave = @p0", "9108-0001")
         Ejecutar(modstrcnnBDCnt, "INSERT INTO CntCat (CntCat_Clave, CntCat_Nombre) VALUES (@p0, @p1)", "9108-0001", "DLG2 CUENTA")
+        Ejecutar(modstrcnnBDOpe, "DELETE FROM OpeAlm WHERE OpeAlm_Clave = @p0", "405")
+        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeAlm (OpeAlm_Clave, OpeAlm_Nom) VALUES (@p0, @p1)", "405", "DLG2 BODEGA")
         Try
             Using msj As New Mensajes, frm As New frmCxp_ManParametros
                 frm.Show()
@@ -111,6 +113,10 @@ Public Class DialogosTests
                 Assert.Equal("0001", frm.txtCc2.Text)
                 Assert.Equal("9108-0001", frm.lblCta0.Text)
                 Assert.Equal("DLG2 CUENTA", frm.lblDes0.Text)
+                Assert.Equal("frmCxp_ConsultaAlmacen", EnDialogo(Sub() frm.txtAlm.ContextMenu.MenuItems(0).PerformClick(), Sub(d) Elige(d, "DLG2 BODEGA")))
+                Assert.Equal("405", frm.txtAlm.Text)
+                Assert.Equal("DLG2 BODEGA", frm.lblAlm.Text)
+                Assert.Equal("frmCxp_AltaAlmacen", EnDialogo(Sub() frm.txtAlm.ContextMenu.MenuItems(1).PerformClick(), Sub(d) d.Close()))
                 Assert.Equal("", msj.ToString)
             End Using
         Finally
