@@ -514,7 +514,7 @@ Partial Public Class frmCxp_ManParametros
                     strBanco = ""
                 End Try
                 Try
-                    imgLogo = Image.FromFile(strPF & modPathDirZalvirio & modPathDirLog & "\" & darBan.GetString(9).Trim)
+                    imgLogo = Image.FromFile((strPF & modPathDirZalvirio & modPathDirLog & "\" & darBan.GetString(9).Trim).Replace("\", IO.Path.DirectorySeparatorChar))
                     PicLogoBanco.Image = imgLogo
                 Catch ex As Exception
                     imgLogo = Nothing

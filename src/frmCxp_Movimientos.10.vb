@@ -181,7 +181,7 @@ Partial Public Class frmCxp_Movimientos
                     Try
                         strBan = CStr(darBan.GetString(9).Trim())
                         'Carga el LOGO
-                        imgLogo = Image.FromFile(strPf & modPathDirZalvirio & modPathDirLog & "\" & strBan)
+                        imgLogo = Image.FromFile((strPf & modPathDirZalvirio & modPathDirLog & "\" & strBan).Replace("\", IO.Path.DirectorySeparatorChar))
                         PicLogoBanco.Image = imgLogo
                     Catch ex As Exception
                         imgLogo = Nothing 'Campo

@@ -261,6 +261,26 @@ Public Class MovimientosTests
         End Using
     End Sub
 
+    ''' <summary>The bank of a payment shows its logo (ChpBan_Logo, a file of the logos folder), as the parameters screen does.</summary>
+    <Fact>
+    Public Sub Banco_MuestraSuLogo()
+        Dim strDir As String = (modPathDirZalvirio & modPathDirLog).Replace("\", "/")
+        IO.Directory.CreateDirectory(strDir)
+        Using bmp As New Drawing.Bitmap(8, 4)
+            bmp.Save(strDir & "/MOVS51.png", Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Ejecutar(modstrcnnBDCnt, "UPDATE ChpBan SET ChpBan_Logo = @p0 WHERE ChpBan_Num = @p1", "MOVS51.png", "51")
+        Using msj As New Mensajes, frm = Abrir()
+            Pago(frm, "50001")
+            Assert.Equal(New Drawing.Size(8, 4), frm.PicLogoBanco.Image.Size)
+        End Using
+        Using msj As New Mensajes, frm As New frmCxp_ManParametros
+            frm.Show()
+            frm.txtBan.Text = "51"
+            Assert.Equal(New Drawing.Size(8, 4), frm.PicLogoBanco.Image.Size)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Prorrateo_GastoRepartidoEnDosCuentas_UnCargoPorCuenta()
         Opcion(26) : Opcion(28)
