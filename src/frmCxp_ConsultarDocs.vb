@@ -503,8 +503,9 @@ Public Class frmCxp_ConsultarDocs
 
         Try
             strCdx = "SELECT SUM(aDeb) AS aDeb, SUM(aHab) AS aHab FROM vwCdx WHERE aPrv = " & PreparaStr(strClavePrv) & " AND aDoc = " &
-                        PreparaStr(strClaveDoc) & " AND " & strFilFecha
+                        PreparaStr(strClaveDoc) & " AND aCve = @Cve AND " & strFilFecha
             dapCdx.SelectCommand = New SqlCommand(strCdx, cnnBDCxp)
+            dapCdx.SelectCommand.Parameters.AddWithValue("@Cve", strClave)
             dasCdx = New DataSet
             dapCdx.Fill(dasCdx, "tabCdx")
             datCdx = dasCdx.Tables("tabCdx")
@@ -923,7 +924,7 @@ Public Class frmCxp_ConsultarDocs
                     If chkAnt.Checked Then
 
                         ' Aging sums aSal over the whole table (datDoc), not just the filtered
-                        ' view, for rows with the same aDoc and aPrv. The buckets are: aDia 0 goes
+                        ' view, for this installment's rows (aCve). The buckets are: aDia 0 goes
                         ' to aPv, 1–15 to aV1, 16–30 to aV2, 31–60 to aV3, 61–90 to aV4, and over
                         ' 90 to aV5. Columns aPv and aV1–aV5 must exist in tabDoc; the
                         ' Exhibe_grid2 query does not produce them.
@@ -938,7 +939,8 @@ Public Class frmCxp_ConsultarDocs
                             Catch Exc As Exception
                                 strPrv = ""
                             End Try
-                            strDoc = "(aDoc = " & PreparaStr(strCveDoc) & " AND aPrv = " & PreparaStr(strPrv) & " AND aDia = " & PreparaStr(0) & ")"
+                            strClave = davDoc(intI)("aCve")
+                            strDoc = "(aDoc = " & PreparaStr(strCveDoc) & " AND aPrv = " & PreparaStr(strPrv) & " AND aCve = " & PreparaStr(strClave) & " AND aDia = " & PreparaStr(0) & ")"
                             Try
                                 ' Compute returns DBNull when no row matches, and the Decimal
                                 ' assignment then throws, so 0 is used.
@@ -951,7 +953,7 @@ Public Class frmCxp_ConsultarDocs
                             ' with aDia 20 and aSal 500.00 sets aV2 to 500.00.
                             davDoc(intI)("aPv") = decAntSal
 
-                            strDoc = "(aDoc = " & PreparaStr(strCveDoc) & " AND aPrv = " & PreparaStr(strPrv) &
+                            strDoc = "(aDoc = " & PreparaStr(strCveDoc) & " AND aPrv = " & PreparaStr(strPrv) & " AND aCve = " & PreparaStr(strClave) &
                                         " AND aDia > " & PreparaStr(0) & " AND aDia <= " & PreparaStr(15) & ")"
                             Try
                                 decAntSal = datDoc.Compute("SUM(aSal)", strDoc)
@@ -961,7 +963,7 @@ Public Class frmCxp_ConsultarDocs
                             If decAntSal > 0 Then
                                 davDoc(intI)("aV1") = decAntSal
                             Else
-                                strDoc = "(aDoc = " & PreparaStr(strCveDoc) & " AND aPrv = " & PreparaStr(strPrv) &
+                                strDoc = "(aDoc = " & PreparaStr(strCveDoc) & " AND aPrv = " & PreparaStr(strPrv) & " AND aCve = " & PreparaStr(strClave) &
                                             " AND aDia > " & PreparaStr(15) & " AND aDia <= " & PreparaStr(30) & ")"
                                 Try
                                     decAntSal = datDoc.Compute("SUM(aSal)", strDoc)
@@ -971,7 +973,7 @@ Public Class frmCxp_ConsultarDocs
                                 If decAntSal > 0 Then
                                     davDoc(intI)("aV2") = decAntSal
                                 Else
-                                    strDoc = "(aDoc = " & PreparaStr(strCveDoc) & " AND aPrv = " & PreparaStr(strPrv) &
+                                    strDoc = "(aDoc = " & PreparaStr(strCveDoc) & " AND aPrv = " & PreparaStr(strPrv) & " AND aCve = " & PreparaStr(strClave) &
                                                 " AND aDia > " & PreparaStr(30) & " AND aDia <= " & PreparaStr(60) & ")"
                                     Try
                                         decAntSal = datDoc.Compute("SUM(aSal)", strDoc)
@@ -981,7 +983,7 @@ Public Class frmCxp_ConsultarDocs
                                     If decAntSal > 0 Then
                                         davDoc(intI)("aV3") = decAntSal
                                     Else
-                                        strDoc = "(aDoc = " & PreparaStr(strCveDoc) & " AND aPrv = " & PreparaStr(strPrv) &
+                                        strDoc = "(aDoc = " & PreparaStr(strCveDoc) & " AND aPrv = " & PreparaStr(strPrv) & " AND aCve = " & PreparaStr(strClave) &
                                                     " AND aDia > " & PreparaStr(60) & " AND aDia <= " & PreparaStr(90) & ")"
                                         Try
                                             decAntSal = datDoc.Compute("SUM(aSal)", strDoc)
@@ -991,7 +993,7 @@ Public Class frmCxp_ConsultarDocs
                                         If decAntSal > 0 Then
                                             davDoc(intI)("aV4") = decAntSal
                                         Else
-                                            strDoc = "(aDoc = " & PreparaStr(strCveDoc) & " AND aPrv = " & PreparaStr(strPrv) &
+                                            strDoc = "(aDoc = " & PreparaStr(strCveDoc) & " AND aPrv = " & PreparaStr(strPrv) & " AND aCve = " & PreparaStr(strClave) &
                                                         " AND aDia > " & PreparaStr(90) & ")"
                                             Try
                                                 decAntSal = datDoc.Compute("SUM(aSal)", strDoc)

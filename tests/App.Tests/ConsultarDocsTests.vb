@@ -85,6 +85,24 @@ Public Class ConsultarDocsTests
         End Using
     End Sub
 
+    ''' <summary>Document M1201 in two installments (500 due 10 days ago, 200 not due), 200 paid on the first.</summary>
+    <Fact>
+    Public Sub Parcialidades_CadaUnaSusPagosYSuAntiguedad()
+        Proveedor("20011")
+        Documento("20011", "M1201", "01", 500D, F(-40), Nothing)
+        Documento("20011", "M1201", "02", 200D, F(-10), Nothing)
+        Pago("20011", "M1201", "01", 200D, F(-5), Nothing, False)
+        Dim Cuotas = Function(dav As DataView, cols As String()) dav.Cast(Of DataRowView).OrderBy(Function(r) r!aNum).Select(Function(r) String.Join(" ", cols.Select(Function(c) CDec(r(c)).ToString("0")))).ToArray()
+        Using frm = Abrir()
+            frm.txtPrv.Text = "20011"
+            Assert.Equal({"200 300", "0 200"}, Cuotas(Campo(frm), {"aAbo", "aSal"}))
+            frm.cmbRep.SelectedIndex = 1
+            frm.chkAnt.Checked = True
+            Imprimir(Sub() frm.ImprimirToolStripButton.PerformClick())
+            Assert.Equal({"0 300", "200 0"}, Cuotas(modDataView, {"aPv", "aV1"}))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub DobleClic_EntregaDocumentoNumeroYPagos()
         Using frm = Abrir()
