@@ -131,7 +131,7 @@ Public Class ColumnaReporte
         Try
             Select Case Formato
                 Case "F"
-                    If TypeOf valor Is Date Then Return CDate(valor).ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
+                    If TypeOf valor Is Date Then Return CDate(valor).ToShortDateString
                     Return valor.ToString.Trim
                 Case "$"
                     Return Format(CDec(valor), "#,##0.00")
@@ -362,7 +362,7 @@ Public Class claseReporteCxp
             Dim strDoc As String = (modClaveDoc & "").Trim
             If (modClaveNum & "").Trim <> "" Then strDoc &= " - " & modClaveNum.Trim
             recibo = New List(Of String) From {
-                "Fecha:  " & Today.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture),
+                "Fecha:  " & Today.ToShortDateString,
                 "",
                 "Proveedor:  " & (modClavePrv & "").Trim & "  " & (modClaveNom & "").Trim,
                 "Documento:  " & strDoc,
@@ -530,7 +530,7 @@ Public Class claseReporteCxp
         Select Case grupo
             Case "F"
                 Dim v As Object = drv("aFec")
-                If TypeOf v Is Date Then Return "Fecha " & CDate(v).ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
+                If TypeOf v Is Date Then Return "Fecha " & CDate(v).ToShortDateString
                 Return "Fecha " & Valor(drv, "aFec")
             Case "P" : Return "Proveedor " & Valor(drv, "aPrv") & "  " & Valor(drv, "aNom")
             Case "T" : Return "Tipo " & Valor(drv, "aTip") & "  " & Valor(drv, "aDti")
@@ -613,7 +613,7 @@ Public Class claseReporteCxp
             ' Heading: system, date and page; title; subtitles; column headings.
             Dim h As Single = fntPie.GetHeight(100.0F)
             g.DrawString("Sistema de Cuentas por Pagar", fntPie, Brushes.Black, New RectangleF(area.Left, y, area.Width / 2, h), sfIzq)
-            g.DrawString(Fecha.ToString("dd/MM/yyyy HH:mm", CultureInfo.InvariantCulture) & "     Página " & (pagina + 1).ToString & " de " & intPags.ToString,
+            g.DrawString(Fecha.ToShortDateString & " " & Fecha.ToString("HH:mm") & "     Página " & (pagina + 1).ToString & " de " & intPags.ToString,
                          fntPie, Brushes.Black, New RectangleF(area.Left + area.Width / 2, y, area.Width / 2, h), sfDer)
             y += h + 4
             h = fntTitulo.GetHeight(100.0F)

@@ -63,6 +63,7 @@ Public Class ReportesTests
             Assert.Contains("Proveedor:  40001  DLG2 UNO", strTexto)
             Assert.Contains("Documento:  D1 - 01", strTexto)
             Assert.Contains("(CIEN PESOS 00/100 M.N.)", strTexto)
+            Assert.Contains("Fecha:  " & Today.ToShortDateString, strTexto)
             rep.ImagenPagina(0).Dispose()
         End Using
 
@@ -74,6 +75,8 @@ Public Class ReportesTests
             Assert.Equal(Format(30D, "#,##0.00") & "/" & Format(0D, "#,##0.00"), Sumas("Subtotal prov. 40002  (1 registro)"))
             Assert.Equal(Format(130D, "#,##0.00") & "/" & Format(250.5D, "#,##0.00"), Sumas("Total general  (3 registros)"))
             Assert.Equal("Saldo (abonos - cargos):  " & Format(120.5D, "#,##0.00"), rep.Lineas.Last.Texto)
+            ' Dates as the screens write their subtitles' dates (short date).
+            Assert.Contains(rep.Lineas, Function(l) l.Celdas IsNot Nothing AndAlso l.Celdas.Contains(f1.ToShortDateString))
         End Using
     End Sub
 End Class
