@@ -440,8 +440,11 @@ Public Class frmCxp_ConsultarPagosMult
 #Region "Procedimientos"
 
     Private Sub Procesa_grid()
+        ' Under Mono a read-only DataGrid whose bound list turns from empty to filled can no longer
+        ' move its current row: the grid lets go of the view while the filter changes.
+        grdDoc.DataSource = Nothing
         Ejecuta_Proceso()
-        grdDoc.DataSource = davDoc
+        If davDoc.Count > 0 Then grdDoc.DataSource = davDoc
         Exhibe_Totales()
         If davDoc.Count > 0 Then
             grdDoc.CurrentRowIndex = 0

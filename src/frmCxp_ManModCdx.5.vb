@@ -507,13 +507,15 @@ Partial Public Class frmCxp_ManModCdx
     Private Sub Procesa_grid()
 
 
+        ' Under Mono a read-only DataGrid whose bound list turns from empty to filled can no longer
+        ' move its current row: the grid lets go of the view while the filter changes.
+        grdDoc.DataSource = Nothing
         Call Ejecuta_Proceso()
 
-        grdDoc.DataSource = davDoc
+        If davDoc.Count > 0 Then grdDoc.DataSource = davDoc
         Call Exhibe_Totales()
 
-        ' The grid returns to the first row only when the view has rows (Mono's DataGrid reports
-        ' CurrentRowIndex 0, not -1, on an empty list).
+        ' The grid returns to the first row only when the view has rows (with none it is not bound).
         If davDoc.Count > 0 Then
             grdDoc.CurrentRowIndex = 0
             grdDoc.Select(0)

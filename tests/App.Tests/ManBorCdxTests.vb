@@ -128,6 +128,23 @@ Public Class ManBorCdxTests
         End Try
     End Sub
 
+    ''' <summary>After a name no supplier has (no rows) is cleared, the totals and the clicked row are those of the visible rows.</summary>
+    <Fact>
+    Public Sub FiltroSinFilas_AlQuitarlo_TotalesYRenglonDeLosVisibles()
+        Proveedor("20902")
+        Documento("20902", "G2001", "01", 116D, #1/15/2026#, Nothing)
+        Documento("20902", "G2002", "01", 232D, #1/16/2026#, Nothing)
+        Using msj As New Mensajes, frm As New frmCxp_ManBorCdx
+            frm.Show()
+            frm.txtPrv.Text = "20902"
+            frm.txtNombre.Text = "NINGUNO ASI"
+            frm.txtNombre.Text = ""
+            Assert.Equal({"2", "0.00", "348.00"}, {frm.lblDocs.Text, frm.lblCar.Text, frm.lblAbo.Text})
+            Assert.Equal("", Elegir(frm, frm.grdDoc, "G2002", "0"))
+            Assert.Equal({"G2002", "232.00"}, {frm.lblDocX.Text, frm.txtAboX.Text})
+        End Using
+    End Sub
+
     ''' <summary>Each grouping prints its report of the filtered rows; the receipt prints the chosen row's amount in words.</summary>
     <Fact>
     Public Sub Imprimir_ListasYRecibo()

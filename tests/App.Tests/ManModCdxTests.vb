@@ -238,5 +238,22 @@ Public Class ManModCdxTests
             Ejecutar(modstrcnnBDCxp, "DELETE FROM CxpDoc WHERE CxpDoc_Cve = '20003M300501'")
         End Try
     End Sub
+
+    ''' <summary>After a name no supplier has (no rows) is cleared, the totals and the clicked row are those of the visible rows.</summary>
+    <Fact>
+    Public Sub FiltroSinFilas_AlQuitarlo_TotalesYRenglonDeLosVisibles()
+        Proveedor("20901")
+        Documento("20901", "G1001", "01", 116D, #1/15/2026#, Nothing)
+        Documento("20901", "G1002", "01", 232D, #1/16/2026#, Nothing)
+        Using msj As New Mensajes, frm As New frmCxp_ManModCdx
+            frm.Show()
+            frm.txtPrv.Text = "20901"
+            frm.txtNombre.Text = "NINGUNO ASI"
+            frm.txtNombre.Text = ""
+            Assert.Equal({"2", "0.00", "348.00"}, {frm.lblDocs.Text, frm.lblCar.Text, frm.lblAbo.Text})
+            Assert.Equal("", Elegir(frm, frm.grdDoc, "G1002", "0"))
+            Assert.Equal({"G1002", "232.00"}, {frm.lblDocX.Text, frm.txtAboX.Text})
+        End Using
+    End Sub
 End Class
 End Namespace

@@ -466,6 +466,26 @@ Public Class MovimientosTests
         Assert.Equal(300.4D, CDec(modDavDoc.Cast(Of DataRowView).Single(Function(r) r("aDoc").ToString = "V5951")("aPago")))
     End Sub
 
+    ''' <summary>After a balance no document has (no rows) is cleared with Borrar filtros, the totals and the clicked row are those of the visible rows.</summary>
+    <Fact>
+    Public Sub PagosMult_FiltroSinFilas_AlQuitarlo_TotalesYRenglonDeLosVisibles()
+        Proveedor("20903")
+        Documento("20903", "G3001", "01", 116D, #1/15/2026#, Nothing)
+        Documento("20903", "G3002", "01", 232D, #1/16/2026#, Nothing)
+        modClavePrv = "20903" : modNomPrv = "PROVEEDOR 20903" : moddecImp = 100D
+        Using msj As New Mensajes, frm As New frmCxp_ConsultarPagosMult
+            frm.Show()
+            frm.txtImp.Text = "999999"
+            frm.cmbSigno.SelectedIndex = 1
+            Manejador(frm, "tbaPrincipal_ButtonClick", frm.tbaPrincipal, New ToolBarButtonClickEventArgs(frm.tbaPrincipal.Buttons(2)))
+            Assert.Equal({"2", "348.00", "0.00"}, {frm.lblDocs.Text, frm.lblCar.Text, frm.lblAbo.Text})
+            frm.grdDoc.CurrentRowIndex = DirectCast(frm.grdDoc.DataSource, DataView).Cast(Of DataRowView).ToList.FindIndex(Function(r) r("aDoc").ToString = "G3002")
+            Invoca(frm, "grdDoc_Click", frm.grdDoc, EventArgs.Empty)
+            Assert.Equal({"G3002", "232.00"}, {frm.lblDoc.Text, frm.lblImp.Text})
+            Assert.Equal("", msj.ToString)
+        End Using
+    End Sub
+
     ''' <summary>
     ''' The split of a net 1,000 (frmCxp_Prorrateo opened as frmCxp_Movimientos opens it): a share
     ''' over the account's monthly budget is refused with the excess; a share whose account is not
