@@ -157,8 +157,8 @@ Public Class DialogosTests
     End Sub
 
     ''' <summary>
-    ''' Their only callers (frmCxp_Movimientos, frmCxp_MovimientosMult) are not in the build: each
-    ''' is opened as those do and hands back its global. modNat = 1 lists abonos only.
+    ''' Each is opened as its callers (frmCxp_Movimientos, frmCxp_MovimientosMult) open it and hands
+    ''' back its global. modNat = 1 lists abonos only.
     ''' </summary>
     <Fact>
     Public Sub TiposYAlmacenes_SinLlamadorEnLaCompilacion_DevuelvenLaClave()
