@@ -119,7 +119,7 @@ Public Class ManBorCdxTests
                 Assert.StartsWith("Esta póliza tiene mútiples pagos.", Rechazo("M7001", "1"))
                 frm.txtNombre.Text = "NINGUNO ASI"
                 Assert.Equal({"0", "0.00"}, {frm.lblDocs.Text, frm.lblSal.Text})
-                Manejador(frm, "grdDoc_Click", frm.grdDoc, EventArgs.Empty)
+                Invoca(frm, "grdDoc_Click", frm.grdDoc, EventArgs.Empty)
             End Using
         Finally
             Restaurar_auditoria(strVec, strVecAud)
@@ -131,17 +131,8 @@ Public Class ManBorCdxTests
     ''' <summary>After a name no supplier has (no rows) is cleared, the totals and the clicked row are those of the visible rows.</summary>
     <Fact>
     Public Sub FiltroSinFilas_AlQuitarlo_TotalesYRenglonDeLosVisibles()
-        Proveedor("20902")
-        Documento("20902", "G2001", "01", 116D, #1/15/2026#, Nothing)
-        Documento("20902", "G2002", "01", 232D, #1/16/2026#, Nothing)
         Using msj As New Mensajes, frm As New frmCxp_ManBorCdx
-            frm.Show()
-            frm.txtPrv.Text = "20902"
-            frm.txtNombre.Text = "NINGUNO ASI"
-            frm.txtNombre.Text = ""
-            Assert.Equal({"2", "0.00", "348.00"}, {frm.lblDocs.Text, frm.lblCar.Text, frm.lblAbo.Text})
-            Assert.Equal("", Elegir(frm, frm.grdDoc, "G2002", "0"))
-            Assert.Equal({"G2002", "232.00"}, {frm.lblDocX.Text, frm.txtAboX.Text})
+            Filtro_sin_filas(frm, "20902", "G2001", "G2002")
         End Using
     End Sub
 

@@ -53,21 +53,34 @@ Friend Module MovimientosPrueba
                            Select(Function(r) CStr(r(0)).Trim & " " & CDec(r(1)).ToString("0.00") & " " & CDec(r(2)).ToString("0.00")))
     End Function
 
-    ''' <summary>Runs a Private handler of the form, as the event it handles would.</summary>
-    Friend Sub Manejador(ByVal frm As Form, ByVal nombre As String, ByVal ParamArray args() As Object)
-        frm.GetType().GetMethod(nombre, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, args)
-    End Sub
-
     ''' <summary>Clicks the grid row of the document (nature, installment), as the user does; returns the messages shown.</summary>
     Friend Function Elegir(ByVal frm As Form, ByVal grd As DataGrid, ByVal doc As String, ByVal nat As String, Optional ByVal num As String = "01",
                            Optional ByVal respuesta As DialogResult = DialogResult.OK) As String
         Dim dav As DataView = CType(grd.DataSource, DataView)
         grd.CurrentRowIndex = Enumerable.Range(0, dav.Count).First(Function(k) CStr(dav(k)("aDoc")).Trim = doc AndAlso CStr(dav(k)("aNat")) = nat AndAlso CStr(dav(k)("aNum")) = num)
         Using msj As New Mensajes With {.Respuesta = respuesta}
-            Manejador(frm, "grdDoc_Click", grd, EventArgs.Empty)
+            Invoca(frm, "grdDoc_Click", grd, EventArgs.Empty)
             Return msj.ToString
         End Using
     End Function
+
+    ''' <summary>
+    ''' Two documents of supplier prv (doc1 116.00, doc2 232.00); a name no supplier has (no rows)
+    ''' is typed and cleared: the totals and the clicked row are those of the visible rows.
+    ''' </summary>
+    Friend Sub Filtro_sin_filas(ByVal frm As Form, ByVal prv As String, ByVal doc1 As String, ByVal doc2 As String)
+        Proveedor(prv)
+        Documento(prv, doc1, "01", 116D, #1/15/2026#, Nothing)
+        Documento(prv, doc2, "01", 232D, #1/16/2026#, Nothing)
+        Dim Buscar = Function(strNombre As String) frm.Controls.Find(strNombre, True)(0)
+        frm.Show()
+        Buscar("txtPrv").Text = prv
+        Buscar("txtNombre").Text = "NINGUNO ASI"
+        Buscar("txtNombre").Text = ""
+        Assert.Equal({"2", "0.00", "348.00"}, {Buscar("lblDocs").Text, Buscar("lblCar").Text, Buscar("lblAbo").Text})
+        Assert.Equal("", Elegir(frm, DirectCast(Buscar("grdDoc"), DataGrid), doc2, "0"))
+        Assert.Equal({doc2, "232.00"}, {Buscar("lblDocX").Text, Buscar("txtAboX").Text})
+    End Sub
 
     ''' <summary>Clicks a print button and returns the report the report window opened with (closed at once).</summary>
     Friend Function Imprimir(ByVal btn As ToolStripButton) As claseReporteCxp
@@ -229,7 +242,7 @@ Public Class ManModCdxTests
                 Assert.StartsWith("No se permite modificar movimientos de años diferentes.", Rechazo("M3005"))
                 frm.txtNombre.Text = "NINGUNO ASI"
                 Assert.Equal({"0", "0.00"}, {frm.lblDocs.Text, frm.lblSal.Text})
-                Manejador(frm, "grdDoc_Click", frm.grdDoc, EventArgs.Empty)
+                Invoca(frm, "grdDoc_Click", frm.grdDoc, EventArgs.Empty)
             End Using
         Finally
             Restaurar_auditoria(strVec, strVecAud)
@@ -242,17 +255,8 @@ Public Class ManModCdxTests
     ''' <summary>After a name no supplier has (no rows) is cleared, the totals and the clicked row are those of the visible rows.</summary>
     <Fact>
     Public Sub FiltroSinFilas_AlQuitarlo_TotalesYRenglonDeLosVisibles()
-        Proveedor("20901")
-        Documento("20901", "G1001", "01", 116D, #1/15/2026#, Nothing)
-        Documento("20901", "G1002", "01", 232D, #1/16/2026#, Nothing)
         Using msj As New Mensajes, frm As New frmCxp_ManModCdx
-            frm.Show()
-            frm.txtPrv.Text = "20901"
-            frm.txtNombre.Text = "NINGUNO ASI"
-            frm.txtNombre.Text = ""
-            Assert.Equal({"2", "0.00", "348.00"}, {frm.lblDocs.Text, frm.lblCar.Text, frm.lblAbo.Text})
-            Assert.Equal("", Elegir(frm, frm.grdDoc, "G1002", "0"))
-            Assert.Equal({"G1002", "232.00"}, {frm.lblDocX.Text, frm.txtAboX.Text})
+            Filtro_sin_filas(frm, "20901", "G1001", "G1002")
         End Using
     End Sub
 End Class

@@ -477,7 +477,7 @@ Public Class MovimientosTests
             frm.Show()
             frm.txtImp.Text = "999999"
             frm.cmbSigno.SelectedIndex = 1
-            Manejador(frm, "tbaPrincipal_ButtonClick", frm.tbaPrincipal, New ToolBarButtonClickEventArgs(frm.tbaPrincipal.Buttons(2)))
+            Invoca(frm, "tbaPrincipal_ButtonClick", frm.tbaPrincipal, New ToolBarButtonClickEventArgs(frm.tbaPrincipal.Buttons(2)))
             Assert.Equal({"2", "348.00", "0.00"}, {frm.lblDocs.Text, frm.lblCar.Text, frm.lblAbo.Text})
             frm.grdDoc.CurrentRowIndex = DirectCast(frm.grdDoc.DataSource, DataView).Cast(Of DataRowView).ToList.FindIndex(Function(r) r("aDoc").ToString = "G3002")
             Invoca(frm, "grdDoc_Click", frm.grdDoc, EventArgs.Empty)
