@@ -25,7 +25,7 @@ Public Module modInicio
             Crear_BaseDatos(modstrBDOpe, "Ope", "BDOpe.sql")
             Dim claDiot As New clase_CrearBDdiot
             claDiot.Verifica_Diot()
-            modStaCnxDot = If(Existe_BaseDatos("BDDot_" & modClaveLicencia), "1", "0")
+            modStaCnxDot = If(Existe_BaseDatos(modstrBDDot), "1", "0")
             Leer_Parametros()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "No hay conexión al servidor SQL", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -61,10 +61,9 @@ Public Module modInicio
         modLogoSolo = modPathImag & "\Sierra6.jpg"
         modLogoSierra = modPathImag & "\Sierra4.jpg"
         modstrCnnBDSEG = Cadena_Conexion("BDSeg_" & modClaveLicencia)
-        modstrcnnBDDot = Cadena_Conexion("BDDot_" & modClaveLicencia)
     End Sub
 
-    ''' <summary>The names and connection strings of the databases of the working year modAno.</summary>
+    ''' <summary>The names and connection strings of the databases of the working year modAno, and the DIOT database's name (Verifica_Diot builds its connection string).</summary>
     Private Sub Nombrar_BasesDatos()
         modstrBDCxp = "BDCxp_" & modClaveLicencia & "_" & modAno
         modstrBDCnt = "BDCnt_" & modClaveLicencia & "_" & modAno
