@@ -67,14 +67,15 @@ Public Class clase_CrearBDdiot
             ' With bolDot set, Actualiza_BDDot connects through modstrcnnBDOpe. The new catalogue
             ' cannot be named in a connection string until CREATE DATABASE has made it.
             bolDot = True
-            ' bolError is not read here. If CREATE DATABASE fails, the message is shown and the
-            ' CREATE TABLE statements below still run.
+            ' bolError is read once modstrcnnBDDot is set below. If CREATE DATABASE fails, the
+            ' message is shown and the CREATE TABLE statements below do not run.
             Call Actualiza_BDDot()
             'Inicializamos los tablas de la Base de Datos.
             modstrcnnBDDot = "Data Source=" & modSvrSql & ";User ID=sa;Password=" & modPswSql & ";Initial Catalog=" & modstrBDDot & ";POOLING=FALSE"
             ' From here on every statement runs inside the new catalogue through modstrcnnBDDot.
             ' That string is assigned just above, so it must be set before this flag is cleared.
             bolDot = False
+            If bolError = True Then Exit Sub
             'Tabla para almacenar cada una de las lineas del reporte que se va generar para la aclaracion de la DIOT
             strVersion = "CREATE TABLE DotDiot (DotDiot_TipTer char(2), " & _
                                                "DotDiot_TipOpe char(2), " & _
