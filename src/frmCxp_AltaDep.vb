@@ -25,6 +25,7 @@ Public Class frmCxp_AltaDep
     Dim cmdDatos As New System.Data.SqlClient.SqlCommand
     Dim Respuesta
     Dim bolExiste As Boolean
+    Dim bolActOk As Boolean
     Private intI As Integer
     Private intK As Integer
     Private intSum As Integer
@@ -222,7 +223,7 @@ Public Class frmCxp_AltaDep
         Finally
             cmdPdv.Dispose()
             dapPdv.Dispose()
-            darPdv.Close()
+            If darPdv IsNot Nothing Then darPdv.Close()
             cnnBDCxp.Close()
             cnnBDCxp.Dispose()
         End Try
@@ -245,6 +246,7 @@ Public Class frmCxp_AltaDep
                 dapMot.UpdateCommand = New System.Data.SqlClient.SqlCommand(strMot, cnnBDCxp)
                 strDatos = strMot
                 Actualiza_datos()
+                If Not bolActOk Then Exit Try
                 strMsg = intDep.ToString & " " & txtDes.Text
                 strTipo = "M"
                 strActividad = "Modificación departamento:  " & strMsg
@@ -259,6 +261,7 @@ Public Class frmCxp_AltaDep
                 dapMot.InsertCommand = New System.Data.SqlClient.SqlCommand(strMot, cnnBDCxp)
                 strDatos = strMot
                 Actualiza_datos()
+                If Not bolActOk Then Exit Try
                 strMsg = intDep.ToString & " " & txtDes.Text
                 strTipo = "A"
                 strActividad = "Alta departamento:  " & strMsg
@@ -284,15 +287,17 @@ Public Class frmCxp_AltaDep
             dapMot.DeleteCommand = New System.Data.SqlClient.SqlCommand(strMot, cnnBDMot)
             strDatos = strMot
             Actualiza_datos()
-            strMot = "DELETE CxpDepCta WHERE CxpDepCta_Cve = " & PreparaStr(intDep)
-            dapMot.DeleteCommand = New System.Data.SqlClient.SqlCommand(strMot, cnnBDMot)
-            strDatos = strMot
-            Actualiza_datos()
-            strMsg = txtCve.Text & " " & txtDes.Text
-            strTipo = "B"
-            strActividad = "Borra departamento:  " & strMsg
-            Registra_seguridad()
-            Beep()
+            If bolActOk Then
+                strMot = "DELETE CxpDepCta WHERE CxpDepCta_Cve = " & PreparaStr(intDep)
+                dapMot.DeleteCommand = New System.Data.SqlClient.SqlCommand(strMot, cnnBDMot)
+                strDatos = strMot
+                Actualiza_datos()
+                strMsg = txtCve.Text & " " & txtDes.Text
+                strTipo = "B"
+                strActividad = "Borra departamento:  " & strMsg
+                Registra_seguridad()
+                Beep()
+            End If
         End If
         Inicializar_Campos()
     End Sub
@@ -301,11 +306,13 @@ Public Class frmCxp_AltaDep
     ''' so the caller goes on with its next step.
     ''' </summary>
     Private Sub Actualiza_datos()
+        bolActOk = False
         Try
             cnnBDMot.ConnectionString = modstrcnnBDCxp
             cnnBDMot.Open()
             cmdDatos = New System.Data.SqlClient.SqlCommand(strDatos, cnnBDMot)
             cmdDatos.ExecuteNonQuery()
+            bolActOk = True
         Catch et As Exception
             MessageBox.Show(et.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
