@@ -201,7 +201,7 @@ Public Class frmCxp_AltaLoc
         Finally
             cmdCec.Dispose()
             dapCec.Dispose()
-            darCec.Close()
+            If darCec IsNot Nothing Then darCec.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -225,6 +225,7 @@ Public Class frmCxp_AltaLoc
                 strDatos = strCec
                 Actualiza_datos(New SqlClient.SqlParameter("@Nombre", PreparaStr(txtDesc.Text)), _
                                 New SqlClient.SqlParameter("@Clave", PreparaStr(strCc)))
+                If bolError Then Exit Sub
                 strTipo = "M"
                 ' The audit text records the typed code, not the stored key, so "013" is logged
                 ' even though "063" is written.
@@ -241,6 +242,10 @@ Public Class frmCxp_AltaLoc
                 strDatos = strCec
                 Actualiza_datos(New SqlClient.SqlParameter("@Clave", PreparaStr(strCc)), _
                                 New SqlClient.SqlParameter("@Nombre", PreparaStr(txtDesc.Text)))
+                If bolError Then
+                    bolExisteCec = False
+                    Exit Sub
+                End If
                 strTipo = "A"
                 strActividad = "Alta: " & "Localización, " & txtCc.Text & ", " & txtDesc.Text
                 Registra_seguridad()
@@ -251,7 +256,7 @@ Public Class frmCxp_AltaLoc
         Finally
             dapCec.Dispose()
         End Try
-        ' The form is reset whether or not the save succeeded.
+        ' The form is reset unless the database statement failed.
         Proceso_cancelar()
     End Sub
 
@@ -276,6 +281,7 @@ Public Class frmCxp_AltaLoc
                 strDatos = strCec
                 ' The delete uses the mapped key in strCc, not the typed code.
                 Actualiza_datos(New SqlClient.SqlParameter("@Clave", PreparaStr(strCc)))
+                If bolError Then Exit Sub
                 strTipo = "B"
                 strActividad = "Baja: " & "Localización, " & txtCc.Text & ", " & txtDesc.Text
                 Registra_seguridad()
@@ -295,14 +301,16 @@ Public Class frmCxp_AltaLoc
     ' ********************************************************
     Private Sub Actualiza_datos(ByVal ParamArray parametros() As SqlClient.SqlParameter)
         Try
+            bolError = False
             cnnBDCnt.ConnectionString = modstrcnnBDCnt
             cnnBDCnt.Open()
             ' Runs whatever statement is in strDatos, so callers must set strDatos before calling.
-            ' Errors are shown here and are not passed on to the caller.
+            ' Errors are shown here and reported to the caller through bolError.
             cmdDatos = New SqlClient.SqlCommand(strDatos, cnnBDCnt)
             cmdDatos.Parameters.AddRange(parametros)
             cmdDatos.ExecuteNonQuery()
         Catch expSQL As Exception
+            bolError = True
             MessageBox.Show("Error al actualizar datos:" & Err.Number & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cmdDatos.Dispose()
