@@ -69,6 +69,7 @@ Public Class frmCxp_AsigCtaCnt
     Dim strDesc As String
     Dim bolExisteNivInf As Boolean
     Dim bolExisteCnt As Boolean
+    Dim bolDatosOk As Boolean
     Private Sub frmCnt_ConsultarCatCtaDesMay_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Obtiene logo
         claExhibeLogo.clase_ExhibeLogo()
@@ -192,7 +193,7 @@ Public Class frmCxp_AsigCtaCnt
                 ' Audit type codes are A for alta and M for modificación; deletes use B.
                 strTipo = "A"
                 strActividad = "Alta cuenta: " & strMsg
-                Registra_seguridad()
+                If bolDatosOk Then Registra_seguridad()
                 Beep()
             Case True
                 strDepCta = "UPDATE CxpDepCta SET CxpDepCta_Des = " & PreparaStr(strDes) & _
@@ -204,7 +205,7 @@ Public Class frmCxp_AsigCtaCnt
                 strMsg = "Dep: " & CStr(intDep) & " " & strCtaCnt & " " & strDes
                 strTipo = "M"
                 strActividad = "Modificación cuenta: " & strMsg
-                Registra_seguridad()
+                If bolDatosOk Then Registra_seguridad()
                 Beep()
         End Select
         ' Reload the assigned list after each change so it and lblTot2 stay current.
@@ -255,11 +256,12 @@ Public Class frmCxp_AsigCtaCnt
                 bolExisteNivInf = True
             End If
         Catch ex As Exception
+            bolExisteNivInf = True
             MessageBox.Show(ex.Message.ToString)
         Finally
             cmdNivInf.Dispose()
             dapNivInf.Dispose()
-            darNivInf.Close()
+            If darNivInf IsNot Nothing Then darNivInf.Close()
             cnnBDCnt2.Close()
             cnnBDCnt2.Dispose()
         End Try
@@ -287,7 +289,7 @@ Public Class frmCxp_AsigCtaCnt
         strMsg = "Dep: " & CStr(intDep) & " " & strCtaCnt & " " & strDes
         strTipo = "B"
         strActividad = "Baja cuenta: " & strMsg
-        Registra_seguridad()
+        If bolDatosOk Then Registra_seguridad()
         Beep()
         Exhibe_CtasAsig()
     End Sub
@@ -301,7 +303,9 @@ Public Class frmCxp_AsigCtaCnt
             cnnBDCxp.Open()
             cmdDatos = New SqlCommand(strDatos, cnnBDCxp)
             cmdDatos.ExecuteNonQuery()
+            bolDatosOk = True
         Catch ex As Exception
+            bolDatosOk = False
             MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cmdDatos.Dispose()
@@ -323,8 +327,8 @@ Public Class frmCxp_AsigCtaCnt
     Private Sub Ejecuta_Proceso()
         ' LIKE with a trailing * is a prefix match, so txtCta "51" keeps the accounts that start
         ' with 51.
-        strFilCta = "(aCta LIKE " & PreparaStr(txtCta.Text & "*") & ")"
-        strFilNombre = "(aNom LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        strFilCta = "(aCta LIKE " & PreparaStr(EscapaLike(txtCta.Text) & "*") & ")"
+        strFilNombre = "(aNom LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
         ' aRub is the first character of the account key: 1 to 3 count as balance, 4 and 5 as
         ' results.
         strFilBal = "(aRub = '1' OR aRub = '2' OR aRub = '3')"
@@ -464,7 +468,7 @@ Public Class frmCxp_AsigCtaCnt
         Finally
             cmdDep.Dispose()
             dapDep.Dispose()
-            darDep.Close()
+            If darDep IsNot Nothing Then darDep.Close()
             cnnBDDep.Close()
             cnnBDDep.Dispose()
         End Try
@@ -525,6 +529,18 @@ Public Class frmCxp_AsigCtaCnt
         End If
         strValor = Replace(strValor, "'", "''")
         Return "'" & strValor.Trim & "'"
+    End Function
+    Private Function EscapaLike(ByVal strValor As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Char In strValor
+            Select Case c
+                Case "*"c, "%"c, "["c, "]"c
+                    sb.Append("[").Append(c).Append("]")
+                Case Else
+                    sb.Append(c)
+            End Select
+        Next
+        Return sb.ToString
     End Function
     ''' <summary>
     ''' Returns "" when the connection opens or is already open, otherwise the error message.
