@@ -134,7 +134,7 @@ Public Class frmCxp_CatCtaDesMay
         & "*") & ")"
         'Campo nombre
         strFilNombre = "(aNom LIKE " & "'*" & _
-        Replace(Me.txtNombre.Text, "'", "''") & "*')"
+        Replace(EscapaLike(Me.txtNombre.Text), "'", "''") & "*')"
 
         ' aRub holds the first character of the account key. Keys starting with 1 to 3 count as
         ' balance accounts and those starting with 4 or 5 as income accounts.
@@ -173,6 +173,17 @@ Public Class frmCxp_CatCtaDesMay
         modStrFiltro = strFiltro
 
     End Sub
+    Private Function EscapaLike(ByVal strValor As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Char In strValor
+            If c = "*"c OrElse c = "%"c OrElse c = "["c OrElse c = "]"c Then
+                sb.Append("[").Append(c).Append("]")
+            Else
+                sb.Append(c)
+            End If
+        Next
+        Return sb.ToString
+    End Function
     Private Sub Inactivar_campos()
         grdCuenta.Enabled = False
         NuevoToolStripButton.Enabled = False
@@ -325,6 +336,7 @@ Public Class frmCxp_CatCtaDesMay
             modDataView = davCuenta
             Dim frmC As New frmCxp_ImpReportes
             frmC.ShowDialog()
+            frmC.Dispose()
             strTipo = "R" : strActividad = "Reporte: Catálogo de cuentas. Desde Mayores. "
             Registra_seguridad()
         Catch exc As Exception
