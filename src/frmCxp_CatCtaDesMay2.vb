@@ -488,7 +488,7 @@ Public Class frmCxp_CatCtaDesMay2
         Finally
             cmdCec.Dispose()
             dapCec.Dispose()
-            darCec.Close()
+            If darCec IsNot Nothing Then darCec.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
