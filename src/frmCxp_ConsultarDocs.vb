@@ -217,7 +217,7 @@ Public Class frmCxp_ConsultarDocs
 
     Private Sub txtImp_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtImp.LostFocus
 
-        If Len(txtImp.Text) <> 0 AndAlso cmbSigno.SelectedIndex <> 0 Then
+        If IsNumeric(txtImp.Text) AndAlso cmbSigno.SelectedIndex <> 0 Then
             txtImp.Text = Format(CDec(txtImp.Text), "#,##0.00")
             If Mid(modVecCxp, 30, 1) <> "1" Then
                 Procesa_grid()
@@ -229,7 +229,7 @@ Public Class frmCxp_ConsultarDocs
     Private Sub txtImp_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtImp.KeyDown
 
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
-            If Len(txtImp.Text) <> 0 AndAlso cmbSigno.SelectedIndex <> 0 Then
+            If IsNumeric(txtImp.Text) AndAlso cmbSigno.SelectedIndex <> 0 Then
                 txtImp.Text = Format(CDec(txtImp.Text), "#,##0.00")
                 If Mid(modVecCxp, 30, 1) <> "1" Then
                     Procesa_grid()
@@ -316,6 +316,7 @@ Public Class frmCxp_ConsultarDocs
     Private Sub dtpFechaIni_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpFechaIni.ValueChanged
 
         If Not bLoad Then
+            Calcular()
             If Mid(modVecCxp, 30, 1) <> "1" Then
                 Procesa_grid()
             End If
@@ -326,7 +327,7 @@ Public Class frmCxp_ConsultarDocs
     Private Sub dtpFechaFin_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpFechaFin.ValueChanged
 
         ' Changing the end date reloads from the database through Calcular. Changing the start
-        ' date only refilters the loaded rows.
+        ' date does the same.
         If Not bLoad Then
             Calcular()
             If Mid(modVecCxp, 30, 1) <> "1" Then
@@ -459,6 +460,7 @@ Public Class frmCxp_ConsultarDocs
                     ' to 0.
                     dr2 = dasCdx.Tables("tabCdx").Rows(0)
                 Catch Exc As Exception
+                    dr2 = Nothing
                 End Try
                 Try
                     decCar = dr2.Item("aDeb")
@@ -469,6 +471,7 @@ Public Class frmCxp_ConsultarDocs
                 ' date range. For example, aImp 1,000.00 with debits of 400.00 gives aSal 600.00.
                 decSal = decAbo - decCar
             Catch Exc As Exception
+                Continue For
             End Try
             ' The aAbo column receives the cardex debit sum, not a credit total. The grid shows it
             ' under "Cargos" and Exhibe_Totales adds it as payments.
@@ -534,7 +537,7 @@ Public Class frmCxp_ConsultarDocs
 
         ' In a DataView filter, * is the LIKE wildcard, so this matches the typed text anywhere in
         ' the name. Quotes are doubled so a name containing ' does not break the expression.
-        strFilNombre = "(aNom LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        strFilNombre = "(aNom LIKE '*" & Replace(EscapaLike(txtNombre.Text), "'", "''") & "*')"
         strFecha1 = Format(dtpFechaIni.Value.Date, "yyyyMMdd")
         strFecha2 = Format(dtpFechaFin.Value.Date, "yyyyMMdd")
         ' This form of strFilFecha feeds the DataView RowFilter, not SQL. It overwrites the
@@ -546,7 +549,7 @@ Public Class frmCxp_ConsultarDocs
 
         strFilSal = ""
         If cmbSigno.SelectedIndex <> 0 Then
-            If Len(txtImp.Text) <> 0 Then
+            If IsNumeric(txtImp.Text) Then
                 ' The operator comes straight from the cmbSigno list. Index 0 is the blank entry
                 ' and means no balance filter.
                 strFilSal = "(aSal " & cmbSigno.Text & PreparaStr(CDec(txtImp.Text)) & ")"
@@ -593,7 +596,7 @@ Public Class frmCxp_ConsultarDocs
         ' modStrFiltro keeps the same expression for other screens.
         davDoc.RowFilter = strFiltro
         modStrFiltro = strFiltro
-        If Len(txtImp.Text) <> 0 Then
+        If IsNumeric(txtImp.Text) Then
             txtImp.Text = Format(CDec(txtImp.Text), "#,##0.00")
         End If
     End Sub
@@ -658,7 +661,7 @@ Public Class frmCxp_ConsultarDocs
         Finally
             cmdPrv.Dispose()
             dapPrv.Dispose()
-            darPrv.Close()
+            If darPrv IsNot Nothing Then darPrv.Close()
             cnnBDOpePrv.Close()
             cnnBDOpePrv.Dispose()
         End Try
@@ -794,6 +797,18 @@ Public Class frmCxp_ConsultarDocs
         Return "'" & strValor.Trim & "'"
     End Function
 
+    Private Function EscapaLike(ByVal strValor As String) As String
+        Dim sb As New System.Text.StringBuilder()
+        For Each c As Char In strValor
+            If c = "["c OrElse c = "]"c OrElse c = "*"c OrElse c = "%"c Then
+                sb.Append("[").Append(c).Append("]")
+            Else
+                sb.Append(c)
+            End If
+        Next
+        Return sb.ToString()
+    End Function
+
     Private Sub Limite_Fechas()
 
         Try
@@ -898,7 +913,7 @@ Public Class frmCxp_ConsultarDocs
 
             ' Agrega el filtro por saldo si existe
             If cmbSigno.SelectedIndex <> 0 Then
-                If Len(txtImp.Text) <> 0 Then
+                If IsNumeric(txtImp.Text) Then
                     modFiltros = modFiltros & ",  Saldo " & cmbSigno.Text & " " & Format(CDec(txtImp.Text), "#,##0.00")
                 End If
             End If
