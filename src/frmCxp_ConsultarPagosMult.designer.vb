@@ -82,6 +82,7 @@ Partial Class frmCxp_ConsultarPagosMult
     Friend WithEvents imlToolBar As System.Windows.Forms.ImageList
     Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
     Friend WithEvents DataGridTableStyle1 As System.Windows.Forms.DataGridTableStyle
+    Friend WithEvents DataGridTableStyle2 As System.Windows.Forms.DataGridTableStyle
     Friend WithEvents DataGridTextBoxColumn1 As TelveNix.DataGridTextBoxColumnNoActiveCell
     Friend WithEvents DataGridTextBoxColumn2 As TelveNix.DataGridTextBoxColumnNoActiveCell
     Friend WithEvents DataGridTextBoxColumn3 As TelveNix.DataGridTextBoxColumnNoActiveCell
@@ -180,6 +181,7 @@ Partial Class frmCxp_ConsultarPagosMult
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
         Me.grdDoc = New System.Windows.Forms.DataGrid
         Me.DataGridTableStyle1 = New System.Windows.Forms.DataGridTableStyle
+        Me.DataGridTableStyle2 = New System.Windows.Forms.DataGridTableStyle
         Me.grdCdx = New System.Windows.Forms.DataGrid()
         Me.DocCxp = New TelveNix.DataGridTextBoxColumnNoActiveCell()
         Me.NumCxp = New TelveNix.DataGridTextBoxColumnNoActiveCell()
@@ -715,7 +717,18 @@ Partial Class frmCxp_ConsultarPagosMult
         Me.grdDoc.ReadOnly = True
         Me.grdDoc.Size = New System.Drawing.Size(760, 152)
         Me.grdDoc.TabIndex = 57
-        Me.grdDoc.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {Me.DataGridTableStyle1})
+        Me.grdDoc.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {Me.DataGridTableStyle2})
+        '
+        'DataGridTableStyle2
+        '
+        Me.DataGridTableStyle2.AlternatingBackColor = System.Drawing.SystemColors.InactiveBorder
+        Me.DataGridTableStyle2.DataGrid = Me.grdDoc
+        Me.DataGridTableStyle2.GridColumnStyles.AddRange(New System.Windows.Forms.DataGridColumnStyle() {Me.DataGridTextBoxColumn1, Me.DataGridTextBoxColumn2, Me.DataGridTextBoxColumn3, Me.DataGridTextBoxColumn4, Me.DataGridTextBoxColumn5, Me.DataGridTextBoxColumn6, Me.DataGridTextBoxColumn7, Me.DataGridTextBoxColumn8, Me.DataGridTextBoxColumn9})
+        Me.DataGridTableStyle2.HeaderBackColor = System.Drawing.Color.DodgerBlue
+        Me.DataGridTableStyle2.HeaderForeColor = System.Drawing.SystemColors.Window
+        Me.DataGridTableStyle2.MappingName = "tabDoc"
+        Me.DataGridTableStyle2.ReadOnly = True
+        Me.DataGridTableStyle2.RowHeadersVisible = False
         '
         'DataGridTableStyle1
         '
