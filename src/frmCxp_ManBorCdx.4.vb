@@ -234,7 +234,7 @@ Partial Public Class frmCxp_ManBorCdx
         For intI = 0 To davDoc.Count - 1
             grdDoc.UnSelect(intI)
             Try
-                dr1 = dasDoc.Tables("tabDoc").Rows(intI)
+                dr1 = davDoc(intI).Row
                 strClave = dr1("aCve")
                 Try
                     strClavePrv = dr1("aPrv")
@@ -251,6 +251,7 @@ Partial Public Class frmCxp_ManBorCdx
                 Try
                     dr2 = dasCdx.Tables("tabCdx").Rows(0)
                 Catch eri As Exception
+                    dr2 = Nothing
                 End Try
                 Try
                     ' A missing or null sum is taken as no payments.
@@ -471,7 +472,7 @@ Partial Public Class frmCxp_ManBorCdx
         Finally
             cmdPrv.Dispose()
             dapPrv.Dispose()
-            darPrv.Close()
+            If darPrv IsNot Nothing Then darPrv.Close()
             cnnBDOpePrv.Close()
             cnnBDOpePrv.Dispose()
         End Try
