@@ -299,7 +299,7 @@ Partial Public Class frmCxp_ManBorCdx : Inherits System.Windows.Forms.Form
                 datFecha1 = dtpFechaIni.Value
             Catch ex As Exception
                 dtpFechaIni.Value = Today.Date
-                datFecha2 = Today.Date
+                datFecha1 = Today.Date
             End Try
 
             strFec = "SELECT MAX(CxpCdx_Fec) FROM CxpCdx"
@@ -319,6 +319,7 @@ Partial Public Class frmCxp_ManBorCdx : Inherits System.Windows.Forms.Form
             dtpFechaFin.MaxDate = datFecha2
 
         Catch exc As Exception
+            MessageBox.Show(exc.Message.ToString)
         Finally
             cnnBDCxpFec.Close()
             cnnBDCxpFec.Dispose()
