@@ -14,6 +14,7 @@ Partial Public Class frmCxp_ManBorCdx
             Asigna_campos()
             Me.Close()
         Catch expt As Exception
+            System.Windows.Forms.MessageBox.Show(expt.Message)
         End Try
     End Sub
     Private Sub ImprimirToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImprimirToolStripButton.Click
@@ -176,6 +177,7 @@ Partial Public Class frmCxp_ManBorCdx
                 Call Registra_seguridad()
 
             Catch expt As Exception
+                System.Windows.Forms.MessageBox.Show(expt.Message)
             End Try
         End If
         Cursor.Current = System.Windows.Forms.Cursors.Default
