@@ -31,6 +31,7 @@ Public Class frmCxp_ManBorDocPag
     Dim decCar, decAbo, decSal As Decimal, datFecVen, datToday As Date, dr1, dr2 As DataRow
     Dim Respuesta As Object
     Dim strClavePrv, strClaveDoc As String
+    Dim trnCxp As SqlTransaction, bolErrBor As Boolean
 
     Private Sub frmCom_BorrarSeguridad_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
@@ -105,9 +106,11 @@ Public Class frmCxp_ManBorDocPag
     Private Sub Actualiza_datos2()
         Try
             cmdDatos = New SqlCommand(strDatos, cnnBDCxp)
+            cmdDatos.Transaction = trnCxp
             cmdDatos.Parameters.AddWithValue("@Cve", ValorParametro(strClave))
             cmdDatos.ExecuteNonQuery()
         Catch exc As Exception
+            bolErrBor = True
             MessageBox.Show("Error al actualizar datos:" & CStr(Err.Number) & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cmdDatos.Dispose()
@@ -274,7 +277,8 @@ Public Class frmCxp_ManBorDocPag
                 ' paid.
                 decSal = decCar - decAbo
             Catch exc As Exception
-
+                dr1.Item("aSta") = 0 'Pendiente
+                Continue For
             End Try
             'Actualiza las variables del dataset
             dr1.Item("aAbo") = decAbo
@@ -331,52 +335,67 @@ Public Class frmCxp_ManBorDocPag
 
             cnnBDCxp.ConnectionString = modstrcnnBDCxp
             cnnBDCxp.Open()
+            Try
 
-            ' The bar gets one step per row in the view, whether or not the row is deleted, so it
-            ' reaches its maximum when the loop ends.
-            intMax = davDoc.Count
-            Parametros_ProgressBar()  'Para inicializar los parámetros del ProgressBar
+                ' The bar gets one step per row in the view, whether or not the row is deleted, so it
+                ' reaches its maximum when the loop ends.
+                intMax = davDoc.Count
+                Parametros_ProgressBar()  'Para inicializar los parámetros del ProgressBar
 
-            'Inicia el ciclo para borrar los documentos señalados
-            intBor = 0
-            For intDoc = 0 To davDoc.Count - 1
-                pBar1.PerformStep()
-                dr1 = dasDoc.Tables("tabDoc").Rows(intDoc)
-                strClave = CStr(dr1.Item("aCve"))
-                ' Only rows that Calcular_Saldo marked as paid (status 1) are candidates. The
-                ' status comes from the dataset loaded at form load, not from a fresh query.
-                If dr1.Item("aSta") = 1 Then
-                    ' Both ends of the range are inclusive. The comparison uses the full picker
-                    ' Value, so any time part it carries takes part in the test.
-                    If dr1.Item("aFec") >= dtpFecha1.Value And _
-                    dr1.Item("aFec") <= dtpFecha2.Value Then
-                        ' The document row is removed first and its movements second, both by the
-                        ' same key. Each delete traps and shows its own error, so the second runs
-                        ' even if the first fails.
-                        strCxp = "DELETE FROM CxpDoc" & _
-                        " WHERE CxpDoc_Cve = @Cve"
-                        dapCxp.DeleteCommand = New SqlCommand(strCxp, cnnBDCxp)
-                        strDatos = strCxp
-                        ' This runs on cnnBDCxp, which is opened above and left open for the whole
-                        ' loop. Actualiza_datos2 neither opens nor closes it.
-                        Actualiza_datos2()
+                'Inicia el ciclo para borrar los documentos señalados
+                intBor = 0
+                For intDoc = 0 To davDoc.Count - 1
+                    pBar1.PerformStep()
+                    dr1 = dasDoc.Tables("tabDoc").Rows(intDoc)
+                    strClave = CStr(dr1.Item("aCve"))
+                    ' Only rows that Calcular_Saldo marked as paid (status 1) are candidates. The
+                    ' status comes from the dataset loaded at form load, not from a fresh query.
+                    If dr1.Item("aSta") = 1 Then
+                        ' Both ends of the range are inclusive. The comparison uses the full picker
+                        ' Value, so any time part it carries takes part in the test.
+                        If dr1.Item("aFec") >= dtpFecha1.Value And _
+                        dr1.Item("aFec") <= dtpFecha2.Value Then
+                            ' The document row is removed first and its movements second, both by the
+                            ' same key, in one transaction. If either delete fails, both are undone.
+                            bolErrBor = False
+                            trnCxp = cnnBDCxp.BeginTransaction()
+                            strCxp = "DELETE FROM CxpDoc" & _
+                            " WHERE CxpDoc_Cve = @Cve"
+                            dapCxp.DeleteCommand = New SqlCommand(strCxp, cnnBDCxp)
+                            strDatos = strCxp
+                            ' This runs on cnnBDCxp, which is opened above and left open for the whole
+                            ' loop. Actualiza_datos2 neither opens nor closes it.
+                            Actualiza_datos2()
 
-                        strCxp = "DELETE FROM CxpCdx" & _
-                        " WHERE CxpCdx_Cve = @Cve"
-                        dapCxp.DeleteCommand = New SqlCommand(strCxp, cnnBDCxp)
-                        strDatos = strCxp
-                        Actualiza_datos2()
-                        ' intBor counts only documents that passed both the status and date tests.
-                        intBor = intBor + 1
-                        dr1.Item("aSta") = 0
+                            If Not bolErrBor Then
+                                strCxp = "DELETE FROM CxpCdx" & _
+                                " WHERE CxpCdx_Cve = @Cve"
+                                dapCxp.DeleteCommand = New SqlCommand(strCxp, cnnBDCxp)
+                                strDatos = strCxp
+                                Actualiza_datos2()
+                            End If
+                            If bolErrBor Then
+                                trnCxp.Rollback()
+                            Else
+                                trnCxp.Commit()
+                                ' intBor counts only documents that passed both the status and date tests.
+                                intBor = intBor + 1
+                            End If
+                            trnCxp = Nothing
+                            dr1.Item("aSta") = 0
+                        End If
                     End If
-                End If
-            Next
+                Next
 
-            'Termina cndena y datadapters
-            dapCxp.Dispose()
-            cnnBDCxp.Close()
-            cnnBDCxp.Dispose()
+            Catch exc As Exception
+                MessageBox.Show(exc.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                'Termina cndena y datadapters
+                trnCxp = Nothing
+                dapCxp.Dispose()
+                cnnBDCxp.Close()
+                cnnBDCxp.Dispose()
+            End Try
 
             ' The action is logged even when no document was deleted.
             strTipo = "P"
