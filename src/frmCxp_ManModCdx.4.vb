@@ -78,7 +78,7 @@ Partial Public Class frmCxp_ManModCdx
     '///////////////////////////////////////////////////
     '// Selecciona para evitar modificar con el diseñador de windows forms
     Private Sub txtImp_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtImp.LostFocus
-        If Len(txtImp.Text) = 0 Then
+        If Not IsNumeric(txtImp.Text) Then
             Exit Sub
         End If
         ' The grid is filtered by amount only when there is an amount and a sign other than the
@@ -99,7 +99,7 @@ Partial Public Class frmCxp_ManModCdx
         If e.KeyCode <> Keys.Return And e.KeyCode <> Keys.Down Then
             Exit Sub
         End If
-        If Len(txtImp.Text) = 0 Then
+        If Not IsNumeric(txtImp.Text) Then
             Exit Sub
         End If
         If cmbSigno.SelectedIndex = 0 Then
