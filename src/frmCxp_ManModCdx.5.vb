@@ -333,16 +333,16 @@ Partial Public Class frmCxp_ManModCdx
                 dapDoc.Dispose()
             End Try
 
+            strTipo = "B"
+            strActividad = "Modificación: Movimiento, " & _
+                           lblDocX.Text & "/" & lblNumX.Text & ", " & _
+                           txtCarX.Text & "/" & txtAboX.Text & ", " & _
+                           dtpFecX.Value.ToShortDateString & " " & _
+                           dtpVenX.Value.ToShortDateString & ", " & _
+                           strNumPrv & " " & _
+                           strNomPrv
+            Call Registra_seguridad()
         End If
-        strTipo = "B"
-        strActividad = "Modificación: Movimiento, " & _
-                       lblDocX.Text & "/" & lblNumX.Text & ", " & _
-                       txtCarX.Text & "/" & txtAboX.Text & ", " & _
-                       dtpFecX.Value.ToShortDateString & " " & _
-                       dtpVenX.Value.ToShortDateString & ", " & _
-                       strNumPrv & " " & _
-                       strNomPrv
-        Call Registra_seguridad()
 
         Beep()
 
@@ -445,7 +445,7 @@ Partial Public Class frmCxp_ManModCdx
                 Try
                     dr2 = dasCdx.Tables("tabCdx").Rows(0)
                 Catch ex As Exception
-
+                    dr2 = Nothing
                 End Try
 
                 Try
@@ -456,7 +456,7 @@ Partial Public Class frmCxp_ManModCdx
 
                 decSal = decCar - decAbo
             Catch ex As Exception
-
+                Continue For
             End Try
 
             dr1("aAbo") = decAbo
