@@ -3,7 +3,7 @@ Partial Public Class frmCxp_ManModCdx
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Errors are caught without any message, so callers cannot tell whether strDatos was executed.
+    ''' Errors are caught and their message is shown to the user.
     ''' </summary>
     Private Sub Actualiza_datos()
         Try
@@ -13,6 +13,8 @@ Partial Public Class frmCxp_ManModCdx
             cmdDatos = New SqlClient.SqlCommand(strDatos, cnnBDCxp)
             cmdDatos.ExecuteNonQuery()
         Catch exc As Exception
+            MessageBox.Show(exc.Message.ToString, "Error", _
+            MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cmdDatos.Dispose()
             cnnBDCxp.Close()
