@@ -38,7 +38,7 @@ Partial Public Class frmCxp_ManModCdx
         Finally
             cmdCnt.Dispose()
             dapCnt.Dispose()
-            darCnt.Close()
+            If darCnt IsNot Nothing Then darCnt.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -200,7 +200,7 @@ Partial Public Class frmCxp_ManModCdx
         Finally
             cmdPag.Dispose()
             dapPag.Dispose()
-            darPag.Close()
+            If darPag IsNot Nothing Then darPag.Close()
             cnnBDCxpPag.Close()
             cnnBDCxpPag.Dispose()
         End Try
@@ -343,7 +343,7 @@ Partial Public Class frmCxp_ManModCdx
                              " al " & Me.dtpFechaFin.Value.ToShortDateString
                 ' The amount appears in the filter text only when a sign other than the first
                 ' entry is chosen and an amount is typed. A non-numeric amount makes CDec throw,
-                ' the empty Catch takes it, and no report is shown.
+                ' the Catch shows the error, and no report is shown.
                 If cmbSigno.SelectedIndex <> 0 Then
                     If Len(Me.txtImp.Text) <> 0 Then
                         modFiltros = modFiltros & ",  Saldo " & cmbSigno.Text & " " & _
@@ -429,7 +429,7 @@ Partial Public Class frmCxp_ManModCdx
                 strActividad = "Reporte: Movimientos " & strMsg
                 Registra_seguridad()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
         System.Windows.Forms.Cursor.Current = Cursors.Default
