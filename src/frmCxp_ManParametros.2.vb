@@ -257,7 +257,7 @@ Partial Public Class frmCxp_ManParametros
             Else
                 Beep()
                 ErrorProv.SetError(txtRec, "No existe recibo")
-                txtBan.Focus()
+                txtRec.Focus()
             End If
         End If
     End Sub
@@ -625,7 +625,7 @@ Partial Public Class frmCxp_ManParametros
             'Se liberan los objetos usados en la lectura.
             cmdGpo.Dispose()
             dapGpo.Dispose()
-            darGpo.Close()
+            If darGpo IsNot Nothing Then darGpo.Close()
             cnnBDOpeGpo.Close()
             cnnBDOpeGpo.Dispose()
         End Try
@@ -681,7 +681,7 @@ Partial Public Class frmCxp_ManParametros
             'Se liberan los objetos usados en la lectura.
             cmdSel.Dispose()
             dapSel.Dispose()
-            darSel.Close()
+            If darSel IsNot Nothing Then darSel.Close()
             cnnBDOpeSel.Close()
             cnnBDOpeSel.Dispose()
         End Try
