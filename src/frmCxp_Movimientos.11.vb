@@ -28,14 +28,17 @@ Partial Public Class frmCxp_Movimientos
                                 strClave = "0" & Mid(strClave, 1, Len(strClave.Trim) - 2)
                             End If
                         Catch ex As Exception
+                            strClave = ""
                         End Try
                         Try
                             strDoc = modDavDoc(grdDoc.CurrentRowIndex)("aDoc")
                         Catch ex As Exception
+                            strDoc = ""
                         End Try
                         Try
                             strNum = modDavDoc(grdDoc.CurrentRowIndex)("aNum")
                         Catch ex As Exception
+                            strNum = ""
                         End Try
                         Try
                             decTot = modDavDoc(grdDoc.CurrentRowIndex)("aPago")
@@ -184,7 +187,7 @@ Partial Public Class frmCxp_Movimientos
         Finally
             cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDDotDoc.Close()
             cnnBDDotDoc.Dispose()
         End Try
@@ -407,7 +410,7 @@ Partial Public Class frmCxp_Movimientos
         Finally
             cmdDocFac.Dispose()
             dapDocFac.Dispose()
-            darDocFac.Close()
+            If darDocFac IsNot Nothing Then darDocFac.Close()
             cnnBDDotDocFac.Close()
             cnnBDDotDocFac.Dispose()
         End Try
