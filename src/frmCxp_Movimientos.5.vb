@@ -347,7 +347,7 @@ Partial Public Class frmCxp_Movimientos
         Select Case strNatu
             Case "0"
                 'Factura
-                If Val(txtDoc.Text) <> 0 Then
+                If VB.Len(txtDoc.Text) <> 0 Then
                     strDoc = "SELECT * FROM vwDoc WHERE aPrv = " & PreparaStr(txtPrv.Text.Trim) & " AND aDoc = " & PreparaStr(txtDoc.Text.Trim) & " AND aNum = " & PreparaStr(cmbNum.SelectedItem)
                     Leer_Doc()
                     If bolExisteDoc = True Then
@@ -357,6 +357,8 @@ Partial Public Class frmCxp_Movimientos
                         Beep()
                         ErrorProv.SetError(txtDoc, "El documento_numero_proveedor no existe")
                         txtDoc.Focus()
+                        ActivarInactivar_Grabar(False)
+                        Exit Sub
                     End If
                 End If
                 If txtTip.Text = strMP3 Then
@@ -373,6 +375,8 @@ Partial Public Class frmCxp_Movimientos
                     Beep()
                     ErrorProv.SetError(txtDoc, "El documento ya existe")
                     txtDoc.Focus()
+                    ActivarInactivar_Grabar(False)
+                    Exit Sub
                 Else
                     ErrorProv.SetError(txtDoc, "")
                     txtImp.Focus()
@@ -380,7 +384,7 @@ Partial Public Class frmCxp_Movimientos
             Case Else
                 txtImp.Focus()
         End Select
-        ' Saving is enabled whenever there is document text, whatever the lookup found.
+        ' Saving is enabled whenever there is document text and the lookup did not fail.
         If VB.Len(txtDoc.Text) <> 0 Then ActivarInactivar_Grabar(True)
     End Sub
     Private Sub Exhibe_Importe()
@@ -564,7 +568,7 @@ Partial Public Class frmCxp_Movimientos
     Private Sub mnuAltAlm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAltAlm.Click
         Dim frmCagRef As New frmCxp_AltaAlmacen
         frmCagRef.ShowDialog()
-        txtBan.Focus()
+        txtAlm.Focus()
     End Sub
     Private Sub mnuConTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConTip.Click
         modNat = 2
