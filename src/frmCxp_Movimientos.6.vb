@@ -68,6 +68,7 @@ Partial Public Class frmCxp_Movimientos
                     dapDoc.InsertCommand = New SqlCommand(strDoc, cnnBDCxp)
                     strDatos = strDoc
                     Actualiza_datosCxp()
+                    If bolErrorCxp Then Exit Sub
                 Catch ex As Exception
                     MessageBox.Show(ex.Message.ToString, "Error", _
                         MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -138,11 +139,13 @@ Partial Public Class frmCxp_Movimientos
     End Sub
     Private Sub Actualiza_datosCxp()
         Try
+            bolErrorCxp = False
             cnnBDCxp.ConnectionString = modstrcnnBDCxp
             cnnBDCxp.Open()
             cmdDatos = New SqlCommand(strDatos, cnnBDCxp)
             cmdDatos.ExecuteNonQuery()
         Catch ex As Exception
+            bolErrorCxp = True
             MessageBox.Show("Error al actualizar datos:" & _
                 Err.Number & " " & Err.Description, "Error", _
                 MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -367,7 +370,7 @@ Partial Public Class frmCxp_Movimientos
         Finally
             cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDCxpDoc.Close()
             cnnBDCxpDoc.Dispose()
         End Try

@@ -269,6 +269,7 @@ Partial Public Class frmCxp_Movimientos
     Private bolExisteBan As Boolean
     Private bolExisteTipPol As Boolean
     Private bolErrorPol As Boolean
+    Private bolErrorCxp As Boolean
     Private bolExisteAlm As Boolean
     Private bolExisteMovs As Boolean
     Private bolFolFis As Boolean
