@@ -103,7 +103,7 @@ Partial Public Class frmCxp_Movimientos
                                     End Try
                                     decPiepsX = Math.Round(decPiepsX, 2)
                                 Else
-                                    decPivaX = 0 : decIepsX = 0
+                                    decPivaX = 0 : decPiepsX = 0
                                 End If
                                 mPorcIva = decPivaX : mPorcIeps = decPiepsX
                                 decIvaPol = decIvaPol + decIvaX : decIepsPol = decIepsPol + decIepsX
