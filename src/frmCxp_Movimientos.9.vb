@@ -325,6 +325,7 @@ Partial Public Class frmCxp_Movimientos
             ' month and per entry type. Only months 1 to 12 set strIncFolio.
             Selecciona_strIncFolio()
             Genera_folio()
+            If bolErrorPol Then Exit Try
             ' Left-pads the folio to six digits, so 42 becomes "000042".
             strFolio = StrDup(6 - Len(intFolio.ToString.Trim), "0") & intFolio.ToString.Trim
 
@@ -408,6 +409,7 @@ Partial Public Class frmCxp_Movimientos
             cmdFolio = New SqlCommand(strIncFolio, cnnBDCntfolio)
             intFolio = CInt(cmdFolio.ExecuteScalar)
         Catch exc As Exception
+            bolErrorPol = True
             System.Windows.Forms.MessageBox.Show(exc.Message.ToString)
         Finally
             cmdFolio.Dispose()
@@ -448,6 +450,7 @@ Partial Public Class frmCxp_Movimientos
             ' Each inserted row is then accepted, so a repeated Update does not insert it twice.
             dapCdx2.Update(dasCdx2, "tabCdx2")
         Catch exc As Exception
+            bolErrorPol = True
             System.Windows.Forms.MessageBox.Show(exc.Message.ToString)
         Finally
             dapCdx2.Dispose()
