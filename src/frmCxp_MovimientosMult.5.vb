@@ -6,6 +6,8 @@ Namespace TelveNix
 Partial Public Class frmCxp_MovimientosMult
     Inherits System.Windows.Forms.Form
 
+    Private bolErrDatosCxp As Boolean
+
     Private Sub txtDoc_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDoc.TextChanged
         If Len(txtDoc.Text) > modintDigDoc Then
             Beep()
@@ -26,7 +28,7 @@ Partial Public Class frmCxp_MovimientosMult
                         ErrorProv.SetError(txtDoc, "El documento_numero_proveedor no existe")
                         txtDoc.Focus()
                     End If
-                    txtImp.Focus()
+                    If bolExisteDoc = True Then txtImp.Focus()
 
                 Case "1"
                     strDoc = "SELECT * FROM vwDoc WHERE aCve = " & PreparaStr(strClave)
@@ -120,6 +122,10 @@ Partial Public Class frmCxp_MovimientosMult
                     decImp = txtImp.Text
                 Catch ex As Exception
                     decImp = 0
+                    Beep()
+                    ErrorProv.SetError(txtImp, "Importe no valido")
+                    txtImp.Focus()
+                    Exit Sub
                 End Try
                 txtImp.Text = Format(decImp, "#,##0.00")
                 ErrorProv.SetError(txtImp, "")
@@ -231,7 +237,7 @@ Partial Public Class frmCxp_MovimientosMult
         Try
             dr1 = dasCdx.Tables("tabCdx").Rows(0)
         Catch ex As Exception
-
+            dr1 = Nothing
         End Try
 
         Try
@@ -282,8 +288,10 @@ Partial Public Class frmCxp_MovimientosMult
                     dapDoc.InsertCommand = New SqlCommand(strDoc, cnnBDCxp)
                     strDatos = strDoc
                     Actualiza_datosCxp()
+                    If bolErrDatosCxp Then Exit Sub
                 Catch ex As Exception
                     MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
                 Finally
                     dapDoc.Dispose()
                 End Try
@@ -383,12 +391,14 @@ Partial Public Class frmCxp_MovimientosMult
     End Sub
 
     Private Sub Actualiza_datosCxp()
+        bolErrDatosCxp = False
         Try
             cnnBDCxp.ConnectionString = modstrcnnBDCxp
             cnnBDCxp.Open()
             cmdDatos = New SqlCommand(strDatos, cnnBDCxp)
             cmdDatos.ExecuteNonQuery()
         Catch ex As Exception
+            bolErrDatosCxp = True
             MessageBox.Show("Error al actualizar datos:" & Err.Number & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cmdDatos.Dispose()
