@@ -117,7 +117,7 @@ Partial Public Class frmCxp_MovimientosMult
                     Try
                         lblPrv.Text = darPrv.GetString(2).Trim
                     Catch ex As Exception
-                        txtPrv.Text = ""
+                        lblPrv.Text = ""
                     End Try
 
                     Try
