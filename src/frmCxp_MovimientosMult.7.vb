@@ -7,6 +7,7 @@ Imports CrystalDecisions.CrystalReports.Engine
 Namespace TelveNix
 Partial Public Class frmCxp_MovimientosMult
     Inherits System.Windows.Forms.Form
+    Private bolDatosOk As Boolean
 #Region "Manejo de PolizaCargos"
     ''' <summary>
     ''' Posts the entry header to CntPol and then its detail lines to CntCdx. The key is the type,
@@ -35,7 +36,10 @@ Partial Public Class frmCxp_MovimientosMult
             modMesOpe = StrDup(2 - Len(modMesOpe.Trim), "0") & modMesOpe.Trim
             ' modTipo and modMesOpe must be set before this, because both go into the folio call.
             Selecciona_strIncFolio()
+            intFolio = 0
             Genera_folio()
+            ' A folio of 0 means the folio procedure did not return a number, so nothing is posted.
+            If intFolio = 0 Then Exit Try
             ' A folio above 999999 gives StrDup a negative count, which raises an error that the
             ' Catch below reports.
             strFolio = StrDup(6 - Len(intFolio.ToString.Trim), "0") & intFolio.ToString.Trim
@@ -92,10 +96,10 @@ Partial Public Class frmCxp_MovimientosMult
             dapPol.InsertCommand = New SqlCommand(strPol, cnnBDCnt)
             strDatos = strPol
             ' The header insert runs here through strDatos. Its errors are caught inside
-            ' Actualiza_DatosCnt, so the detail lines below are still attempted.
+            ' Actualiza_DatosCnt, and the detail lines below are attempted only when it succeeds.
             Actualiza_DatosCnt()
             ' The detail lines must follow the header, since they carry the same strClavePol.
-            Grabar_CdxCnt()
+            If bolDatosOk Then Grabar_CdxCnt()
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
@@ -187,11 +191,13 @@ Partial Public Class frmCxp_MovimientosMult
         End Select
     End Sub
     Private Sub Actualiza_DatosCnt()
+        bolDatosOk = False
         Try
             cnnBDCnt.ConnectionString = modstrcnnBDCnt
             cnnBDCnt.Open()
             cmdDatos = New SqlCommand(strDatos, cnnBDCnt)
             cmdDatos.ExecuteNonQuery()
+            bolDatosOk = True
         Catch ex As Exception
             MessageBox.Show("Error al actualizar datos: " & ex.Message, "Error",
                             MessageBoxButtons.OK, MessageBoxIcon.Stop)
@@ -384,6 +390,7 @@ Partial Public Class frmCxp_MovimientosMult
         Try
             dr1 = dasImporte.Tables("tabImporte").Rows(0)
         Catch ex As Exception
+            dr1 = Nothing
         End Try
         Try
             Try
@@ -421,6 +428,8 @@ Partial Public Class frmCxp_MovimientosMult
                 davImporte = dasImporte.Tables("tabImporte").DefaultView
             End If
         Catch ex As Exception
+            dasImporte = New DataSet
+            MessageBox.Show(ex.Message.ToString)
         Finally
             dapImporte.Dispose()
             dasImporte.Dispose()
