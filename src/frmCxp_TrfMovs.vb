@@ -523,10 +523,9 @@ Namespace TelveNix
                     dapDoc.InsertCommand = New SqlCommand(strDoc, cnnBDCxpAct)
                     strDatos = strDoc
                     Actualiza_DatosCxp()
-                    ' The counter goes up after every attempt, including rows whose insert failed
-                    ' and was reported as a duplicate, so the final total counts attempts rather
-                    ' than stored rows.
-                    intKont += 1
+                    ' The counter goes up only when the insert succeeded, so the final total counts
+                    ' stored rows.
+                    If bolCierreAnual Then intKont += 1
                 Next
                 cnnBDCxpAct.Close()
                 cnnBDCxpAct.Dispose()
@@ -677,7 +676,7 @@ Namespace TelveNix
                     dapDoc.InsertCommand = New SqlCommand(strDoc, cnnBDCxpAct)
                     strDatos = strDoc
                     Actualiza_DatosCxp()
-                    intKont += 1
+                    If bolCierreAnual Then intKont += 1
                 Next
                 cnnBDCxpAct.Close()
                 cnnBDCxpAct.Dispose()
@@ -711,8 +710,9 @@ Namespace TelveNix
         End Sub
 
         ''' <summary>
-        ''' Runs strDatos on cnnBDCxpAct, which the caller must have opened; every failure is
-        ''' reported as a duplicate document and the caller's loop continues.
+        ''' Runs strDatos on cnnBDCxpAct, which the caller must have opened; a key violation is
+        ''' reported as a duplicate document, any other failure with its message, and the
+        ''' caller's loop continues.
         ''' </summary>
         Private Sub Actualiza_DatosCxp()
             Try
@@ -720,7 +720,11 @@ Namespace TelveNix
                 cmdDatos.ExecuteNonQuery()
                 bolCierreAnual = True
             Catch ex As Exception
-                MessageBox.Show("DOCUMENTO " + strDocA + " DUPLICADO " + strPrvA + " " + strNomA.Trim)
+                If TypeOf ex Is SqlException AndAlso (CType(ex, SqlException).Number = 2627 OrElse CType(ex, SqlException).Number = 2601) Then
+                    MessageBox.Show("DOCUMENTO " + strDocA + " DUPLICADO " + strPrvA + " " + strNomA.Trim)
+                Else
+                    MessageBox.Show("Error al actualizar datos: " + ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End If
                 bolCierreAnual = False
             Finally
                 cmdDatos.Dispose()
