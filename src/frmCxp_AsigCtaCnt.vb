@@ -493,7 +493,7 @@ Public Class frmCxp_AsigCtaCnt
         Finally
             cmdDepCta.Dispose()
             dapDepCta.Dispose()
-            darDepCta.Close()
+            If darDepCta IsNot Nothing Then darDepCta.Close()
             cnnBDDepCta.Close()
             cnnBDDepCta.Dispose()
         End Try

@@ -963,7 +963,7 @@ Public Class frmCxp_ConsultarAntiguedad
         Finally
             cmdPrv.Dispose()
             dapPrv.Dispose()
-            darPrv.Close()
+            If darPrv IsNot Nothing Then darPrv.Close()
             cnnBDOpePrv.Close()
             cnnBDOpePrv.Dispose()
         End Try
@@ -1236,7 +1236,7 @@ Public Class frmCxp_ConsultarAntiguedad
         Finally
             cmdGpo.Dispose()
             dapGpo.Dispose()
-            darGpo.Close()
+            If darGpo IsNot Nothing Then darGpo.Close()
             cnnBDOpeGpo.Close()
             cnnBDOpeGpo.Dispose()
         End Try
@@ -1268,7 +1268,7 @@ Public Class frmCxp_ConsultarAntiguedad
         Finally
             cmdSel.Dispose()
             dapSel.Dispose()
-            darSel.Close()
+            If darSel IsNot Nothing Then darSel.Close()
             cnnBDOpeSel.Close()
             cnnBDOpeSel.Dispose()
         End Try

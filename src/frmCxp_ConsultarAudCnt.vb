@@ -255,7 +255,7 @@ Public Class frmCxp_ConsultarAudCnt
             dapPol.Dispose()
             ' The reader is closed on every call so the next ExecuteReader on the same connection
             ' can run.
-            darPol.Close()
+            If darPol IsNot Nothing Then darPol.Close()
         End Try
     End Sub
 
@@ -451,7 +451,7 @@ Public Class frmCxp_ConsultarAudCnt
         Finally
             cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDCxpDoc.Close()
             cnnBDCxpDoc.Dispose()
         End Try

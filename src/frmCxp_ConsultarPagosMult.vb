@@ -582,7 +582,7 @@ Public Class frmCxp_ConsultarPagosMult
         Finally
             cmdPrv.Dispose()
             dapPrv.Dispose()
-            darPrv.Close()
+            If darPrv IsNot Nothing Then darPrv.Close()
             cnnBDOpePrv.Close()
             cnnBDOpePrv.Dispose()
         End Try

@@ -500,7 +500,7 @@ Partial Public Class frmCxp_ManBorCdx
         Finally
             cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDCxpDoc.Close()
             cnnBDCxpDoc.Dispose()
         End Try

@@ -135,7 +135,7 @@ Partial Public Class frmCxp_ManBorCdx : Inherits System.Windows.Forms.Form
             'SE DESCARGAN LOS DROIVERS Y SE COMPACTA LA MEMORIA
             cmdCnt.Dispose()
             dapCnt.Dispose()
-            darCnt.Close()
+            If darCnt IsNot Nothing Then darCnt.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
 
@@ -277,7 +277,7 @@ Partial Public Class frmCxp_ManBorCdx : Inherits System.Windows.Forms.Form
 
             cmdPol.Dispose()
             dapPol.Dispose()
-            darPol.Close()
+            If darPol IsNot Nothing Then darPol.Close()
             cnnBDCxpPol.Close()
             cnnBDCxpPol.Dispose()
 
@@ -351,7 +351,7 @@ Partial Public Class frmCxp_ManBorCdx : Inherits System.Windows.Forms.Form
         Finally
             cmdPag.Dispose()
             dapPag.Dispose()
-            darPag.Close()
+            If darPag IsNot Nothing Then darPag.Close()
             cnnBDCxpPag.Close()
             cnnBDCxpPag.Dispose()
         End Try
@@ -656,7 +656,7 @@ Partial Public Class frmCxp_ManBorCdx : Inherits System.Windows.Forms.Form
             'SE DESCARGAN LOS DROIVERS Y SE COMPACTA LA MEMORIA
             cmdCnt.Dispose()
             dapCnt.Dispose()
-            darCnt.Close()
+            If darCnt IsNot Nothing Then darCnt.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
 

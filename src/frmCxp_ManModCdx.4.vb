@@ -696,7 +696,7 @@ Partial Public Class frmCxp_ManModCdx
         Finally
             cmdCnt.Dispose()
             dapCnt.Dispose()
-            darCnt.Close()
+            If darCnt IsNot Nothing Then darCnt.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -741,7 +741,7 @@ Partial Public Class frmCxp_ManModCdx
         Finally
             cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDCxpDoc.Close()
             cnnBDCxpDoc.Dispose()
         End Try
@@ -841,7 +841,7 @@ Partial Public Class frmCxp_ManModCdx
         Finally
             cmdTip.Dispose()
             dapTip.Dispose()
-            darTip.Close()
+            If darTip IsNot Nothing Then darTip.Close()
             cnnBDCxpTip.Close()
             cnnBDCxpTip.Dispose()
         End Try
@@ -880,7 +880,7 @@ Partial Public Class frmCxp_ManModCdx
         Finally
             cmdNat.Dispose()
             dapNat.Dispose()
-            darNat.Close()
+            If darNat IsNot Nothing Then darNat.Close()
             cnnBDCxpNat.Close()
             cnnBDCxpNat.Dispose()
         End Try
@@ -932,7 +932,7 @@ Partial Public Class frmCxp_ManModCdx
         Finally
             cmdBan.Dispose()
             dapBan.Dispose()
-            darBan.Close()
+            If darBan IsNot Nothing Then darBan.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try

@@ -62,7 +62,7 @@ Partial Public Class frmCxp_ManModCdx
         Finally
             cmdPrv.Dispose()
             dapPrv.Dispose()
-            darPrv.Close()
+            If darPrv IsNot Nothing Then darPrv.Close()
             cnnBDOpePrv.Close()
             cnnBDOpePrv.Dispose()
         End Try
@@ -90,7 +90,7 @@ Partial Public Class frmCxp_ManModCdx
         Finally
             cmdPrv.Dispose()
             dapPrv.Dispose()
-            darPrv.Close()
+            If darPrv IsNot Nothing Then darPrv.Close()
             cnnBDOpePrv.Close()
             cnnBDOpePrv.Dispose()
         End Try
@@ -119,7 +119,7 @@ Partial Public Class frmCxp_ManModCdx
         Finally
             cmdPrv.Dispose()
             dapPrv.Dispose()
-            darPrv.Close()
+            If darPrv IsNot Nothing Then darPrv.Close()
             cnnBDOpePrv.Close()
             cnnBDOpePrv.Dispose()
         End Try
@@ -163,7 +163,7 @@ Partial Public Class frmCxp_ManModCdx
         Finally
             cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDCxpDoc.Close()
             cnnBDCxpDoc.Dispose()
         End Try

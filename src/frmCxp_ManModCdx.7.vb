@@ -90,7 +90,7 @@ Partial Public Class frmCxp_ManModCdx
         Finally
             cmdPol.Dispose()
             dapPol.Dispose()
-            darPol.Close()
+            If darPol IsNot Nothing Then darPol.Close()
             cnnBDCxpPol.Close()
             cnnBDCxpPol.Dispose()
         End Try
@@ -293,7 +293,7 @@ Partial Public Class frmCxp_ManModCdx
         Finally
             cmdCuenta.Dispose()
             dapCuenta.Dispose()
-            darCuenta.Close()
+            If darCuenta IsNot Nothing Then darCuenta.Close()
         End Try
 
     End Sub

@@ -59,7 +59,7 @@ Partial Public Class frmCxp_Movimientos
         Finally
             cmdCnt.Dispose()
             dapCnt.Dispose()
-            darCnt.Close()
+            If darCnt IsNot Nothing Then darCnt.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -204,7 +204,7 @@ Partial Public Class frmCxp_Movimientos
         Finally
             cmdBan.Dispose()
             dapBan.Dispose()
-            darBan.Close()
+            If darBan IsNot Nothing Then darBan.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -358,7 +358,7 @@ Partial Public Class frmCxp_Movimientos
         Finally
             cmdAlm.Dispose()
             dapAlm.Dispose()
-            darAlm.Close()
+            If darAlm IsNot Nothing Then darAlm.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -414,7 +414,7 @@ Partial Public Class frmCxp_Movimientos
         Finally
             cmdTipPol.Dispose()
             dapTipPol.Dispose()
-            darTipPol.Close()
+            If darTipPol IsNot Nothing Then darTipPol.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -583,7 +583,7 @@ Partial Public Class frmCxp_Movimientos
         Finally
             cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDCxpDoc.Close()
             cnnBDCxpDoc.Dispose()
         End Try

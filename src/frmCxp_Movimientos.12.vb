@@ -237,7 +237,7 @@ Partial Public Class frmCxp_Movimientos
         Finally
             cmdCuenta.Dispose()
             dapCuenta.Dispose()
-            darCuenta.Close()
+            If darCuenta IsNot Nothing Then darCuenta.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -265,7 +265,7 @@ Partial Public Class frmCxp_Movimientos
         Finally
             cmdCuenta.Dispose()
             dapCuenta.Dispose()
-            darCuenta.Close()
+            If darCuenta IsNot Nothing Then darCuenta.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -381,7 +381,7 @@ Partial Public Class frmCxp_Movimientos
         Finally
             cmdCuenta.Dispose()
             dapCuenta.Dispose()
-            darCuenta.Close()
+            If darCuenta IsNot Nothing Then darCuenta.Close()
         End Try
     End Sub
 
@@ -523,7 +523,7 @@ Partial Public Class frmCxp_Movimientos
         Finally
             cmdCdx2.Dispose()
             dapCdx2.Dispose()
-            darCdx2.Close()
+            If darCdx2 IsNot Nothing Then darCdx2.Close()
             cnnBDCnt2.Close()
             cnnBDCnt2.Dispose()
         End Try

@@ -49,7 +49,7 @@ Partial Public Class frmCxp_Movimientos
         Finally
             cmdOpe.Dispose()
             dapOpe.Dispose()
-            darOpe.Close()
+            If darOpe IsNot Nothing Then darOpe.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -154,7 +154,7 @@ Partial Public Class frmCxp_Movimientos
         Finally
             cmdCuenta.Dispose()
             dapCuenta.Dispose()
-            darCuenta.Close()
+            If darCuenta IsNot Nothing Then darCuenta.Close()
         End Try
 
 
@@ -185,7 +185,7 @@ Partial Public Class frmCxp_Movimientos
         Finally
             cmdCuenta.Dispose()
             dapCuenta.Dispose()
-            darCuenta.Close()
+            If darCuenta IsNot Nothing Then darCuenta.Close()
         End Try
 
         cnnBDCnt.Close()

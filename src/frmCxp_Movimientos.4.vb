@@ -235,7 +235,7 @@ Partial Public Class frmCxp_Movimientos
         Finally
             cmdCuenta.Dispose()
             dapCuenta.Dispose()
-            darCuenta.Close()
+            If darCuenta IsNot Nothing Then darCuenta.Close()
         End Try
 
     End Sub

@@ -188,7 +188,7 @@ Partial Public Class frmCxp_Movimientos
         Finally
             cmdPrv.Dispose()
             dapPrv.Dispose()
-            darPrv.Close()
+            If darPrv IsNot Nothing Then darPrv.Close()
             cnnBDOpePrv.Close()
             cnnBDOpePrv.Dispose()
         End Try
@@ -229,7 +229,7 @@ Partial Public Class frmCxp_Movimientos
         Finally
             cmdZon.Dispose()
             dapZon.Dispose()
-            darZon.Close()
+            If darZon IsNot Nothing Then darZon.Close()
             cnnBDOpeZon.Close()
             cnnBDOpeZon.Dispose()
         End Try
@@ -264,7 +264,7 @@ Partial Public Class frmCxp_Movimientos
         Finally
             cmdIvaPrv.Dispose()
             dapIvaPrv.Dispose()
-            darIvaPrv.Close()
+            If darIvaPrv IsNot Nothing Then darIvaPrv.Close()
             cnnBDOpeIvaPrv.Close()
             cnnBDOpeIvaPrv.Dispose()
         End Try
@@ -347,7 +347,7 @@ Partial Public Class frmCxp_Movimientos
         Finally
             cmdTip.Dispose()
             dapTip.Dispose()
-            darTip.Close()
+            If darTip IsNot Nothing Then darTip.Close()
             cnnBDCxpTip.Close()
             cnnBDCxpTip.Dispose()
         End Try
@@ -382,7 +382,7 @@ Partial Public Class frmCxp_Movimientos
         Finally
             cmdNat.Dispose()
             dapNat.Dispose()
-            darNat.Close()
+            If darNat IsNot Nothing Then darNat.Close()
             cnnBDCxpNat.Close()
             cnnBDCxpNat.Dispose()
         End Try
@@ -422,7 +422,7 @@ Partial Public Class frmCxp_Movimientos
         Finally
             cmdCiudades.Dispose()
             dapCiudades.Dispose()
-            darCiudades.Close()
+            If darCiudades IsNot Nothing Then darCiudades.Close()
             cnnBDOpeCiu.Close()
             cnnBDOpeCiu.Dispose()
         End Try

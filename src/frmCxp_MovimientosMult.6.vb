@@ -81,7 +81,7 @@ Partial Public Class frmCxp_MovimientosMult
             ''PASO 3: Liberar recursos
             cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDCxpDoc.Close()
             cnnBDCxpDoc.Dispose()
 
@@ -182,7 +182,7 @@ Partial Public Class frmCxp_MovimientosMult
             ''PASO 3: Liberar recursos
             cmdPrv.Dispose()
             dapPrv.Dispose()
-            darPrv.Close()
+            If darPrv IsNot Nothing Then darPrv.Close()
             cnnBDOpePrv.Close()
             cnnBDOpePrv.Dispose()
         End Try
@@ -252,7 +252,7 @@ Partial Public Class frmCxp_MovimientosMult
             ''PASO 3: Liberar recursos
             cmdTip.Dispose()
             dapTip.Dispose()
-            darTip.Close()
+            If darTip IsNot Nothing Then darTip.Close()
             cnnBDCxpTip.Close()
             cnnBDCxpTip.Dispose()
 
@@ -292,7 +292,7 @@ Partial Public Class frmCxp_MovimientosMult
             ''PASO 3: Liberar recursos
             cmdNat.Dispose()
             dapNat.Dispose()
-            darNat.Close()
+            If darNat IsNot Nothing Then darNat.Close()
             cnnBDCxpNat.Close()
             cnnBDCxpNat.Dispose()
 
@@ -333,7 +333,7 @@ Partial Public Class frmCxp_MovimientosMult
             ''PASO 3: Liberar recursos
             cmdCiudades.Dispose()
             dapCiudades.Dispose()
-            darCiudades.Close()
+            If darCiudades IsNot Nothing Then darCiudades.Close()
             cnnBDOpeCiu.Close()
             cnnBDOpeCiu.Dispose()
 

@@ -296,7 +296,7 @@ Partial Public Class frmCxp_MovimientosMult
         Finally
             cmdCnt.Dispose()
             dapCnt.Dispose()
-            darCnt.Close()
+            If darCnt IsNot Nothing Then darCnt.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -492,7 +492,7 @@ Partial Public Class frmCxp_MovimientosMult
         Finally
             cmdTipPol.Dispose()
             dapTipPol.Dispose()
-            darTipPol.Close()
+            If darTipPol IsNot Nothing Then darTipPol.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try

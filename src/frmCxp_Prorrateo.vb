@@ -487,7 +487,7 @@ Public Class frmCxp_Prorrateo
         Finally
             cmdPdv.Dispose()
             dapPdv.Dispose()
-            darPdv.Close()
+            If darPdv IsNot Nothing Then darPdv.Close()
             cnnBDCxp.Close()
             cnnBDCxp.Dispose()
         End Try
@@ -740,7 +740,7 @@ Public Class frmCxp_Prorrateo
         Finally
             cmdCuenta.Dispose()
             dapCuenta.Dispose()
-            darCuenta.Close()
+            If darCuenta IsNot Nothing Then darCuenta.Close()
         End Try
 
         'Encontrar el ampliado mensual
@@ -768,7 +768,7 @@ Public Class frmCxp_Prorrateo
         Finally
             cmdCuenta.Dispose()
             dapCuenta.Dispose()
-            darCuenta.Close()
+            If darCuenta IsNot Nothing Then darCuenta.Close()
         End Try
 
         cnnBDCnt.Close()

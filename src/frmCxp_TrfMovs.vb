@@ -553,7 +553,7 @@ Namespace TelveNix
             Finally
                 cmdDoc.Dispose()
                 dapDoc.Dispose()
-                darDoc.Close()
+                If darDoc IsNot Nothing Then darDoc.Close()
             End Try
         End Sub
 
@@ -704,7 +704,7 @@ Namespace TelveNix
             Finally
                 cmdDoc.Dispose()
                 dapDoc.Dispose()
-                darDoc.Close()
+                If darDoc IsNot Nothing Then darDoc.Close()
             End Try
 
         End Sub
