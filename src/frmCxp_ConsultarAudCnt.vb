@@ -284,6 +284,7 @@ Public Class frmCxp_ConsultarAudCnt
                 Try
                     dr2 = dasCdx.Tables("tabCdx").Rows(0)
                 Catch ex As Exception
+                    dr2 = Nothing
                 End Try
                 Try
                     decAbo = dr2("aHab")
@@ -293,6 +294,7 @@ Public Class frmCxp_ConsultarAudCnt
                 ' Example: aImp 1,000.00 and summed credits 400.00 give a saldo of 600.00.
                 decSal = decCar - decAbo
             Catch ex As Exception
+                Continue For
             End Try
             dr1("aAbo") = decAbo
             dr1("aSal") = decSal

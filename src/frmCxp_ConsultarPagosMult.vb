@@ -373,7 +373,7 @@ Public Class frmCxp_ConsultarPagosMult
                 Try
                     dr2 = dasCdx.Tables("tabCdx").Rows(0)
                 Catch ex As Exception
-                    'Continuate
+                    dr2 = Nothing
                 End Try
                 Try
                     decCar = CDec(dr2.Item("aDeb"))
@@ -386,6 +386,7 @@ Public Class frmCxp_ConsultarPagosMult
                 decSal = decAbo - decCar
 
             Catch ex As Exception
+                Continue For
             End Try
             dr1.Item("aAbo") = decCar
             dr1.Item("aSal") = decSal
