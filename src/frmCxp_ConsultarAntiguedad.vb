@@ -1171,13 +1171,12 @@ Public Class frmCxp_ConsultarAntiguedad
                 cmdFec = New SqlClient.SqlCommand(strFec, cnnBDCxpFec)
                 Try
                     ' MIN and MAX return DBNull when CxpCdx is empty; the assignment then throws
-                    ' and the picker falls back to today. datFecha1 is only set on success, so in
-                    ' that case it keeps its earlier value.
+                    ' and the picker and datFecha1 fall back to today.
                     dtpFechaIni.Value = cmdFec.ExecuteScalar()
                     datFecha1 = dtpFechaIni.Value
                 Catch ex As Exception
                     dtpFechaIni.Value = Today.Date
-                    datFecha2 = Today.Date
+                    datFecha1 = Today.Date
                 End Try
 
                 strFec = "SELECT MAX(CxpCdx_Fec) FROM CxpCdx"

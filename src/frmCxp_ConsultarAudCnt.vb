@@ -605,7 +605,7 @@ Public Class frmCxp_ConsultarAudCnt
                 datFecha1 = dtpFechaIni.Value
             Catch ex As Exception
                 dtpFechaIni.Value = Today.Date
-                datFecha2 = Today.Date
+                datFecha1 = Today.Date
             End Try
 
             strFec = "SELECT MAX(CxpCdx_Fec) FROM CxpCdx"

@@ -849,7 +849,7 @@ Public Class frmCxp_ConsultarCdx
                 datFecha1 = dtpFechaIni.Value
             Catch ex As Exception
                 dtpFechaIni.Value = Today.Date
-                datFecha2 = Today.Date
+                datFecha1 = Today.Date
             End Try
             strFec = "SELECT MAX(CxpCdx_Fec) FROM CxpCdx"
             cmdFec = New SqlClient.SqlCommand(strFec, cnnBDCxpFec)
