@@ -212,7 +212,7 @@ Public Class frmCxp_ConsultarAntiguedad
     End Sub
 
     Private Sub txtImp_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtImp.LostFocus
-        If Len(txtImp.Text) = 0 Then Exit Sub
+        If Not IsNumeric(txtImp.Text) Then Exit Sub
         ' While the blank operator is selected, an amount alone does not filter.
         If cmbSigno.SelectedIndex = 0 Then Exit Sub
         txtImp.Text = Format(CDec(txtImp.Text), "#,##0.00")
@@ -221,7 +221,7 @@ Public Class frmCxp_ConsultarAntiguedad
 
     Private Sub txtImp_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtImp.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
-            If Len(txtImp.Text) <> 0 Then
+            If IsNumeric(txtImp.Text) Then
                 If cmbSigno.SelectedIndex = 0 Then Exit Sub
                 txtImp.Text = Format(CDec(txtImp.Text), "#,##0.00")
                 Call Procesa_grid()
@@ -867,7 +867,7 @@ Public Class frmCxp_ConsultarAntiguedad
         ' Index 0 is the blank entry and means no balance filter. Any other entry is used verbatim
         ' as the comparison operator.
         If cmbSigno.SelectedIndex <> 0 Then
-            If Len(txtImp.Text) <> 0 Then
+            If IsNumeric(txtImp.Text) Then
                 strFilSal = "(aSal " & cmbSigno.Text & _
                 PreparaStr(CStr(CDec(txtImp.Text))) & ")"
             End If
@@ -914,7 +914,7 @@ Public Class frmCxp_ConsultarAntiguedad
 
         ' The amount is reformatted with thousands separators. CDec must still parse this text on
         ' the next pass and when printing.
-        If Len(txtImp.Text) <> 0 Then txtImp.Text = Format(CDec(txtImp.Text), "#,##0.00")
+        If IsNumeric(txtImp.Text) Then txtImp.Text = Format(CDec(txtImp.Text), "#,##0.00")
     End Sub
 
     Private Sub Inactivar_campos()
@@ -1592,7 +1592,7 @@ Public Class frmCxp_ConsultarAntiguedad
             modFiltros = modFiltros & "Del " & dtpFechaIni.Value.ToShortDateString & " al " & dtpFechaFin.Value.ToShortDateString
 
             If cmbSigno.SelectedIndex <> 0 Then
-                If Len(txtImp.Text) <> 0 Then
+                If IsNumeric(txtImp.Text) Then
                     modFiltros = modFiltros & ",  Saldo " & cmbSigno.Text & " " & Format(CDec(txtImp.Text), "#,##0.00")
                 End If
             End If

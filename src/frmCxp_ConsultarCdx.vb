@@ -165,11 +165,10 @@ Public Class frmCxp_ConsultarCdx
     Private Sub txtImp_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtImp.LostFocus
 
         ' Both a comparison sign and an amount are needed before refiltering; index 0 of cmbSigno
-        ' is the empty sign.
-        If Len(txtImp.Text) = 0 Then Exit Sub
+        ' is the empty sign. Text that is not a number, such as a lone "-" or ".", which KeyPress
+        ' lets through, counts as no amount.
+        If Not IsNumeric(txtImp.Text) Then Exit Sub
         If cmbSigno.SelectedIndex = 0 Then Exit Sub
-        ' CDec throws on text that is not a number, such as a lone "-" or ".", which KeyPress lets
-        ' through.
         txtImp.Text = Format(CDec(txtImp.Text), "#,##0.00")
         Procesa_grid()
 
@@ -178,7 +177,7 @@ Public Class frmCxp_ConsultarCdx
     Private Sub txtImp_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtImp.KeyDown
 
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
-            If Len(txtImp.Text) = 0 Then Exit Sub
+            If Not IsNumeric(txtImp.Text) Then Exit Sub
             If cmbSigno.SelectedIndex = 0 Then Exit Sub
             txtImp.Text = Format(CDec(txtImp.Text), "#,##0.00")
             Procesa_grid()
@@ -582,7 +581,7 @@ Public Class frmCxp_ConsultarCdx
         ' it can name (aNom, aPrv, aFec, aDoc, aDeb, aHab) must also exist in that view. aSta is
         ' added only to davDoc and is not part of it.
         modStrFiltro = strFiltro
-        If Len(txtImp.Text) <> 0 Then txtImp.Text = Format(CDec(txtImp.Text), "#,##0.00")
+        If IsNumeric(txtImp.Text) Then txtImp.Text = Format(CDec(txtImp.Text), "#,##0.00")
 
     End Sub
 
@@ -976,7 +975,7 @@ Public Class frmCxp_ConsultarCdx
             If cmbSigno.SelectedIndex <> 0 Then
                 ' The amount condition appears in the header only when both a sign and an amount
                 ' are given.
-                If Len(txtImp.Text) <> 0 Then modFiltros = modFiltros + ",  " + "Saldo" + " " + cmbSigno.Text + " " + Format(CDec(txtImp.Text), "#,##0.00")
+                If IsNumeric(txtImp.Text) Then modFiltros = modFiltros + ",  " + "Saldo" + " " + cmbSigno.Text + " " + Format(CDec(txtImp.Text), "#,##0.00")
             End If
             If txtPrv.Text <> "" Then
                 ' If the provider lookup fails, the provider is left out of the header.

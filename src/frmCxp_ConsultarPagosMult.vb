@@ -467,7 +467,7 @@ Public Class frmCxp_ConsultarPagosMult
         ' amount typed. Example with a dot decimal separator: ">" and "1,500.00" give "(aSal
         ' >'1500.00')".
         If cmbSigno.SelectedIndex <> 0 Then
-            If Len(txtImp.Text) Then
+            If IsNumeric(txtImp.Text) Then
                 strFilSal = "(aSal " & cmbSigno.Text & PreparaStr(CDec(txtImp.Text)) & ")"
             End If
         End If
@@ -495,7 +495,7 @@ Public Class frmCxp_ConsultarPagosMult
 
         ' Reformatting comes after the filter is built, so the filter uses the parsed value; the
         ' text with thousands separators is parsed again on the next pass.
-        If Len(txtImp.Text) Then
+        If IsNumeric(txtImp.Text) Then
             txtImp.Text = Format(CDec(txtImp.Text), "#,##0.00")
         End If
 

@@ -65,7 +65,7 @@ Partial Public Class frmCxp_ManBorCdx
     Private Sub txtImp_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtImp.LostFocus
         ' The amount filter applies only when a comparison sign is chosen (not the first combo
         ' entry) and the box is not empty. 1234.5 is shown as "1,234.50".
-        If Len(txtImp.Text) <> 0 AndAlso cmbSigno.SelectedIndex <> 0 Then
+        If IsNumeric(txtImp.Text) AndAlso cmbSigno.SelectedIndex <> 0 Then
             txtImp.Text = Format(CDec(txtImp.Text), "#,##0.00")
             Procesa_grid()
         End If
@@ -73,7 +73,7 @@ Partial Public Class frmCxp_ManBorCdx
 
     Private Sub txtImp_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtImp.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
-            If Len(txtImp.Text) <> 0 AndAlso cmbSigno.SelectedIndex <> 0 Then
+            If IsNumeric(txtImp.Text) AndAlso cmbSigno.SelectedIndex <> 0 Then
                 txtImp.Text = Format(CDec(txtImp.Text), "#,##0.00")
                 Procesa_grid()
             End If

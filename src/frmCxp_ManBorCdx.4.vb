@@ -379,7 +379,7 @@ Partial Public Class frmCxp_ManBorCdx
         davDoc.RowFilter = strFiltro
         modStrFiltro = strFiltro
 
-        If Len(txtImp.Text) <> 0 Then
+        If IsNumeric(txtImp.Text) Then
             txtImp.Text = Format((CDec(txtImp.Text)), "#,##0.00")
         End If
 

@@ -74,10 +74,9 @@ Partial Public Class frmCxp_ManBorCdx
                 modFiltros = strMsg
                 modFiltros &= " - Del " & Me.dtpFechaIni.Value.ToShortDateString & " al " & Me.dtpFechaFin.Value.ToShortDateString
 
-                ' Index 0 means no balance filter, and an empty amount adds nothing. A non-numeric
-                ' amount makes CDec throw, and the Catch ends the print with no report.
+                ' Index 0 means no balance filter, and an empty or non-numeric amount adds nothing.
                 If Me.cmbSigno.SelectedIndex <> 0 Then
-                    If Len(Me.txtImp.Text) Then
+                    If IsNumeric(Me.txtImp.Text) Then
                         modFiltros &= ",  Saldo " & Me.cmbSigno.Text & " " & Format(CDec(Me.txtImp.Text), "#,##0.00")
                     End If
                 End If

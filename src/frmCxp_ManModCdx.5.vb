@@ -576,7 +576,7 @@ Partial Public Class frmCxp_ManModCdx
 
         ' The applied filter is kept in modStrFiltro.
         modStrFiltro = strFiltro
-        If Len(txtImp.Text) <> 0 Then
+        If IsNumeric(txtImp.Text) Then
             txtImp.Text = Format(CDec(txtImp.Text), "#,##0.00")
         End If
 

@@ -342,10 +342,9 @@ Partial Public Class frmCxp_ManModCdx
                              Me.dtpFechaIni.Value.ToShortDateString & _
                              " al " & Me.dtpFechaFin.Value.ToShortDateString
                 ' The amount appears in the filter text only when a sign other than the first
-                ' entry is chosen and an amount is typed. A non-numeric amount makes CDec throw,
-                ' the Catch shows the error, and no report is shown.
+                ' entry is chosen and a numeric amount is typed.
                 If cmbSigno.SelectedIndex <> 0 Then
-                    If Len(Me.txtImp.Text) <> 0 Then
+                    If IsNumeric(Me.txtImp.Text) Then
                         modFiltros = modFiltros & ",  Saldo " & cmbSigno.Text & " " & _
                         Format(CDec(txtImp.Text), "#,##0.00")
                     End If
