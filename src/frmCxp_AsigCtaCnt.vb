@@ -327,8 +327,8 @@ Public Class frmCxp_AsigCtaCnt
     Private Sub Ejecuta_Proceso()
         ' LIKE with a trailing * is a prefix match, so txtCta "51" keeps the accounts that start
         ' with 51.
-        strFilCta = "(aCta LIKE " & PreparaStr(EscapaLike(txtCta.Text) & "*") & ")"
-        strFilNombre = "(aNom LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
+        strFilCta = "(aCta LIKE " & PreparaStr(Escapa_like(txtCta.Text) & "*") & ")"
+        strFilNombre = "(aNom LIKE " & PreparaStr(Escapa_like(txtNombre.Text) & "*") & ")"
         ' aRub is the first character of the account key: 1 to 3 count as balance, 4 and 5 as
         ' results.
         strFilBal = "(aRub = '1' OR aRub = '2' OR aRub = '3')"
@@ -529,18 +529,6 @@ Public Class frmCxp_AsigCtaCnt
         End If
         strValor = Replace(strValor, "'", "''")
         Return "'" & strValor.Trim & "'"
-    End Function
-    Private Function EscapaLike(ByVal strValor As String) As String
-        Dim sb As New System.Text.StringBuilder
-        For Each c As Char In strValor
-            Select Case c
-                Case "*"c, "%"c, "["c, "]"c
-                    sb.Append("[").Append(c).Append("]")
-                Case Else
-                    sb.Append(c)
-            End Select
-        Next
-        Return sb.ToString
     End Function
     ''' <summary>
     ''' Returns "" when the connection opens or is already open, otherwise the error message.

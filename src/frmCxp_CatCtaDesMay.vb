@@ -130,11 +130,11 @@ Public Class frmCxp_CatCtaDesMay
     Private Sub Ejecuta_Proceso()
         'Campo Cta
         strFilCta = "(aCta LIKE " & _
-        PreparaStr(txtCta.Text _
+        PreparaStr(Escapa_like(txtCta.Text) _
         & "*") & ")"
         'Campo nombre
         strFilNombre = "(aNom LIKE " & "'*" & _
-        Replace(EscapaLike(Me.txtNombre.Text), "'", "''") & "*')"
+        Replace(Escapa_like(Me.txtNombre.Text), "'", "''") & "*')"
 
         ' aRub holds the first character of the account key. Keys starting with 1 to 3 count as
         ' balance accounts and those starting with 4 or 5 as income accounts.
@@ -173,17 +173,6 @@ Public Class frmCxp_CatCtaDesMay
         modStrFiltro = strFiltro
 
     End Sub
-    Private Function EscapaLike(ByVal strValor As String) As String
-        Dim sb As New System.Text.StringBuilder
-        For Each c As Char In strValor
-            If c = "*"c OrElse c = "%"c OrElse c = "["c OrElse c = "]"c Then
-                sb.Append("[").Append(c).Append("]")
-            Else
-                sb.Append(c)
-            End If
-        Next
-        Return sb.ToString
-    End Function
     Private Sub Inactivar_campos()
         grdCuenta.Enabled = False
         NuevoToolStripButton.Enabled = False

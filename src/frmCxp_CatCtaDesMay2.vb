@@ -244,8 +244,8 @@ Public Class frmCxp_CatCtaDesMay2
     Private Sub Ejecuta_Proceso()
 
         ' The appended "*" means PreparaStr never returns NULL here.
-        strFilCta = "(aCta LIKE " + PreparaStr(txtCta.Text + "*") + ")"
-        strFilNombre = "(aNom LIKE " + Chr(39) + "*" & Replace(txtNombre.Text, "'", "''") & "*" + Chr(39) + ")"
+        strFilCta = "(aCta LIKE " + PreparaStr(Escapa_like(txtCta.Text) + "*") + ")"
+        strFilNombre = "(aNom LIKE " + Chr(39) + "*" & Replace(Escapa_like(txtNombre.Text), "'", "''") & "*" + Chr(39) + ")"
 
         ' aRub is the first character of the account code: 1-3 are balance accounts and 4-5 are
         ' result accounts.

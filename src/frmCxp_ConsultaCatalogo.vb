@@ -105,7 +105,7 @@ Public Class frmCxp_ConsultaCatalogo
         If txtNombre.Text = "" Then
             davCat.RowFilter = ""
         Else
-            davCat.RowFilter = "(" & ColumnaNombre & " LIKE '*" & Escapa_like(txtNombre.Text) & "*')"
+            davCat.RowFilter = "(" & ColumnaNombre & " LIKE '*" & Replace(Escapa_like(txtNombre.Text), "'", "''") & "*')"
         End If
         Enlaza_grid()
     End Sub
@@ -114,21 +114,6 @@ Public Class frmCxp_ConsultaCatalogo
         If davCat.Count > 0 Then grdCat.DataSource = davCat
         Cuenta_registros()
     End Sub
-
-    ''' <summary>
-    ''' Makes typed text literal inside a RowFilter LIKE: quotes doubled, and * % [ ] in brackets.
-    ''' </summary>
-    Private Function Escapa_like(ByVal strValor As String) As String
-        Dim sb As New System.Text.StringBuilder
-        For Each c As Char In strValor
-            Select Case c
-                Case "'"c : sb.Append("''")
-                Case "*"c, "%"c, "["c, "]"c : sb.Append("[").Append(c).Append("]")
-                Case Else : sb.Append(c)
-            End Select
-        Next
-        Return sb.ToString
-    End Function
 
     Private Sub Cuenta_registros()
         lblReg.Text = davCat.Count.ToString & " registros"

@@ -855,7 +855,7 @@ Public Class frmCxp_ConsultarAntiguedad
     Private Sub Ejecuta_Proceso()
         ' Single quotes are doubled for the RowFilter literal. The leading and trailing * match
         ' the text anywhere in the name.
-        strFilNombre = "(aNom LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        strFilNombre = "(aNom LIKE '*" & Replace(Escapa_like(txtNombre.Text), "'", "''") & "*')"
         strFilPrv = "(aPrv = " & PreparaStr(txtPrv.Text.Trim()) & ")"
         strFilGpo = "(aGpo = " & PreparaStr(txtGpo.Text) & ")"
         ' aSel holds one character per selection, and the filter keeps suppliers whose character

@@ -373,7 +373,7 @@ Public Class frmCxp_ConsultarAudCnt
 
         ' In a DataView filter, LIKE uses * as its wildcard. Quotes are doubled, so typing ab'c
         ' gives (aNom LIKE '*ab''c*').
-        strFilNombre = "(aNom LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        strFilNombre = "(aNom LIKE '*" & Replace(Escapa_like(txtNombre.Text), "'", "''") & "*')"
         strFecha1 = Format(dtpFechaIni.Value.Date, "yyyyMMdd")
         strFecha2 = Format(dtpFechaFin.Value.Date, "yyyyMMdd")
 

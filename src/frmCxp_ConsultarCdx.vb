@@ -530,7 +530,7 @@ Public Class frmCxp_ConsultarCdx
 
         ' DataView LIKE uses * as its wildcard. Apostrophes are doubled so the name stays inside
         ' the quoted literal.
-        strFilNombre = "(aNom LIKE '*" + txtNombre.Text.Replace("'", "''") + "*')"
+        strFilNombre = "(aNom LIKE '*" + Escapa_like(txtNombre.Text).Replace("'", "''") + "*')"
         strFecha1 = Format(dtpFechaIni.Value.Date, "yyyyMMdd")
         strFecha2 = Format(dtpFechaFin.Value.Date, "yyyyMMdd")
         ' Unlike the SQL queries, which use yyyyMMdd, this in-memory filter compares aFec with the

@@ -537,7 +537,7 @@ Public Class frmCxp_ConsultarDocs
 
         ' In a DataView filter, * is the LIKE wildcard, so this matches the typed text anywhere in
         ' the name. Quotes are doubled so a name containing ' does not break the expression.
-        strFilNombre = "(aNom LIKE '*" & Replace(EscapaLike(txtNombre.Text), "'", "''") & "*')"
+        strFilNombre = "(aNom LIKE '*" & Replace(Escapa_like(txtNombre.Text), "'", "''") & "*')"
         strFecha1 = Format(dtpFechaIni.Value.Date, "yyyyMMdd")
         strFecha2 = Format(dtpFechaFin.Value.Date, "yyyyMMdd")
         ' This form of strFilFecha feeds the DataView RowFilter, not SQL. It overwrites the
@@ -795,18 +795,6 @@ Public Class frmCxp_ConsultarDocs
         End If
         strValor = Replace(strValor, "'", "''")
         Return "'" & strValor.Trim & "'"
-    End Function
-
-    Private Function EscapaLike(ByVal strValor As String) As String
-        Dim sb As New System.Text.StringBuilder()
-        For Each c As Char In strValor
-            If c = "["c OrElse c = "]"c OrElse c = "*"c OrElse c = "%"c Then
-                sb.Append("[").Append(c).Append("]")
-            Else
-                sb.Append(c)
-            End If
-        Next
-        Return sb.ToString()
     End Function
 
     Private Sub Limite_Fechas()

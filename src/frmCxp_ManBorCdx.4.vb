@@ -322,7 +322,7 @@ Partial Public Class frmCxp_ManBorCdx
     Private Sub Ejecuta_Proceso()
         ' RowFilter expressions use * as the LIKE wildcard. Single quotes are doubled so that a
         ' name containing one still parses.
-        strFilNombre = "(aNom LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        strFilNombre = "(aNom LIKE '*" & Replace(Escapa_like(txtNombre.Text), "'", "''") & "*')"
 
         strFecha1 = Format(dtpFechaIni.Value.Date, "yyyyMMdd")
         strFecha2 = Format(dtpFechaFin.Value.Date, "yyyyMMdd")

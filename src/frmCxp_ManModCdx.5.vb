@@ -527,7 +527,7 @@ Partial Public Class frmCxp_ManModCdx
 
         ' DataView LIKE uses * as the wildcard. Quotes are doubled so a name containing an
         ' apostrophe does not break the filter.
-        strFilNombre = "(aNom LIKE '*" + txtNombre.Text.Replace("'", "''") + "*')"
+        strFilNombre = "(aNom LIKE '*" + Escapa_like(txtNombre.Text).Replace("'", "''") + "*')"
         strFecha1 = Format(Me.dtpFechaIni.Value.Date, "yyyyMMdd")
         strFecha2 = Format(Me.dtpFechaFin.Value.Date, "yyyyMMdd")
         strFilFecha = "(aFec >= " & PreparaStr(dtpFechaIni.Value.ToShortDateString) & _

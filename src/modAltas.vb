@@ -5,7 +5,8 @@ Namespace TelveNix
 ''' alike: the key box (digits only, zero padding, key &gt; 0), the grid pick, the list, the
 ''' ledger-account lookup and check (claseCuentaContable), and the writes. Each screen passes
 ''' its own controls, connection, SQL and messages. Rellena_ceros, Ajusta_pantalla and
-''' Exhibe_logo_sierra also serve the lookup dialogs (frmCxp_ConsultaCatalogo).
+''' Exhibe_logo_sierra also serve the lookup dialogs (frmCxp_ConsultaCatalogo); Escapa_like serves
+''' every screen that filters a grid by typed text.
 ''' </summary>
 Friend Module modAltas
 
@@ -14,6 +15,18 @@ Friend Module modAltas
         strValor = strValor.Trim
         If strValor = "" Or Len(strValor) >= intDig Then Return strValor
         Return StrDup(intDig - Len(strValor), "0") & strValor
+    End Function
+
+    ''' <summary>Makes typed text literal inside a RowFilter LIKE: * % [ ] go in brackets.</summary>
+    Friend Function Escapa_like(ByVal strValor As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Char In strValor
+            Select Case c
+                Case "*"c, "%"c, "["c, "]"c : sb.Append("[").Append(c).Append("]")
+                Case Else : sb.Append(c)
+            End Select
+        Next
+        Return sb.ToString
     End Function
 
     ''' <summary>Blank text becomes DBNull (a NULL column); any other text goes trimmed.</summary>
