@@ -307,9 +307,9 @@ Partial Public Class frmCxp_Movimientos
 
         Select Case strNatu
             Case "0"
-                ' Val of an empty document field is 0, so a charge with no document skips the
-                ' existence check.
-                If Val(txtDoc.Text) <> 0 Then
+                ' A charge with no document skips the existence check; any other text, letters
+                ' included, must name an existing document, as Exhibe_InfoDoc asks.
+                If Len(txtDoc.Text) <> 0 Then
                     strDoc = "SELECT * FROM vwDoc" _
                      & " WHERE aPrv = " & PreparaStr(txtPrv.Text.Trim) _
                      & " AND aDoc = " & PreparaStr(txtDoc.Text.Trim) _
