@@ -43,7 +43,7 @@ Partial Public Class frmCxp_Movimientos
                     Try
                         lblPrv.Text = darPrv.GetString(2).Trim
                     Catch ex As Exception
-                        txtPrv.Text = ""
+                        lblPrv.Text = ""
                     End Try
                     mNomBenef = lblPrv.Text
                     mEmp = mNomBenef
