@@ -415,6 +415,10 @@ Partial Public Class frmCxp_Movimientos
                 decImp = txtImp.Text
             Catch ex As Exception
                 decImp = 0
+                Beep()
+                ErrorProv.SetError(txtImp, "Importe no valido")
+                txtImp.Focus()
+                Exit Sub
             End Try
             decGto = decImp
             txtImp.Text = Format(decImp, "#,##0.00")

@@ -159,6 +159,10 @@ Public Class frmCxp_Prorrateo
                 decImp = txtImp.Text
             Catch ex As Exception
                 decImp = 0
+                Beep()
+                ErrorProv.SetError(txtImp, "Importe no valido")
+                txtImp.Focus()
+                Exit Sub
             End Try
             ' The budget checks and Calcular_decIvaGto work from decGto, so it must be set before
             ' them.
