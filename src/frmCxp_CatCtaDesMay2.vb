@@ -558,6 +558,7 @@ Public Class frmCxp_CatCtaDesMay2
             modDataView = davCuenta
             Dim frmCxp_ImpReportes As New frmCxp_ImpReportes
             frmCxp_ImpReportes.ShowDialog()
+            frmCxp_ImpReportes.Dispose()
 
             strTipo = "R"
             strActividad = "Reporte: Catálogo de cuentas. Desde Mayores. "

@@ -1623,6 +1623,7 @@ Public Class frmCxp_ConsultarAntiguedad
             frmImp = New frmCxp_ImpReportes
 
             frmImp.ShowDialog()
+            frmImp.Dispose()
 
             strTipo = "R"
             strActividad = "Reporte: Saldos."

@@ -731,6 +731,7 @@ Public Class frmCxp_ConsultarAudCnt
         modDataView = davDoc
         Dim frmImp As New frmCxp_ImpReportes
         frmImp.ShowDialog()
+        frmImp.Dispose()
         strTipo = "R"
         strActividad = "Reporte: " & strMsg
         Registra_seguridad()

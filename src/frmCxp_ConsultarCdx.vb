@@ -960,6 +960,7 @@ Public Class frmCxp_ConsultarCdx
                 modRep = 25                                             'Recibo de pago.
                 Dim impReportes As New frmCxp_ImpReportes
                 impReportes.ShowDialog()
+                impReportes.Dispose()
             Else
                 MessageBox.Show("Sólo se imprimen recibos para abonos." + Chr(13) + _
                               "Seleccionó un cargo...", "No autorizado...", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -1055,6 +1056,7 @@ Public Class frmCxp_ConsultarCdx
             End If
             Dim impReportes As New frmCxp_ImpReportes
             impReportes.ShowDialog()
+            impReportes.Dispose()
             'Registra movimiento de seguridad.
             strTipo = "R"
             strActividad = "Reporte: Movimientos " + strMsg

@@ -1033,6 +1033,7 @@ Public Class frmCxp_ConsultarDocs
             modDataView = davDoc
             formImpRep = New frmCxp_ImpReportes
             formImpRep.ShowDialog()
+            formImpRep.Dispose()
 
             strTipo = "R"
             strActividad = "Reporte: Documentos " & strMsg

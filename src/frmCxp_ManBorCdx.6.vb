@@ -60,6 +60,7 @@ Partial Public Class frmCxp_ManBorCdx
 
             frmA = New frmCxp_ImpReportes
             frmA.ShowDialog()
+            frmA.Dispose()
 
             strTipo = "R"
             strActividad = "Reporte: Movimientos " & strMsg
@@ -168,6 +169,7 @@ Partial Public Class frmCxp_ManBorCdx
 
                 frmA = New frmCxp_ImpReportes
                 frmA.ShowDialog()
+                frmA.Dispose()
 
 
                 ' Logged only after the dialog closes; an earlier exception skips the log entry.

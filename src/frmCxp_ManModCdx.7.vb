@@ -330,6 +330,7 @@ Partial Public Class frmCxp_ManModCdx
             modRep = 25
             frmI = New frmCxp_ImpReportes
             frmI.ShowDialog()
+            frmI.Dispose()
             strTipo = "R"
             strActividad = "Reporte: Movimientos " & strMsg
             Registra_seguridad()
@@ -424,6 +425,7 @@ Partial Public Class frmCxp_ManModCdx
                 modDataView = davDoc
                 frmI = New frmCxp_ImpReportes
                 frmI.ShowDialog()
+                frmI.Dispose()
                 strTipo = "R"
                 strActividad = "Reporte: Movimientos " & strMsg
                 Registra_seguridad()

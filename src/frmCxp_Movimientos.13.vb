@@ -519,6 +519,7 @@ Partial Public Class frmCxp_Movimientos
         modDataView = dasImp.Tables("tabImp").DefaultView
         Dim f As New frmCxp_ImpReportes
         f.ShowDialog()
+        f.Dispose()
         Module1.strTipo = "R"
         strActividad = "Reporte: Movimiento " & strDocImp & ", " & strPrvImp & ", " & strClavePol
         Registra_seguridad()

@@ -532,6 +532,7 @@ Partial Public Class frmCxp_MovimientosMult
             modDataView = davDoc
             Dim f As New frmCxp_ImpReportes
             f.ShowDialog()
+            f.Dispose()
             ' strTipo is overwritten here for the security log. Leer_TipPol reads the same field.
             strTipo = "R"
             strActividad = "Reporte: Movimientos " & strMsg
