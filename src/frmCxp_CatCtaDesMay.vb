@@ -306,11 +306,11 @@ Public Class frmCxp_CatCtaDesMay
                 ByVal e As System.EventArgs) _
                 Handles InsertarToolStripButton.Click
         Try
-            ' With no current row this throws, and the catch keeps the form open.
+            ' With no current row this throws, and the catch shows why and keeps the form open.
             Asigna_campos()
             Me.Close()
         Catch exc As Exception
-
+            MessageBox.Show(exc.Message.ToString)
         End Try
     End Sub
     Private Sub ImprimirToolStripButton_Click( _
@@ -329,7 +329,7 @@ Public Class frmCxp_CatCtaDesMay
             strTipo = "R" : strActividad = "Reporte: Catálogo de cuentas. Desde Mayores. "
             Registra_seguridad()
         Catch exc As Exception
-
+            MessageBox.Show(exc.Message.ToString)
         End Try
         Cursor.Current = Cursors.Default
 

@@ -542,7 +542,7 @@ Public Class frmCxp_CatCtaDesMay2
             Asigna_campos()
             Me.Close()
         Catch exc As Exception
-
+            MessageBox.Show(exc.Message.ToString)
         End Try
 
     End Sub
@@ -564,7 +564,7 @@ Public Class frmCxp_CatCtaDesMay2
             strActividad = "Reporte: Catálogo de cuentas. Desde Mayores. "
             Registra_seguridad()
         Catch exc As Exception
-
+            MessageBox.Show(exc.Message.ToString)
         End Try
         System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub

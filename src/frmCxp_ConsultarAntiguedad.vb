@@ -1577,6 +1577,7 @@ Public Class frmCxp_ConsultarAntiguedad
             Me.Close()
             Exit Sub
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
         End Try
     End Sub
 

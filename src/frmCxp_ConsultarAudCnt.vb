@@ -700,6 +700,7 @@ Public Class frmCxp_ConsultarAudCnt
             Asigna_campos()
             Me.Close()
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
         End Try
     End Sub
 

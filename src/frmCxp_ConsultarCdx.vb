@@ -925,12 +925,12 @@ Public Class frmCxp_ConsultarCdx
 
     Private Sub InsertarToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InsertarToolStripButton.Click
 
-        ' If picking the row fails, the exception is swallowed and the form stays open.
+        ' If picking the row fails, the error is shown and the form stays open.
         Try
             Asigna_campos()
             Me.Close()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message.ToString)
         End Try
 
     End Sub
@@ -1062,6 +1062,7 @@ Public Class frmCxp_ConsultarCdx
             strActividad = "Reporte: Movimientos " + strMsg
             Registra_seguridad()
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
         End Try
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default

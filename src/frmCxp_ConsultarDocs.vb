@@ -868,6 +868,7 @@ Public Class frmCxp_ConsultarDocs
             Asigna_campos()
             Me.Close()
         Catch Exc As Exception
+            MessageBox.Show(Exc.Message.ToString)
         End Try
 
     End Sub

@@ -439,10 +439,10 @@ Partial Public Class frmCxp_ManModCdx
     Private Sub InsertarToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InsertarToolStripButton1.Click
         Try
             Asigna_campos()
-            ' If Asigna_campos throws, Close is skipped and the form stays open with no message.
+            ' If Asigna_campos throws, Close is skipped, the error is shown and the form stays open.
             Close()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message.ToString)
         End Try
 
     End Sub
