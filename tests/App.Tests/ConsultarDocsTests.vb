@@ -46,13 +46,20 @@ Public Class ConsultarDocsTests
         End Using
     End Sub
 
+    ''' <summary>Either date reloads the range: a start moved back past the last load brings its documents and payments.</summary>
     <Fact>
-    Public Sub FechaFinal_RecalculaConLosPagosDelRango()
+    Public Sub FechaFinalEInicial_RecalculanConLosDocumentosYPagosDelRango()
         Using frm = Abrir()
             frm.txtPrv.Text = "10001"
             frm.dtpFechaFin.Value = F(-25)
             Assert.Equal({"Q1000001"}, Col(Campo(frm)))
             Assert.Equal("0 1000 1 40", Doc(Campo(frm), "Q1000001", "aAbo", "aSal", "aSta", "aDia"))
+            frm.dtpFechaFin.Value = F(0)
+            frm.dtpFechaIni.Value = F(-15)
+            frm.dtpFechaFin.Value = F(-1)
+            frm.dtpFechaIni.Value = F(-71)
+            Assert.Equal({"Q1000001", "Q1000002"}, Col(Campo(frm)))
+            Assert.Equal("400 600", Doc(Campo(frm), "Q1000001", "aAbo", "aSal"))
         End Using
     End Sub
 
@@ -70,6 +77,11 @@ Public Class ConsultarDocsTests
             Assert.Equal({"0", "0.00", "0.00", "0.00"}, Totales(frm))
             frm.dtpFechaIni.Value = F(-71)
             Assert.Equal({"1", "1,000.00", "400.00", "600.00"}, Totales(frm))
+            ' An amount that is not a number filters nothing; a typed * is a letter, not a wildcard.
+            frm.txtImp.Text = "-"
+            Invoca(frm, "txtImp_LostFocus", frm.txtImp, EventArgs.Empty)
+            frm.txtNombre.Text = "QPRV*"
+            Assert.Empty(Mios(Campo(frm)))
         End Using
     End Sub
 

@@ -129,9 +129,9 @@ Public Class MovimientosMultTests
         Assert.Equal(intAntes + 1, CInt(Escalar(modstrcnnBDCxp, "SELECT COUNT(*) FROM CxpSeguridad WHERE CxpSeguridad_Tip = @p0", "R")))
     End Sub
 
-    ''' <summary>A payment type, a document number already used and a save without amount are refused.</summary>
+    ''' <summary>A payment type, a document number already used, a save without amount and an amount that is not a number are refused.</summary>
     <Fact>
-    Public Sub Rechaza_TipoDeCargo_DocumentoExistente_YSinImporte()
+    Public Sub Rechaza_TipoDeCargo_DocumentoExistente_SinImporteEImporteNoNumerico()
         Preparar()
         Ejecutar(modstrcnnBDCxp, "INSERT INTO CxpDoc (CxpDoc_Cve, CxpDoc_Doc, CxpDoc_Num, CxpDoc_Prv, CxpDoc_Imp) VALUES (@p0, @p1, @p2, @p3, @p4)",
                  "60101W610000501", "W6100005", "01", "60101", 10D)
@@ -147,6 +147,10 @@ Public Class MovimientosMultTests
             frm.cmbNum.SelectedIndex = 2
             frm.GuardarToolStripButton.PerformClick()
             Assert.Equal("Este campo debe ser diferente de cero", frm.ErrorProv.GetError(frm.txtImp))
+            frm.txtImp.Text = "1.2.3"
+            Invoca(frm, "txtImp_KeyDown", frm.txtImp, New KeyEventArgs(Keys.Enter))
+            Assert.Equal("Importe no valido", frm.ErrorProv.GetError(frm.txtImp))
+            Assert.Equal("1.2.3", frm.txtImp.Text)
             Assert.Empty(msj.Textos)
         End Using
         Assert.Equal(0, Documentos("W6100006").Rows.Count)

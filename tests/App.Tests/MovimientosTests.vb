@@ -348,7 +348,7 @@ Public Class MovimientosTests
     End Sub
 
     <Fact>
-    Public Sub Errores_ProveedorTipoYPagoMayorAlSaldo_DanElMensajeYNoGuardan()
+    Public Sub Errores_ProveedorTipoPagoMayorAlSaldoYParcialidadInexistente_DanElMensajeYNoGuardan()
         Opcion(12)
         Using msj As New Mensajes, frm = Abrir()
             Compra(frm, "50001", "V5801", "1080")
@@ -371,6 +371,10 @@ Public Class MovimientosTests
             Assert.Equal(0D, Cdx("CxpCdx_Deb", "50001", "V5801"))
             Assert.Equal(intLog, CInt(Escalar(modstrcnnBDCxp, "SELECT COUNT(*) FROM CxpSeguridad")))
             Assert.Equal("V5801", frm.txtDoc.Text)
+            ' An installment the document does not have: the message, and nothing to save.
+            frm.cmbNum.SelectedIndex = 2
+            Assert.Equal("El documento_numero_proveedor no existe", frm.ErrorProv.GetError(frm.txtDoc))
+            Assert.False(frm.GuardarToolStripButton.Enabled)
         End Using
     End Sub
 
