@@ -124,7 +124,7 @@ Public Class clase_CrearBDdiot
             Call Actualiza_BDDot()
 
             'Tabla para almacenar los documentos que se incluiran en la aclaracion de la DIOT
-            ' The 41 columns frmCxp_Movimientos.11.vb writes (Grabar_Diot2, INSERT without a column
+            ' The 41 columns frmCxp_Movimientos.Diot.vb writes (Grabar_Diot2, INSERT without a column
             ' list) and reads by position (Leer_Fac): key tip+prv+doc, tip '0' purchase / '1'
             ' payment, the amounts by VAT group (national, then imported) and the voucher key that
             ' frmCxp_ManBorCdx deletes by.

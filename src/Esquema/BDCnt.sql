@@ -1,7 +1,7 @@
 -- BDCnt_<licence>_<year>: the accounting tables this program reads and writes (connection modstrcnnBDCnt).
 -- Batches are separated by GO lines. Column order matters: the code inserts with
 -- INSERT ... VALUES without a column list and reads SELECT * results by position.
--- Chart of accounts: SELECT * ordinals 1 name (frmCxp_Movimientos.12.vb:219), 5 and 15-25 monthly budgets, 6 annual budget (frmCxp_Movimientos.13.vb:83-144, frmCxp_Prorrateo.vb:666-726), 14 'S'/'N' UUID flag (frmCxp_Movimientos.4.vb:221); CntCat_Cen read and updated by name (frmCxp_AsigCtaCnt.vb:393, frmCxp_CatCtaDesMay2.vb:174/298). Ordinals 3, 4 and 7-13 are not read: placeholders.
+-- Chart of accounts: SELECT * ordinals 1 name (frmCxp_Movimientos.Impuestos.vb:219), 5 and 15-25 monthly budgets, 6 annual budget (frmCxp_Movimientos.Botones.vb:83-144, frmCxp_Prorrateo.vb:666-726), 14 'S'/'N' UUID flag (frmCxp_Movimientos.Registro.vb:221); CntCat_Cen read and updated by name (frmCxp_AsigCtaCnt.vb:393, frmCxp_CatCtaDesMay2.vb:174/298). Ordinals 3, 4 and 7-13 are not read: placeholders.
 CREATE TABLE CntCat (
     CntCat_Clave varchar(19) PRIMARY KEY,
     CntCat_Nombre varchar(100),
@@ -31,7 +31,7 @@ CREATE TABLE CntCat (
     CntCat_Pre12 decimal(18,2)
 )
 GO
--- Additional budget per account: SELECT * ordinals 1-12 months, 13 year (frmCxp_Movimientos.13.vb:168-276, frmCxp_Prorrateo.vb:749-855).
+-- Additional budget per account: SELECT * ordinals 1-12 months, 13 year (frmCxp_Movimientos.Botones.vb:168-276, frmCxp_Prorrateo.vb:749-855).
 CREATE TABLE CntCatAdi (
     CntCatAdi_Cta varchar(19) PRIMARY KEY,
     CntCatAdi_Adi01 decimal(18,2),
@@ -55,7 +55,7 @@ CREATE TABLE CntCec (
     CntCec_Nombre varchar(80)
 )
 GO
--- Voucher headers: INSERT (17 values) frmCxp_Movimientos.9.vb:363 (and dead frmCxp_MovimientosMult.7.vb:74); UPDATE frmCxp_ManModCdx.6.vb:329, frmCxp_ManBorCdx.4.vb:174; DELETE frmCxp_ManBorCdx.4.vb:190; SELECT * WHERE CntPol_Clave frmCxp_ConsultarAudCnt.vb:240.
+-- Voucher headers: INSERT (17 values) frmCxp_Movimientos.GrabarPoliza.vb:363 (and dead frmCxp_MovimientosMult.Botones.vb:74); UPDATE frmCxp_ManModCdx.Rutinas.vb:329, frmCxp_ManBorCdx.Procesos.vb:174; DELETE frmCxp_ManBorCdx.Procesos.vb:190; SELECT * WHERE CntPol_Clave frmCxp_ConsultarAudCnt.vb:240.
 CREATE TABLE CntPol (
     CntPol_Clave char(10) PRIMARY KEY,
     CntPol_Tipo char(2),
@@ -76,7 +76,7 @@ CREATE TABLE CntPol (
     CntPol_NalExt char(1)
 )
 GO
--- Voucher lines: INSERT by name frmCxp_Movimientos.9.vb:429, frmCxp_ManModCdx.6.vb:389; SELECT * ordinals 1 Clave (frmCxp_Movimientos.12.vb:464) and 6 Deb (frmCxp_Movimientos.8.vb:490, frmCxp_ManModCdx.4.vb:687); UPDATE/DELETE frmCxp_ManBorCdx.4.vb:163/196, frmCxp_ManModCdx.6.vb:349; sums frmCxp_Movimientos.10.vb:253 and .13.vb:378, frmCxp_Prorrateo.vb:239.
+-- Voucher lines: INSERT by name frmCxp_Movimientos.GrabarPoliza.vb:429, frmCxp_ManModCdx.Rutinas.vb:389; SELECT * ordinals 1 Clave (frmCxp_Movimientos.Impuestos.vb:464) and 6 Deb (frmCxp_Movimientos.PolizaContable.vb:490, frmCxp_ManModCdx.Eventos.vb:687); UPDATE/DELETE frmCxp_ManBorCdx.Procesos.vb:163/196, frmCxp_ManModCdx.Rutinas.vb:349; sums frmCxp_Movimientos.Opciones.vb:253 and .Botones.vb:378, frmCxp_Prorrateo.vb:239.
 CREATE TABLE CntCdx (
     CntCdx_Con int IDENTITY(1,1) PRIMARY KEY,
     CntCdx_Clave char(10),
@@ -91,7 +91,7 @@ CREATE TABLE CntCdx (
     CntCdx_Tc decimal(18,4)
 )
 GO
--- Accounting parameters: SELECT * WHERE CntPrm_Cve = '0001', ordinal 2 audited-months vector (frmCxp_Movimientos.10.vb:50, frmCxp_ManModCdx.7.vb:29, frmCxp_ManBorCdx.5.vb:121, frmCxp_MovimientosMult.7.vb:281), 6-9 company address and RFC (frmCxp_Movimientos.10.vb:26-44). Ordinals 1 and 3-5 are not read: placeholders.
+-- Accounting parameters: SELECT * WHERE CntPrm_Cve = '0001', ordinal 2 audited-months vector (frmCxp_Movimientos.Opciones.vb:50, frmCxp_ManModCdx.Botones.vb:29, frmCxp_ManBorCdx.Poliza.vb:121, frmCxp_MovimientosMult.Botones.vb:281), 6-9 company address and RFC (frmCxp_Movimientos.Opciones.vb:26-44). Ordinals 1 and 3-5 are not read: placeholders.
 CREATE TABLE CntPrm (
     CntPrm_Cve char(4) PRIMARY KEY,
     CntPrm_Res1 varchar(100),
@@ -105,7 +105,7 @@ CREATE TABLE CntPrm (
     CntPrm_Rfc varchar(13)
 )
 GO
--- Voucher types: SELECT * WHERE CntTipPol_Clave, ordinal 1 description (frmCxp_Movimientos.10.vb:395, frmCxp_MovimientosMult.7.vb:467); the folio counters are kept by FolioCnt (year) and sp_Folio01Cnt..sp_Folio12Cnt (month) and must start at 0.
+-- Voucher types: SELECT * WHERE CntTipPol_Clave, ordinal 1 description (frmCxp_Movimientos.Opciones.vb:395, frmCxp_MovimientosMult.Botones.vb:467); the folio counters are kept by FolioCnt (year) and sp_Folio01Cnt..sp_Folio12Cnt (month) and must start at 0.
 CREATE TABLE CntTipPol (
     CntTipPol_Clave char(2) PRIMARY KEY,
     CntTipPol_Nombre varchar(50),
@@ -124,7 +124,7 @@ CREATE TABLE CntTipPol (
     CntTipPol_Fol12 int
 )
 GO
--- Banks: SELECT * WHERE ChpBan_Num, ordinals 1 name, 2 branch, 3 account, 4 ledger account, 6 currency, 9 logo file, 12 SAT bank (frmCxp_Movimientos.10.vb:136-191, frmCxp_ManModCdx.4.vb:901-922); 5, 7, 8, 10, 11 hold the other settings of frmCxp_ALtaBancos (not read).
+-- Banks: SELECT * WHERE ChpBan_Num, ordinals 1 name, 2 branch, 3 account, 4 ledger account, 6 currency, 9 logo file, 12 SAT bank (frmCxp_Movimientos.Opciones.vb:136-191, frmCxp_ManModCdx.Eventos.vb:901-922); 5, 7, 8, 10, 11 hold the other settings of frmCxp_ALtaBancos (not read).
 CREATE TABLE ChpBan (
     ChpBan_Num char(2) PRIMARY KEY,
     ChpBan_Nom varchar(60),
@@ -149,7 +149,7 @@ SELECT CntCat_Clave AS aCta,
        CntCat_Cen AS aCec
 FROM CntCat
 GO
--- Voucher lines by voucher key: SELECT * WHERE aCve frmCxp_Movimientos.8.vb:463 and .9.vb:99, frmCxp_ManModCdx.6.vb:276/433, frmCxp_ManBorCdx.5.vb:156/185; the filled table gets new rows (aCta..aTcCdx) that the adapter inserts into CntCdx.
+-- Voucher lines by voucher key: SELECT * WHERE aCve frmCxp_Movimientos.PolizaContable.vb:463 and .GrabarPoliza.vb:99, frmCxp_ManModCdx.Rutinas.vb:276/433, frmCxp_ManBorCdx.Poliza.vb:156/185; the filled table gets new rows (aCta..aTcCdx) that the adapter inserts into CntCdx.
 CREATE VIEW vwPolCdx AS
 SELECT CntCdx_Con AS aCon,
        CntCdx_Clave AS aCve,
@@ -164,12 +164,12 @@ SELECT CntCdx_Con AS aCon,
        CntCdx_Tc AS aTcCdx
 FROM CntCdx
 GO
--- Next folio of a voucher type for the year: EXEC dbo.FolioCnt (default text of strIncFolio, frmCxp_Movimientos.2.vb:125, frmCxp_MovimientosMult.vb:178); ExecuteScalar reads the new folio.
+-- Next folio of a voucher type for the year: EXEC dbo.FolioCnt (default text of strIncFolio, frmCxp_Movimientos.Declaraciones.vb:125, frmCxp_MovimientosMult.vb:178); ExecuteScalar reads the new folio.
 CREATE PROCEDURE FolioCnt @Tip char(2) AS
 UPDATE CntTipPol SET CntTipPol_Fol = CntTipPol_Fol + 1 WHERE CntTipPol_Clave = @Tip;
 SELECT CntTipPol_Fol FROM CntTipPol WHERE CntTipPol_Clave = @Tip;
 GO
--- Next folio of a voucher type in month NN: EXEC dbo.sp_FolioNNCnt '<type>' frmCxp_Movimientos.9.vb:460-482 (Genera_folio :402, ExecuteScalar), frmCxp_MovimientosMult.7.vb:164-186.
+-- Next folio of a voucher type in month NN: EXEC dbo.sp_FolioNNCnt '<type>' frmCxp_Movimientos.GrabarPoliza.vb:460-482 (Genera_folio :402, ExecuteScalar), frmCxp_MovimientosMult.Botones.vb:164-186.
 CREATE PROCEDURE sp_Folio01Cnt @Tip char(2) AS
 UPDATE CntTipPol SET CntTipPol_Fol01 = CntTipPol_Fol01 + 1 WHERE CntTipPol_Clave = @Tip;
 SELECT CntTipPol_Fol01 FROM CntTipPol WHERE CntTipPol_Clave = @Tip;
@@ -221,7 +221,7 @@ GO
 -- The accounting parameter row: no month audited (12 '0'), blank address fields (read with GetString, so not NULL).
 INSERT INTO CntPrm VALUES ('0001', '', '000000000000', '', '', '', '', '', '', '')
 GO
--- The voucher types the program names and cannot open frmCxp_Movimientos without (frmCxp_Movimientos.10.vb:284-316).
+-- The voucher types the program names and cannot open frmCxp_Movimientos without (frmCxp_Movimientos.Opciones.vb:284-316).
 INSERT INTO CntTipPol VALUES ('PC', 'POLIZA DE COMPRAS', 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
 GO
 INSERT INTO CntTipPol VALUES ('PE', 'POLIZA DE EGRESOS', 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)

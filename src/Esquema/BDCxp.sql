@@ -43,7 +43,7 @@ CREATE TABLE CxpPrm (
     CxpPrm_Iva1 decimal(9,4)
 )
 GO
--- Document headers: INSERT (13 values) frmCxp_Movimientos.6.vb:54, frmCxp_MovimientosMult.5.vb:281/328, frmCxp_TrfMovs.vb:476; SELECT * ordinal 12 = Erp frmCxp_ManBorCdx.5.vb:264, frmCxp_ManModCdx.7.vb:81; UPDATE frmCxp_ManModCdx.5.vb:238; DELETE frmCxp_ManBorCdx.4.vb:69, frmCxp_ManBorDocPag.vb:355, frmCxp_ManCieAnu.vb:487.
+-- Document headers: INSERT (13 values) frmCxp_Movimientos.Grabar.vb:54, frmCxp_MovimientosMult.Grabar.vb:281/328, frmCxp_TrfMovs.vb:476; SELECT * ordinal 12 = Erp frmCxp_ManBorCdx.Poliza.vb:264, frmCxp_ManModCdx.Botones.vb:81; UPDATE frmCxp_ManModCdx.Procesos.vb:238; DELETE frmCxp_ManBorCdx.Procesos.vb:69, frmCxp_ManBorDocPag.vb:355, frmCxp_ManCieAnu.vb:487.
 CREATE TABLE CxpDoc (
     CxpDoc_Cve varchar(19) PRIMARY KEY,
     CxpDoc_Doc varchar(12),
@@ -60,7 +60,7 @@ CREATE TABLE CxpDoc (
     CxpDoc_Erp char(3)
 )
 GO
--- Movements (cardex): INSERT (15 values, the identity CxpCdx_Con skipped) frmCxp_Movimientos.6.vb:96 and .10.vb:503, frmCxp_MovimientosMult.5.vb:307/356, frmCxp_TrfMovs.vb:628; UPDATE frmCxp_ManModCdx.5.vb:247; DELETE frmCxp_ManBorCdx.4.vb:88/90, frmCxp_ManBorDocPag.vb:363, frmCxp_ManCieAnu.vb:492; sums and MIN/MAX(CxpCdx_Fec) in the query forms.
+-- Movements (cardex): INSERT (15 values, the identity CxpCdx_Con skipped) frmCxp_Movimientos.Grabar.vb:96 and .Opciones.vb:503, frmCxp_MovimientosMult.Grabar.vb:307/356, frmCxp_TrfMovs.vb:628; UPDATE frmCxp_ManModCdx.Procesos.vb:247; DELETE frmCxp_ManBorCdx.Procesos.vb:88/90, frmCxp_ManBorDocPag.vb:363, frmCxp_ManCieAnu.vb:492; sums and MIN/MAX(CxpCdx_Fec) in the query forms.
 CREATE TABLE CxpCdx (
     CxpCdx_Con int IDENTITY(1,1) PRIMARY KEY,
     CxpCdx_Cve varchar(19),
@@ -80,7 +80,7 @@ CREATE TABLE CxpCdx (
     CxpCdx_Ban char(2)
 )
 GO
--- Taxes of a multi-document payment: INSERT (6 values) frmCxp_Movimientos.10.vb:535; read through vwImp (frmCxp_ConsultarCdx.vb:753).
+-- Taxes of a multi-document payment: INSERT (6 values) frmCxp_Movimientos.Opciones.vb:535; read through vwImp (frmCxp_ConsultarCdx.vb:753).
 CREATE TABLE CxpImp (
     CxpImp_Cve varchar(19),
     CxpImp_Con int,
@@ -90,7 +90,7 @@ CREATE TABLE CxpImp (
     CxpImp_Tot decimal(18,2)
 )
 GO
--- Movement types: SELECT * ordinals 1 Des, 2 Nat, 6-9 accounts frmCxp_Movimientos.7.vb:280, frmCxp_MovimientosMult.6.vb:201, frmCxp_ManModCdx.4.vb:803; joined by vwDoc/vwCdx and frmCxp_ConsultarAudCnt.vb:496, frmCxp_ConsultarDocs.vb:676 (CxpTip_Gpo). Ordinals 4 and 5 are not read: placeholders.
+-- Movement types: SELECT * ordinals 1 Des, 2 Nat, 6-9 accounts frmCxp_Movimientos.Lecturas.vb:280, frmCxp_MovimientosMult.Lecturas.vb:201, frmCxp_ManModCdx.Eventos.vb:803; joined by vwDoc/vwCdx and frmCxp_ConsultarAudCnt.vb:496, frmCxp_ConsultarDocs.vb:676 (CxpTip_Gpo). Ordinals 4 and 5 are not read: placeholders.
 CREATE TABLE CxpTip (
     CxpTip_Tip char(3) PRIMARY KEY,
     CxpTip_Des varchar(50),
@@ -104,7 +104,7 @@ CREATE TABLE CxpTip (
     CxpTip_Ct2Nom varchar(100)
 )
 GO
--- Natures ('0' cargo, '1' abono): SELECT * ordinal 1 = name frmCxp_Movimientos.7.vb:360, frmCxp_MovimientosMult.6.vb:273, frmCxp_ManModCdx.4.vb:862.
+-- Natures ('0' cargo, '1' abono): SELECT * ordinal 1 = name frmCxp_Movimientos.Lecturas.vb:360, frmCxp_MovimientosMult.Lecturas.vb:273, frmCxp_ManModCdx.Eventos.vb:862.
 CREATE TABLE CxpNat (
     CxpNat_Nat char(1) PRIMARY KEY,
     CxpNat_Des varchar(30)
@@ -134,8 +134,8 @@ CREATE TABLE CxpSeguridad (
     CxpSeguridad_Fec datetime
 )
 GO
--- Documents with balance placeholders (one row per CxpDoc row): SELECT * in frmCxp_ConsultarDocs, frmCxp_ConsultarAntiguedad, frmCxp_ConsultarPagosMult, frmCxp_ManBorDocPag, frmCxp_ManCieAnu, frmCxp_Movimientos.4/5/8.vb, frmCxp_MovimientosMult.4/5.vb, frmCxp_ManModCdx.5.vb:115.
--- Ordinals read: 5 aFec (GetDateTime, Movimientos.6.vb:354), 7 aImp (GetDecimal), 14 aPol (GetString) (Movimientos.6.vb:344-349, ManModCdx.6.vb:151-155).
+-- Documents with balance placeholders (one row per CxpDoc row): SELECT * in frmCxp_ConsultarDocs, frmCxp_ConsultarAntiguedad, frmCxp_ConsultarPagosMult, frmCxp_ManBorDocPag, frmCxp_ManCieAnu, frmCxp_Movimientos.Registro.vb, .Captura.vb, .PolizaContable.vb, frmCxp_MovimientosMult.Eventos.vb, .Grabar.vb, frmCxp_ManModCdx.Procesos.vb:115.
+-- Ordinals read: 5 aFec (GetDateTime, Movimientos.Grabar.vb:354), 7 aImp (GetDecimal), 14 aPol (GetString) (Movimientos.Grabar.vb:344-349, ManModCdx.Rutinas.vb:151-155).
 -- aAbo, aSal, aPago, aPv, aV1..aV5 are written with amounts in memory (decimal); aSta and aDia with whole numbers (int).
 CREATE VIEW vwDoc AS
 SELECT CxpDoc.CxpDoc_Cve AS aCve,
@@ -174,8 +174,8 @@ SELECT CxpDoc.CxpDoc_Cve AS aCve,
        CAST(0 AS decimal(18,2)) AS aTotPorVen
 FROM CxpDoc LEFT OUTER JOIN CxpTip ON CxpDoc.CxpDoc_Tip = CxpTip.CxpTip_Tip
 GO
--- Movements: SELECT * in frmCxp_ConsultarCdx, frmCxp_ManBorCdx, frmCxp_ManModCdx, frmCxp_MovimientosMult.7.vb:439, frmCxp_ConsultarAudCnt.vb:462, frmCxp_Movimientos.6.vb:183 and .10.vb:558; sums in frmCxp_ConsultarAntiguedad and frmCxp_ConsultarDocs.vb:505.
--- Ordinal 0 aCon is read with GetInt32 (Movimientos.10.vb:573); the order follows the inline copy in frmCxp_ConsultarAudCnt.vb:496. aSta is written 1 (ConsultarCdx.vb:443).
+-- Movements: SELECT * in frmCxp_ConsultarCdx, frmCxp_ManBorCdx, frmCxp_ManModCdx, frmCxp_MovimientosMult.Botones.vb:439, frmCxp_ConsultarAudCnt.vb:462, frmCxp_Movimientos.Grabar.vb:183 and .Opciones.vb:558; sums in frmCxp_ConsultarAntiguedad and frmCxp_ConsultarDocs.vb:505.
+-- Ordinal 0 aCon is read with GetInt32 (Movimientos.Opciones.vb:573); the order follows the inline copy in frmCxp_ConsultarAudCnt.vb:496. aSta is written 1 (ConsultarCdx.vb:443).
 CREATE VIEW vwCdx AS
 SELECT CxpCdx.CxpCdx_Con AS aCon,
        CxpCdx.CxpCdx_Cve AS aCve,
@@ -230,7 +230,7 @@ SELECT CxpDepCta_Cve AS aCve,
        CxpDepCta_Des AS aDes
 FROM CxpDepCta
 GO
--- Layout-only view (all uses are dead code): SELECT * WHERE aCve frmCxp_Movimientos.6.vb:223, frmCxp_MovimientosMult.5.vb:450, frmCxp_ConsultarPagosMult.vb:801 (aPes written, aCan and aUni read).
+-- Layout-only view (all uses are dead code): SELECT * WHERE aCve frmCxp_Movimientos.Grabar.vb:223, frmCxp_MovimientosMult.Grabar.vb:450, frmCxp_ConsultarPagosMult.vb:801 (aPes written, aCan and aUni read).
 CREATE VIEW vwMov AS
 SELECT CxpCdx_Cve AS aCve,
        CAST(0 AS decimal(18,2)) AS aCan,

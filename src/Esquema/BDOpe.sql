@@ -1,6 +1,6 @@
 -- BDOpe_<licence>: the operations catalogues this program reads (connection modstrcnnBDOpe).
 -- Batches are separated by GO lines. Column order matters: the code reads SELECT * results by position.
--- Suppliers: SELECT * WHERE OpePrv_Cve, ordinals 1 RFC, 2 name, 3 street, 4 colonia, 5 city, 6 CP, 10 Fol, 11 CURP, 14/15 DIOT types, 16-19 accounts, 20 zone, 24 credit days (GetInt32), 25 credit limit (GetDecimal), 29 SAT bank, 30 bank account (frmCxp_Movimientos.7.vb:23-173, frmCxp_MovimientosMult.6.vb:108-169, frmCxp_ManModCdx.6.vb:48-111, ordinal 2 in the query forms); named columns frmCxp_ConsultarAntiguedad.vb:975. Ordinals 21-23 and 26-28 are not read: placeholders.
+-- Suppliers: SELECT * WHERE OpePrv_Cve, ordinals 1 RFC, 2 name, 3 street, 4 colonia, 5 city, 6 CP, 10 Fol, 11 CURP, 14/15 DIOT types, 16-19 accounts, 20 zone, 24 credit days (GetInt32), 25 credit limit (GetDecimal), 29 SAT bank, 30 bank account (frmCxp_Movimientos.Lecturas.vb:23-173, frmCxp_MovimientosMult.Lecturas.vb:108-169, frmCxp_ManModCdx.Rutinas.vb:48-111, ordinal 2 in the query forms); named columns frmCxp_ConsultarAntiguedad.vb:975. Ordinals 21-23 and 26-28 are not read: placeholders.
 CREATE TABLE OpePrv (
     OpePrv_Cve char(5) PRIMARY KEY,
     OpePrv_Rfc varchar(20),
@@ -35,26 +35,26 @@ CREATE TABLE OpePrv (
     OpePrv_CtaBan varchar(20)
 )
 GO
--- Cities: SELECT * WHERE OpeCiu_Cve, ordinals 1 city, 2 state (frmCxp_Movimientos.7.vb:395-410, frmCxp_MovimientosMult.6.vb:314); joined by frmCxp_ConsultarAntiguedad.vb:982.
+-- Cities: SELECT * WHERE OpeCiu_Cve, ordinals 1 city, 2 state (frmCxp_Movimientos.Lecturas.vb:395-410, frmCxp_MovimientosMult.Lecturas.vb:314); joined by frmCxp_ConsultarAntiguedad.vb:982.
 CREATE TABLE OpeCiu (
     OpeCiu_Cve varchar(5) PRIMARY KEY,
     OpeCiu_Ciu varchar(60),
     OpeCiu_Edo varchar(60)
 )
 GO
--- Supplier groups: SELECT * WHERE OpeGpo_Clave, ordinal 1 description (frmCxp_ConsultarAntiguedad.vb:1215, frmCxp_ManParametros.2.vb:568).
+-- Supplier groups: SELECT * WHERE OpeGpo_Clave, ordinal 1 description (frmCxp_ConsultarAntiguedad.vb:1215, frmCxp_ManParametros.Eventos.vb:568).
 CREATE TABLE OpeGpo (
     OpeGpo_Clave char(3) PRIMARY KEY,
     OpeGpo_Des varchar(60)
 )
 GO
--- Supplier selections: SELECT * WHERE OpeSel_Clave, ordinal 1 description (frmCxp_ConsultarAntiguedad.vb:1249, frmCxp_ManParametros.2.vb:632).
+-- Supplier selections: SELECT * WHERE OpeSel_Clave, ordinal 1 description (frmCxp_ConsultarAntiguedad.vb:1249, frmCxp_ManParametros.Eventos.vb:632).
 CREATE TABLE OpeSel (
     OpeSel_Clave char(3) PRIMARY KEY,
     OpeSel_Des varchar(60)
 )
 GO
--- Warehouses: SELECT * WHERE OpeAlm_Clave, ordinals 1 name, 2 ledger account, 3 its name (frmCxp_Movimientos.10.vb:325-345).
+-- Warehouses: SELECT * WHERE OpeAlm_Clave, ordinals 1 name, 2 ledger account, 3 its name (frmCxp_Movimientos.Opciones.vb:325-345).
 CREATE TABLE OpeAlm (
     OpeAlm_Clave char(3) PRIMARY KEY,
     OpeAlm_Nom varchar(60),
@@ -62,13 +62,13 @@ CREATE TABLE OpeAlm (
     OpeAlm_CtaNom varchar(100)
 )
 GO
--- IVA tables: SELECT * WHERE OpeIva_Clave, ordinal 1 rate % (GetDecimal, frmCxp_Movimientos.7.vb:244-254).
+-- IVA tables: SELECT * WHERE OpeIva_Clave, ordinal 1 rate % (GetDecimal, frmCxp_Movimientos.Lecturas.vb:244-254).
 CREATE TABLE OpeIva (
     OpeIva_Clave varchar(5) PRIMARY KEY,
     OpeIva_Iva decimal(9,4)
 )
 GO
--- Zones: SELECT * WHERE OpeZon_Cve, ordinal 4 = its IVA table key (frmCxp_Movimientos.7.vb:205-217). Ordinals 2 and 3 are not read: placeholders.
+-- Zones: SELECT * WHERE OpeZon_Cve, ordinal 4 = its IVA table key (frmCxp_Movimientos.Lecturas.vb:205-217). Ordinals 2 and 3 are not read: placeholders.
 CREATE TABLE OpeZon (
     OpeZon_Cve varchar(5) PRIMARY KEY,
     OpeZon_Nom varchar(60),
@@ -77,7 +77,7 @@ CREATE TABLE OpeZon (
     OpeZon_Iva varchar(5)
 )
 GO
--- Operations parameters: SELECT * WHERE OpePrm_Cve = '0001', ordinal 7 operating month (frmCxp_Movimientos.13.vb:25-37; with no row today's month is used). Ordinals 1-6 are not read: placeholders.
+-- Operations parameters: SELECT * WHERE OpePrm_Cve = '0001', ordinal 7 operating month (frmCxp_Movimientos.Botones.vb:25-37; with no row today's month is used). Ordinals 1-6 are not read: placeholders.
 CREATE TABLE OpePrm (
     OpePrm_Cve char(4) PRIMARY KEY,
     OpePrm_Res1 varchar(50),
@@ -89,7 +89,7 @@ CREATE TABLE OpePrm (
     OpePrm_MesOpe char(2)
 )
 GO
--- Layout-only view (dead code): SELECT * WHERE aGpo frmCxp_Movimientos.10.vb:102, frmCxp_MovimientosMult.7.vb:344; only aGpo is referenced.
+-- Layout-only view (dead code): SELECT * WHERE aGpo frmCxp_Movimientos.Opciones.vb:102, frmCxp_MovimientosMult.Botones.vb:344; only aGpo is referenced.
 CREATE VIEW vwStk AS
 SELECT OpeGpo_Clave AS aGpo,
        OpeGpo_Des AS aDes

@@ -5,7 +5,7 @@ CREATE TABLE SegAnos (
     SegAnos_VectorAnos char(100)
 )
 GO
--- Users: the start loads modOpciones from SegUsu_Opciones by SegUsu_Cve (Inicio.vb Leer_Seguridad); positions read in frmCxp_Movimientos.10.vb:90 (3, 4, 30), .12.vb:264 (29), .4.vb:508/518 (33, 34 deny), frmCxp_MovimientosMult.7.vb:333 (3, 4).
+-- Users: the start loads modOpciones from SegUsu_Opciones by SegUsu_Cve (Inicio.vb Leer_Seguridad); positions read in frmCxp_Movimientos.Opciones.vb:90 (3, 4, 30), .Impuestos.vb:264 (29), .Registro.vb:508/518 (33, 34 deny), frmCxp_MovimientosMult.Botones.vb:333 (3, 4).
 CREATE TABLE SegUsu (
     SegUsu_Cve char(3) PRIMARY KEY,
     SegUsu_Nom varchar(60),

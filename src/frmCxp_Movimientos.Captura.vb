@@ -397,7 +397,7 @@ Partial Public Class frmCxp_Movimientos
     End Sub
     ''' <summary>
     ''' Enter or Down takes the amount into decImp, and into decGto, the expense that Guardar's
-    ''' budget checks test, as frmCxp_MovimientosMult.5.vb and frmCxp_Prorrateo do. A payment
+    ''' budget checks test, as frmCxp_MovimientosMult.Grabar.vb and frmCxp_Prorrateo do. A payment
     ''' spread over several documents (option 13) is spread first in frmCxp_ConsultarPagosMult,
     ''' which reads the supplier and the amount in modClavePrv, modNomPrv and moddecImp and hands
     ''' the documents back in modDavDoc, modDecFalta and modConcepto. Then the voucher is built and
