@@ -1,3 +1,4 @@
+Option Strict Off
 Imports System.Data.SqlClient
 
 Namespace TelveNix
