@@ -48,7 +48,7 @@ Public Class frmCxp_AltaDep
     ''' trigger a lookup in txtCve_TextChanged.
     ''' </summary>
     Dim bLoad As Boolean = True
-    Private Sub frmPdv_AltaMotivosCanc_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCxp_AltaDep_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Inicializar_Campos()
         Exhibe_grid()
         bLoad = False

@@ -30,7 +30,7 @@ Public Class frmCxp_AltaLoc
 #End Region
 
 
-    Private Sub frmCnt_AltaCenCosto_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCxp_AltaLoc_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
         modClaveCnt = ""
@@ -64,7 +64,7 @@ Public Class frmCxp_AltaLoc
         txtCc.Focus()
     End Sub
 
-    Private Sub frmCnt_AltaCenCosto_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmCxp_AltaLoc_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         Inicializar_camposTxt()
         txtCc.Focus()
     End Sub

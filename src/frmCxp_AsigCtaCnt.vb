@@ -70,7 +70,7 @@ Public Class frmCxp_AsigCtaCnt
     Dim bolExisteNivInf As Boolean
     Dim bolExisteCnt As Boolean
     Dim bolDatosOk As Boolean
-    Private Sub frmCnt_ConsultarCatCtaDesMay_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCxp_AsigCtaCnt_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Obtiene logo
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo

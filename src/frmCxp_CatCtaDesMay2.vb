@@ -34,7 +34,7 @@ Public Class frmCxp_CatCtaDesMay2
     Dim cmdDatos As New SqlCommand
     Dim claRegSeg As New claseRegistraSeguridad
 
-    Private Sub frmCnt_ConsultarCatCtaDesMay_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCxp_CatCtaDesMay2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo

@@ -137,7 +137,7 @@ Public Class frmCxp_ConsultarAntiguedad
     Private dr1 As DataRow
     Private dr2 As DataRow
 
-    Private Sub frmCnt_ConsultaGpo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCxp_ConsultarAntiguedad_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
 

@@ -98,7 +98,7 @@ Public Class frmCxp_ConsultarCdx
 
     End Sub
 
-    Private Sub frmCnt_ConsultaGpo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCxp_ConsultarCdx_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
         modClaveDoc = ""

@@ -93,7 +93,7 @@ Public Class frmCxp_ConsultarDocs
         InitializeComponent()
     End Sub
 
-    Private Sub frmCnt_ConsultaGpo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCxp_ConsultarDocs_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo

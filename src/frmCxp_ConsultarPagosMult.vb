@@ -88,7 +88,7 @@ Public Class frmCxp_ConsultarPagosMult
         InitializeComponent()
     End Sub
 
-    Private Sub frmCnt_ConsultaGpo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCxp_ConsultarPagosMult_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
 

@@ -2,7 +2,7 @@ Namespace TelveNix
 Partial Public Class frmCxp_ManBorCdx
     Inherits System.Windows.Forms.Form
 
-    Private Sub frmCnt_ConsultaGpo_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCxp_ManBorCdx_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Vamos a exhibir el logotipo en el form 
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo

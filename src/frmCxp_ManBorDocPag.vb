@@ -33,7 +33,7 @@ Public Class frmCxp_ManBorDocPag
     Dim strClavePrv, strClaveDoc As String
     Dim trnCxp As SqlTransaction, bolErrBor As Boolean
 
-    Private Sub frmCom_BorrarSeguridad_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCxp_ManBorDocPag_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Carga_ParametrosImagenes()
         claExhibeLogo.clase_ExhibeLogo()

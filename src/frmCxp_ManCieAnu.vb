@@ -63,7 +63,7 @@ Public Class frmCxp_ManCieAnu
     Dim datFecha As Date
     Dim strClavePrv, strClaveDoc As String
     '
-    Private Sub frmCnt_CierreAnual_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCxp_ManCieAnu_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call Carga_ParametrosImagenes()
         '
         Call claExhibeLogo.clase_ExhibeLogo()

@@ -6,7 +6,7 @@ Partial Public Class frmCxp_ManModCdx
 
     '///////////////////////////////////////////////////
     '// Selecciona para evitar modificar con el diseñador de windows forms
-    Private Sub frmCnt_ConsultaGpo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCxp_ManModCdx_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
 

@@ -12,7 +12,7 @@ Partial Public Class frmCxp_ManParametros
 
 #Region "Eventos"
 
-    Private Sub frmPru_Parametros_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCxp_ManParametros_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Either branch yields the 32-bit Program Files folder. A 64-bit process reads
         ' ProgramFiles(x86) directly, while a 32-bit process on 64-bit Windows reports x86 here
         ' and already sees ProgramFiles redirected to the (x86) folder. Report paths are built on

@@ -21,7 +21,7 @@ Partial Public Class frmCxp_Movimientos
     Inherits System.Windows.Forms.Form
 
 #Region "DECLARACION DE CLASES Y/O FUNCIONES"
-    Private Sub frmCom_Compras_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCxp_Movimientos_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' When the architecture is AMD64, "programfiles(x86)" points at the 32-bit Program Files
         ' folder.
@@ -143,7 +143,7 @@ Partial Public Class frmCxp_Movimientos
 
     End Sub
 
-    Private Sub frmCom_Compras_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
+    Private Sub frmCxp_Movimientos_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
 
 
     End Sub

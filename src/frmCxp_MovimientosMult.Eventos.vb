@@ -4,7 +4,7 @@ Namespace TelveNix
 Partial Public Class frmCxp_MovimientosMult
     Inherits System.Windows.Forms.Form
 
-    Private Sub frmCom_Compras_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCxp_MovimientosMult_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'ruta utilizada para esta aplicación
         strPf = Environment.GetEnvironmentVariable("processor_architecture")
         ' A 64-bit process sees AMD64 and is pointed at the 32-bit Program Files folder. A 32-bit
@@ -65,7 +65,7 @@ Partial Public Class frmCxp_MovimientosMult
     End Sub
 
 
-    Private Sub frmCom_Compras_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
+    Private Sub frmCxp_MovimientosMult_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
     End Sub
 
     Private Sub Proceso_GrabarCargosMultiples()

@@ -107,7 +107,7 @@ Public Class frmCxp_Prorrateo
 
 #End Region
 
-    Private Sub frmPdv_AltaMotivosCanc_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCxp_Prorrateo_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Inicializar_Campos()
         Exhibe_grid()
 

@@ -220,7 +220,7 @@ Namespace TelveNix
 
         End Sub
 
-        Private Sub frmCnt_CierreAnual_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Private Sub frmCxp_TrfMovs_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
             Carga_ParametrosImagenes()
             claExhibeLogo.clase_ExhibeLogo()
