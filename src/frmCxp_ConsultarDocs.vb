@@ -313,21 +313,9 @@ Public Class frmCxp_ConsultarDocs
         End If
     End Sub
 
-    Private Sub dtpFechaIni_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpFechaIni.ValueChanged
+    Private Sub dtpFechas_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpFechaIni.ValueChanged, dtpFechaFin.ValueChanged
 
-        If Not bLoad Then
-            Calcular()
-            If Mid(modVecCxp, 30, 1) <> "1" Then
-                Procesa_grid()
-            End If
-        End If
-    End Sub
-
-
-    Private Sub dtpFechaFin_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpFechaFin.ValueChanged
-
-        ' Changing the end date reloads from the database through Calcular. Changing the start
-        ' date does the same.
+        ' Changing either date reloads the range from the database through Calcular.
         If Not bLoad Then
             Calcular()
             If Mid(modVecCxp, 30, 1) <> "1" Then
