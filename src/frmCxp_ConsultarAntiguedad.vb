@@ -590,10 +590,9 @@ Public Class frmCxp_ConsultarAntiguedad
             strFec2 = Format(dtpFechaFin.Value.Date, "yyyyMMdd").ToString
             strFilFecha = "(aFec >= " & PreparaStr(strFec1) & " AND aFec <= " & PreparaStr(strFec2) & ")"
             Call Calcular_CarHab_Fecha()
-            ' aSal is replaced here by credits minus debits from vwCdx inside the selected range
-            ' only. The opening balance and the stored-procedure totals stay in aIni, aCar and
-            ' aAbo but are not part of this figure.
-            decSal = decAbo - decCar
+            ' aSal is worked out again as the opening balance plus credits minus debits from vwCdx
+            ' inside the selected range.
+            decSal = decIni + decAbo - decCar
             dr1("aSal") = decSal
 
 

@@ -58,6 +58,10 @@ Public Class ConsultarAntiguedadTests
             frm.CalcularToolStripButton1.PerformClick()
             Assert.Equal({"1000", "2300", "900"}, Saldos(frm).Select(Function(x) x.Split(" "c)(1)))
             Assert.True(frm.ImprimirToolStripButton.Enabled And Not frm.CalcularToolStripButton1.Enabled)
+            ' A start date past the first movements: they make the opening balance, which the balance keeps.
+            frm.dtpFechaIni.Value = F(-60)
+            frm.CalcularToolStripButton1.PerformClick()
+            Assert.Equal({"1000", "2300", "900"}, Saldos(frm).Select(Function(x) x.Split(" "c)(1)))
         End Using
     End Sub
 
