@@ -590,10 +590,15 @@ Public Class frmCxp_ConsultarAudCnt
 
     ''' <summary>
     ''' The start picker runs from the first movement date to today, and the end picker from that
-    ''' start to today. Value is assigned before MinDate and MaxDate.
+    ''' start to today. The limits an audit narrowed are opened first; Value is then assigned
+    ''' before MinDate and MaxDate.
     ''' </summary>
     Private Sub Limite_Fechas()
         Try
+            dtpFechaIni.MinDate = DateTimePicker.MinimumDateTime
+            dtpFechaIni.MaxDate = DateTimePicker.MaximumDateTime
+            dtpFechaFin.MinDate = DateTimePicker.MinimumDateTime
+            dtpFechaFin.MaxDate = DateTimePicker.MaximumDateTime
             cnnBDCxpFec.ConnectionString = modstrcnnBDCxp
             cnnBDCxpFec.Open()
             strFec = "SELECT MIN(CxpCdx_Fec) FROM CxpCdx"

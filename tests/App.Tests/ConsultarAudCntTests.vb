@@ -69,7 +69,11 @@ Public Class ConsultarAudCntTests
 
     <Fact>
     Public Sub Nuevo_ConservaLasMarcasDeContabilidad()
-        Using frm = Auditado()
+        Using frm As New frmCxp_ConsultarAudCnt
+            frm.Show()
+            ' An audit from day -15 on clamps the pickers; Nuevo brings back the whole range (the payment of day -20).
+            frm.dtpFechaIni.Value = F(-15)
+            frm.AuditarCntToolStripButton1.PerformClick()
             frm.NuevoToolStripButton.PerformClick()
             frm.txtNombre.Text = "QPRV"
             frm.cmbAudCxp.SelectedIndex = 2
