@@ -155,7 +155,7 @@ Public Class frmCxp_ConsultarPagosMult
     Private Sub txtPag_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPag.KeyDown
 
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
-            If Len(txtPag.Text) Then
+            If IsNumeric(txtPag.Text) Then
                 decPago = CDec(txtPag.Text)
                 txtPag.Text = Format(decPago, "#,##0.00")
 
@@ -182,6 +182,9 @@ Public Class frmCxp_ConsultarPagosMult
                     ' The form hands its data back and closes only when the assigned payments
                     ' equal the cheque amount exactly; any difference, even a cent, keeps it open.
                     If decTotal = modDecImp Then
+                        ' The total counts payments on rows a filter hides, so every row is handed
+                        ' back and enters the concept.
+                        davDoc.RowFilter = ""
                         modDavDoc = davDoc
                         modDasDoc = dasDoc
                         modDatDoc = datDoc

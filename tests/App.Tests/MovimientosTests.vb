@@ -436,15 +436,16 @@ Public Class MovimientosTests
     ''' <summary>
     ''' The spread of a cheque of 300.40 over supplier 50003's documents, opened as
     ''' frmCxp_Movimientos opens it: a payment above what is left of the cheque is refused; a
-    ''' document's payment entered again replaces the former one, cents included.
+    ''' document's payment entered again replaces the former one, cents included; a payment on a
+    ''' document the date filter then hides is handed back too; "-" is no payment.
     ''' </summary>
     <Fact>
     Public Sub PagosMult_PagoMayorAlChequeYPagoCorregido()
         Ejecutar(modstrcnnBDCxp, "DELETE FROM CxpDoc WHERE CxpDoc_Prv = @p0", "50003")
         Ejecutar(modstrcnnBDCxp, "DELETE FROM CxpCdx WHERE CxpCdx_Prv = @p0", "50003")
         For Each strDoc In {"V5951", "V5952"}
-            Ejecutar(modstrcnnBDCxp, "INSERT INTO CxpDoc VALUES (@p0, @p1, '01', @p2, 'MOVS PROVEEDOR TRES', 500, 0, @p3, @p3, 1, '501', NULL, 'CXP')", "50003" & strDoc & "01", strDoc, "50003", Today)
-            Ejecutar(modstrcnnBDCxp, "INSERT INTO CxpCdx (CxpCdx_Cve, CxpCdx_Doc, CxpCdx_Num, CxpCdx_Prv, CxpCdx_Nom, CxpCdx_Nat, CxpCdx_Deb, CxpCdx_Hab, CxpCdx_Fec, CxpCdx_Ven, CxpCdx_Tca, CxpCdx_Tip) VALUES (@p0, @p1, '01', @p2, 'MOVS PROVEEDOR TRES', '0', 0, 500, @p3, @p3, 1, '501')", "50003" & strDoc & "01", strDoc, "50003", Today)
+            Ejecutar(modstrcnnBDCxp, "INSERT INTO CxpDoc VALUES (@p0, @p1, '01', @p2, 'MOVS PROVEEDOR TRES', 500, 0, @p3, @p3, 1, '501', NULL, 'CXP')", "50003" & strDoc & "01", strDoc, "50003", If(strDoc = "V5951", Today.AddDays(-1), Today))
+            Ejecutar(modstrcnnBDCxp, "INSERT INTO CxpCdx (CxpCdx_Cve, CxpCdx_Doc, CxpCdx_Num, CxpCdx_Prv, CxpCdx_Nom, CxpCdx_Nat, CxpCdx_Deb, CxpCdx_Hab, CxpCdx_Fec, CxpCdx_Ven, CxpCdx_Tca, CxpCdx_Tip) VALUES (@p0, @p1, '01', @p2, 'MOVS PROVEEDOR TRES', '0', 0, 500, @p3, @p3, 1, '501')", "50003" & strDoc & "01", strDoc, "50003", If(strDoc = "V5951", Today.AddDays(-1), Today))
         Next
         modClavePrv = "50003" : modNomPrv = "MOVS PROVEEDOR TRES" : moddecImp = 300.4D
         Using msj As New Mensajes
@@ -457,17 +458,20 @@ Public Class MovimientosTests
                                          pag.txtPag.Text = strImp
                                          Invoca(pag, "txtPag_KeyDown", pag.txtPag, New KeyEventArgs(Keys.Enter))
                                      End Sub
+                          Paga("V5952", "100")
+                          pag.dtpFechaFin.Value = Today.AddDays(-1)
+                          Paga("V5951", "-")
                           Paga("V5951", "400")
                           Assert.Equal("El pago excede el importe del cheque", msj.ToString)
                           Paga("V5951", "100.40")
-                          Paga("V5951", "300.40")
+                          Paga("V5951", "200.40")
                           Assert.Equal(1, msj.Textos.Count)
                           Assert.False(pag.Visible)
                       End Sub)
         End Using
         Assert.Equal(0D, modDecFalta)
-        Assert.Equal("PAGO F/ V5951/01, MOVS PROVEEDOR TRES", modConcepto)
-        Assert.Equal(300.4D, CDec(modDavDoc.Cast(Of DataRowView).Single(Function(r) r("aDoc").ToString = "V5951")("aPago")))
+        Assert.Equal("PAGO F/ V5951/01, V5952/01, MOVS PROVEEDOR TRES", modConcepto)
+        Assert.Equal({200.4D, 100D}, {"V5951", "V5952"}.Select(Function(d) CDec(modDavDoc.Cast(Of DataRowView).Single(Function(r) r("aDoc").ToString = d)("aPago"))))
     End Sub
 
     ''' <summary>After a balance no document has (no rows) is cleared with Borrar filtros, the totals and the clicked row are those of the visible rows.</summary>
