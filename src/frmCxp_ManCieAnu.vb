@@ -212,6 +212,8 @@ Public Class frmCxp_ManCieAnu
                         MessageBox.Show("Listo para trabajar con el año " & modAno & vbCr & _
                                          "Se cerrará la aplicación...", "Fin de proceso...", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End If
+                    Else
+                        Call Adjuntar_BD()                  'Reattaches the old database, which Separar_BD detached
                     End If
                 End If
             End If
@@ -401,8 +403,8 @@ Public Class frmCxp_ManCieAnu
             Exit Sub
         End If
 
-        ' If the log copy fails, the data file copy is already on disk and bolCierreAnual becomes
-        ' False.
+        ' If either copy fails, the new data file is removed, so that the closing can be repeated, and
+        ' bolCierreAnual becomes False.
         Try
             'Primero sel archivo de datos
             FileCopy(strBDAnt & "_Data.MDF", strBDNva & "_Data.MDF")
@@ -418,6 +420,7 @@ Public Class frmCxp_ManCieAnu
             bolCierreAnual = True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            System.IO.File.Delete(strBDNva & "_Data.MDF")
             bolCierreAnual = False
         End Try
     End Sub

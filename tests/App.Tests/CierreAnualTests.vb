@@ -193,6 +193,17 @@ Public Class CierreAnualTests
             Assert.Equal(0, mCieAnu)
             Assert.Equal("2026", modAno)
             Assert.False(IO.File.Exists(modPathBD.Replace("\", "/") & "/Cxp/" & ano.BD(2027) & "_Data.MDF"))
+            ' Alone, but without the log file to copy: the year closed is attached again and no copy is left.
+            cnn.Close()
+            Dim strLog As String = modPathBD.Replace("\", "/") & "/Cxp/" & ano.BD(2026) & "_Log.LDF"
+            IO.File.Move(strLog, strLog & ".x")
+            Try
+                Assert.Equal("Proceso abortado.", Cerrar())
+            Finally
+                IO.File.Move(strLog & ".x", strLog)
+            End Try
+            Assert.NotNull(Escalar(ano.Cnn(2026), "SELECT COUNT(*) FROM CxpDoc"))
+            Assert.False(IO.File.Exists(modPathBD.Replace("\", "/") & "/Cxp/" & ano.BD(2027) & "_Data.MDF"))
         End Using
     End Sub
 End Class
