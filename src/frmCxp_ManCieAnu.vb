@@ -173,6 +173,7 @@ Public Class frmCxp_ManCieAnu
                         Call Asignar_conexion()             'Para separar, copiar y adjuntar
                         Call Adjuntar_BD()                  'Aduntar la Base de Datos copiada
                         pbar1.PerformStep()                 'Avance
+                        If bolCierreAnual = True Then   'False when the copy could not be attached: the year is not changed
                         '--------------------------------------------------------------------------
                         'Se actualiza la tabla de Seguridad con el año
                         '---------------------------------------------------------------------------       
@@ -188,6 +189,7 @@ Public Class frmCxp_ManCieAnu
                         ' modstrcnnBDCxp, which now names the new database, so only the new year
                         ' loses paid documents and the audit log.
                         Call Borrar_InfoBD()                'Borrar información No operativa
+                        End If
                         pbar1.PerformStep()                 'Avance
                         strConecBDnva = strConecBD
                         ' Restores the old-year attach statement so the detached original is
@@ -207,7 +209,7 @@ Public Class frmCxp_ManCieAnu
                         '
                         Beep()
                         '
-                        If bolCierreAnual = True Then   'False when the year vector could not be saved
+                        If bolCierreAnual = True Then   'False when a database could not be attached or the year vector saved
                         lblFinProceso.Text = "Fin de proceso..."
                         MessageBox.Show("Listo para trabajar con el año " & modAno & vbCr & _
                                          "Se cerrará la aplicación...", "Fin de proceso...", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -329,7 +331,7 @@ Public Class frmCxp_ManCieAnu
         strCnnBDm = "Data Source=" & modSvrSql & ";User ID=sa;Password=" & modPswSql & ";Initial Catalog=master"
     End Sub
     ''' <summary>
-    ''' A failure here is only shown; bolCierreAnual is not changed, so the process carries on.
+    ''' A failure here is shown and sets bolCierreAnual False, so the closing is not reported as done.
     ''' </summary>
     Private Sub Adjuntar_BD()
         cnnBD.ConnectionString = strCnnBDm
@@ -341,6 +343,7 @@ Public Class frmCxp_ManCieAnu
         Catch ex As Exception
             MessageBox.Show("Error al adjuntar la Base de Datos: " & vbCr & ex.Message.ToString, _
                              strSistema, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            bolCierreAnual = False
         Finally
             cmdDatos.Dispose()
         End Try

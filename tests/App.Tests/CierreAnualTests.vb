@@ -167,6 +167,16 @@ Public Class CierreAnualTests
     <Fact>
     Public Sub CierreAnual_SiNoSeGrabaElVectorDeAnos_NoSeDaPorTerminado()
         Using ano As New AnoDeTrabajo, msj As New Mensajes With {.Respuesta = DialogResult.Yes}
+            ' The next year's name already taken on the server: the copy can't be attached, so the
+            ' year stays 2026, which is attached again, and the close is not reported as done.
+            Ejecutar(modstrcnnBDCxp.Replace(modstrBDCxp, "master"), "CREATE DATABASE " & ano.BD(2027))
+            Assert.Equal("Proceso abortado.", Cerrar())
+            Assert.Contains("Error al adjuntar la Base de Datos", msj.ToString)
+            Assert.DoesNotContain("Listo para trabajar", msj.ToString)
+            Assert.DoesNotContain("2027", CStr(Escalar(modstrCnnBDSEG, "SELECT SegAnos_VectorAnos FROM SegAnos")))
+            Assert.NotNull(Escalar(ano.Cnn(2026), "SELECT COUNT(*) FROM CxpDoc"))
+            ano.Dispose()
+            msj.Textos.Clear()
             ' A security database without SegAnos: the UPDATE of the year vector fails.
             modstrCnnBDSEG = modstrCnnBDSEG.Replace("BDSeg_" & modClaveLicencia, "master")
             Assert.Equal("Proceso abortado.", Cerrar())
