@@ -578,9 +578,10 @@ Public Class frmCxp_ManCieAnu
         End Try
     End Sub
     ''' <summary>
-    ''' For each document: aSal = aImp minus the summed CxpCdx debits for the same supplier and
-    ''' document. For example, aImp 1000 with debits 400 and 600 gives aSal 0 and aSta 1. With only
-    ''' 400 in debits, aSal is 600 and aSta is 0. An overpayment of 1200 gives -200 and aSta 0.
+    ''' For each document: aSal = aImp minus the summed CxpCdx debits of the same installment key
+    ''' (aCve), supplier and document. For example, aImp 1000 with debits 400 and 600 gives aSal 0
+    ''' and aSta 1. With only 400 in debits, aSal is 600 and aSta is 0. An overpayment of 1200 gives
+    ''' -200 and aSta 0.
     ''' </summary>
     Private Sub Calcular_Saldo()
         cnnBDCxp.ConnectionString = modstrcnnBDCxp
@@ -639,19 +640,21 @@ Public Class frmCxp_ManCieAnu
         cnnBDCxp.Dispose()
     End Sub
     ''' <summary>
-    ''' GROUP BY plus HAVING on both keys yields at most one row, which is read as Rows(0). Runs on
-    ''' the cnnBDCxp that Calcular_Saldo left open.
+    ''' Only the movements of the installment's key (strClave) are summed; GROUP BY plus HAVING on
+    ''' both keys yields at most one row, which is read as Rows(0). Runs on the cnnBDCxp that
+    ''' Calcular_Saldo left open.
     ''' </summary>
     Private Sub Calcular_DebHab()
         Try
             'Traer los abonos
             strCdx = "SELECT CxpCdx_Doc AS aDoc, CxpCdx_Prv AS aPrv, SUM(CxpCdx_Deb) AS aDeb, SUM(CxpCdx_Hab) AS aHab " & _
-                     "FROM CxpCdx " & _
+                     "FROM CxpCdx WHERE CxpCdx_Cve = @Cve " & _
                       "GROUP BY CxpCdx_Doc, CxpCdx_Prv " & _
                      "HAVING CxpCdx_Prv = " & PreparaStr(strClavePrv) & _
                       " AND CxpCdx_Doc = " & PreparaStr(strClaveDoc)
 
             dapCdx.SelectCommand = New SqlCommand(strCdx, cnnBDCxp)
+            dapCdx.SelectCommand.Parameters.AddWithValue("@Cve", strClave)
             dasCdx = New DataSet
             dapCdx.Fill(dasCdx, "tabCdx")                        'Llena el Objeto DataSet con la tabla
             datCdx = dasCdx.Tables("tabCdx")                    'Asigna el datatable con el contenido del dataset

@@ -77,11 +77,11 @@ Friend Module Pantallas
         Return lstOtras
     End Function
 
-    ''' <summary>A document of amount decImp (Nothing: no amount) with its credit, and a payment of decPago if any.</summary>
-    Public Sub DocumentoDelAno(ByVal strCnn As String, ByVal strPrv As String, ByVal strDoc As String, ByVal decImp As Object, Optional ByVal decPago As Decimal = 0, Optional ByVal strFec As String = "20260115")
-        Dim strCve As String = strPrv & strDoc & "01"
-        Ejecutar(strCnn, "INSERT INTO CxpDoc VALUES (@p0, @p1, '01', @p2, 'PROVEEDOR ' + @p2, @p3, 0, @p4, @p4, 1, '001', '', 'CXP')", strCve, strDoc, strPrv, decImp, strFec)
-        Ejecutar(strCnn, "INSERT INTO CxpCdx VALUES (@p0, @p1, '01', @p2, 'PROVEEDOR ' + @p2, '0', 0, @p3, @p4, @p4, 'COMPRA', 1, '001', '', '')", strCve, strDoc, strPrv, If(decImp, 0D), strFec)
+    ''' <summary>A document (installment strNum) of amount decImp (Nothing: no amount) with its credit, and a payment of decPago if any.</summary>
+    Public Sub DocumentoDelAno(ByVal strCnn As String, ByVal strPrv As String, ByVal strDoc As String, ByVal decImp As Object, Optional ByVal decPago As Decimal = 0, Optional ByVal strFec As String = "20260115", Optional ByVal strNum As String = "01")
+        Dim strCve As String = strPrv & strDoc & strNum
+        Ejecutar(strCnn, "INSERT INTO CxpDoc VALUES (@p0, @p1, @p5, @p2, 'PROVEEDOR ' + @p2, @p3, 0, @p4, @p4, 1, '001', '', 'CXP')", strCve, strDoc, strPrv, decImp, strFec, strNum)
+        Ejecutar(strCnn, "INSERT INTO CxpCdx VALUES (@p0, @p1, @p5, @p2, 'PROVEEDOR ' + @p2, '0', 0, @p3, @p4, @p4, 'COMPRA', 1, '001', '', '')", strCve, strDoc, strPrv, If(decImp, 0D), strFec, strNum)
         If decPago <> 0 Then PagoDelAno(strCnn, strCve, decPago, strFec)
     End Sub
 
@@ -157,10 +157,11 @@ Public Class CierreAnualTests
             DocumentoDelAno(modstrcnnBDCxp, "30003", "Y0302", Nothing)
             DocumentoDelAno(modstrcnnBDCxp, "30003", "Y0303", 600D, 600D)
             DocumentoDelAno(modstrcnnBDCxp, "30003", "Y0304", 400D, 100D)
+            DocumentoDelAno(modstrcnnBDCxp, "30003", "Y0301", 1000D, strNum:="02")  'Unpaid second installment of a paid one
             Ejecutar(modstrcnnBDCxp, "UPDATE CxpDoc SET CxpDoc_Ven = NULL WHERE CxpDoc_Cve = '30003Y030401'")
             Cerrar()
             Assert.Equal(1, mCieAnu)
-            Assert.Equal("30003Y030201 30003Y030401", Claves(ano.Cnn(2027), "CxpDoc", "30003"))
+            Assert.Equal("30003Y030102 30003Y030201 30003Y030401", Claves(ano.Cnn(2027), "CxpDoc", "30003"))
         End Using
     End Sub
 
