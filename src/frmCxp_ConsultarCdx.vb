@@ -546,7 +546,12 @@ Public Class frmCxp_ConsultarCdx
             Case 2 : strFilCA = "(aHab > '0')"
         End Select
         strFilDoc = "(aDoc = " + PreparaStr(txtDoc.Text.Trim()) + ")"
-        strFilSal = ""                                                  'Filtro en vacio siempre.
+        ' Balance filter, only with a sign (index 0 is the empty one) and a numeric amount. The
+        ' balance is written as aHab - aDeb, which is vwCdx's aSal, because the same filter also
+        ' goes to the vwImp rows, which have aDeb and aHab but no aSal.
+        strFilSal = ""
+        If cmbSigno.SelectedIndex <> 0 And IsNumeric(txtImp.Text) Then _
+            strFilSal = "(aHab - aDeb " + cmbSigno.Text + " " + PreparaStr(CStr(CDec(txtImp.Text))) + ")"
         strFiltro = ""
         If txtNombre.Text <> "" Then strFiltro = strFilNombre           'Filtro por nombre.
         ' Val gives 0 for an empty key, for "00000" and for text that is not a number, so none of

@@ -77,7 +77,7 @@ Public Class ConsultarCdxTests
     End Sub
 
     <Fact>
-    Public Sub NombreFechasYCargos_Filtran_RangoSinMovimientosNoMuestraNada()
+    Public Sub NombreFechasCargosYSaldo_Filtran_RangoSinMovimientosNoMuestraNada()
         Using frm = Filtrado()
             frm.txtNombre.Text = "QPRV"
             Assert.Equal({"9", "2,400.00", "4,700.00", "2,300.00"}, Totales(frm))
@@ -89,6 +89,10 @@ Public Class ConsultarCdxTests
             Assert.Equal({"0", "0.00", "0.00", "0.00"}, Totales(frm))
             frm.dtpFechaIni.Value = F(-75)
             Assert.Equal({"4", "0.00", "4,100.00", "4,100.00"}, Totales(frm))
+            frm.cmbSigno.SelectedIndex = 1
+            frm.txtImp.Text = "900"
+            Invoca(frm, "txtImp_KeyDown", frm.txtImp, New KeyEventArgs(Keys.Enter))
+            Assert.Equal({"2", "0.00", "3,000.00", "3,000.00"}, Totales(frm))
         End Using
     End Sub
 
