@@ -392,8 +392,8 @@ Partial Public Class frmCxp_MovimientosMult
             'verifica si está lleno el campo
             If Len(txtDocA.Text) <> 0 Then
                 ' Pads to modintDigDoc characters, which fires TextChanged and its existence
-                ' check.
-                txtDocA.Text = StrDup(modintDigDoc - Len(txtDocA.Text), "0") & txtDocA.Text
+                ' check. A longer number is left as typed, with the error TextChanged gave it.
+                If Len(txtDocA.Text) < modintDigDoc Then txtDocA.Text = StrDup(modintDigDoc - Len(txtDocA.Text), "0") & txtDocA.Text
             Else
                 ' An empty advance number skips straight to the amount.
                 txtImpA.Focus() : Exit Sub

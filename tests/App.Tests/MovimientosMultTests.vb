@@ -129,7 +129,7 @@ Public Class MovimientosMultTests
         Assert.Equal(intAntes + 1, CInt(Escalar(modstrcnnBDCxp, "SELECT COUNT(*) FROM CxpSeguridad WHERE CxpSeguridad_Tip = @p0", "R")))
     End Sub
 
-    ''' <summary>A payment type, a document number already used, a save without amount and an amount that is not a number are refused.</summary>
+    ''' <summary>A payment type, a document number already used or too long, a save without amount and an amount that is not a number are refused.</summary>
     <Fact>
     Public Sub Rechaza_TipoDeCargo_DocumentoExistente_SinImporteEImporteNoNumerico()
         Preparar()
@@ -143,6 +143,9 @@ Public Class MovimientosMultTests
             frm.txtTip.Text = "611"
             frm.txtDocA.Text = "W6100005"
             Assert.Equal("El documento ya existe", frm.ErrorProv.GetError(frm.txtDocA))
+            frm.txtDocA.Text = "W61000061"
+            Invoca(frm, "txtDocA_KeyDown", frm.txtDocA, New KeyEventArgs(Keys.Enter))
+            Assert.Equal("W61000061", frm.txtDocA.Text)
             frm.txtDocA.Text = "W6100006"
             frm.cmbNum.SelectedIndex = 2
             frm.GuardarToolStripButton.PerformClick()
