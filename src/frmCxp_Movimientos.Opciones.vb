@@ -531,6 +531,7 @@ Partial Public Class frmCxp_Movimientos
         'StrClave,StrPrv,StrNat,StrFechaG
         'Leer puntero y actualizar CdxImp
         Leer_Ptr()
+        If bolExisteDoc = False Then Exit Sub
         Try
             strCdx = "INSERT INTO CxpImp VALUES (" & _
                         PreparaStr(strClave) & "," & _

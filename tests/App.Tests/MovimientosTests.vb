@@ -241,6 +241,23 @@ Public Class MovimientosTests
             Dim dic = Saldos(frm)
             Assert.Equal(660D, dic("V5301"))
             Assert.Equal(380D, dic("V5302"))
+            ' A spread whose CxpCdx row is refused (a concept past CxpCdx_Des, as over many documents) writes no CxpImp row with the former payment's pointer.
+            Compra(frm, "50002", "V5303", "116")
+            frm.GuardarToolStripButton.PerformClick()
+            Pago(frm, "50002")
+            frm.txtImp.Text = "100"
+            EnDialogo(Sub() Enter(frm, frm.txtImp),
+                      Sub(d)
+                          Dim pag = DirectCast(d, frmCxp_ConsultarPagosMult)
+                          pag.grdDoc.CurrentRowIndex = DirectCast(pag.grdDoc.DataSource, DataView).Cast(Of DataRowView).ToList.FindIndex(Function(r) r("aDoc").ToString.Trim = "V5303")
+                          Invoca(pag, "grdDoc_Click", pag.grdDoc, EventArgs.Empty)
+                          pag.txtPag.Text = "100"
+                          Invoca(pag, "txtPag_KeyDown", pag.txtPag, New KeyEventArgs(Keys.Enter))
+                      End Sub)
+            modConcepto = StrDup(201, "X")
+            frm.GuardarToolStripButton.PerformClick()
+            Assert.Contains("Error al actualizar datos", msj.ToString)
+            Assert.Equal(0, CInt(Escalar(modstrcnnBDCxp, "SELECT COUNT(*) FROM CxpImp WHERE CxpImp_Cve = @p0", "50002V530301")))
         End Using
     End Sub
 
