@@ -102,12 +102,14 @@ Partial Public Class frmCxp_Movimientos
                 decIva10 = (decVa10 * mIva1) / 100
                 decIvaRet = (decVa10 * mdecPisrR)
                 decOtrRet = (decVa10 * mdecPisrR)
+                decVaTot = decVa10
             Case 15
                 Inicializar_Valores()
                 decVa15 = decTot / 0.95
                 decIva15 = (decVa15 * mIva0) / 100
                 decIvaRet = (decVa15 * mIva1) / 100
                 decOtrRet = (decVa15 * mIva1) / 100
+                decVaTot = decVa15
             Case mIva0
                 ' The rates in force (CxpPrm Iva0, Iva1): base and VAT of the amount in their group.
                 ' decVaTot above 0 keeps Calcular_Totales on the national groups.

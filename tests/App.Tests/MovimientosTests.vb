@@ -155,6 +155,15 @@ Public Class MovimientosTests
             frm.txtPrv.Text = "50002"
             Assert.Equal(1160D, Saldos(frm)("V5102"))
         End Using
+        ' A supplier at 10 % (a withholding group) as a new screen's first purchase: its DIOT row, from the national groups.
+        Ejecutar(modstrcnnBDOpe, "UPDATE OpeIva SET OpeIva_Iva = 10 WHERE OpeIva_Clave = @p0", "501")
+        Using msj As New Mensajes, frm = Abrir()
+            Dim intFol As Integer = Folio("PC")
+            Compra(frm, "50001", "V5104", "900")
+            frm.GuardarToolStripButton.PerformClick()
+            Assert.Equal("", msj.ToString)
+            Assert.Equal("050001V5104 0 1000.00 80.00", Dots("PC" & Format(Today.Month, "00") & Format(intFol + 1, "000000")))
+        End Using
     End Sub
 
     ''' <summary>Started again on the same data, the program names its DIOT database: a purchase still writes its DIOT row.</summary>
