@@ -159,8 +159,10 @@ Partial Public Class frmCxp_Movimientos
 
 
         Try
-            ' Reset so that an account with no CntCatAdi row adds nothing to the monthly budget.
+            ' Reset so that an account with no CntCatAdi row adds nothing to the monthly or yearly
+            ' budget.
             decAdiMes = 0
+            decAdiAnu = 0
 
             ' From here on bolExisteCnt reflects only whether a CntCatAdi row was found.
             bolExisteCnt = False

@@ -750,6 +750,7 @@ Public Class frmCxp_Prorrateo
         'Encontrar el ampliado mensual
         Try
             decAdiMes = 0
+            decAdiAnu = 0
 
             bolExisteCnt = False
             ' Reuses the open cnnBDCnt. The CntCat reader is closed in the Finally above first,

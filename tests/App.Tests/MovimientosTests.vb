@@ -29,6 +29,7 @@ Public Class MovimientosTests
         Ejecutar(modstrcnnBDCnt, "DELETE FROM ChpBan WHERE ChpBan_Num = @p0", "51")
         Ejecutar(modstrcnnBDCnt, "INSERT INTO ChpBan (ChpBan_Num, ChpBan_Nom, ChpBan_Suc, ChpBan_Cta, ChpBan_CtaCnt) VALUES (@p0, 'MOVS BANCO', 'CENTRO', '5100123', '9502-0001')", "51")
         Ejecutar(modstrcnnBDCnt, "DELETE FROM CntCat WHERE CntCat_Clave LIKE '95%'")
+        Ejecutar(modstrcnnBDCnt, "DELETE FROM CntCatAdi WHERE CntCatAdi_Cta LIKE '95%'")
         For Each strCta In {"9501-0001", "9501-0002", "9502-0001", "9503-0001", "9504-0001", "9504-0002", "9505-0001", "9505-0002", "9505-0003"}
             Ejecutar(modstrcnnBDCnt, "INSERT INTO CntCat (CntCat_Clave, CntCat_Nombre, CntCat_Cen, CntCat_Pre12) VALUES (@p0, @p1, @p2, 100)", strCta, "MOVS " & strCta, StrDup(100, "1"))
         Next
@@ -407,7 +408,7 @@ Public Class MovimientosTests
     ''' <summary>
     ''' Guardar's checks: the log of a save names its document, with type A; every voucher line's
     ''' account is checked, the first one too; the monthly budget of an expense counts the amount
-    ''' being saved.
+    ''' being saved; the yearly one has no extension of the account saved before.
     ''' </summary>
     <Fact>
     Public Sub Guardar_BitacoraCuentasDeLaPolizaYPresupuestoDelGasto()
@@ -435,24 +436,35 @@ Public Class MovimientosTests
 
                 ' An expense of 1,160 on account 9505-0003, whose budget this month is 100.
                 msj.Textos.Clear()
-                frm.NuevoToolStripButton.PerformClick()
-                frm.txtPrv.Text = "50002"
-                frm.txtTip.Text = "501"
-                EnDialogo(Sub() frm.txtAlm.ContextMenu.MenuItems(3).PerformClick(),
-                          Sub(d)
-                              Dim cat = DirectCast(d, frmCxp_CatCtaDesMay2)
-                              cat.txtCta.Text = "9505-0003"
-                              Invoca(cat, "grdCuenta_DoubleClick", cat.grdCuenta, EventArgs.Empty)
-                          End Sub)
-                frm.txtDoc.Text = "V5903"
-                Enter(frm, frm.txtDoc)
-                frm.txtImp.Text = "1160"
-                Enter(frm, frm.txtImp)
-                frm.btnZro.PerformClick()
-                Assert.Equal("9505-0003", DirectCast(frm.grdCdx2.DataSource, DataView)(0)("aCta").ToString)
-                frm.GuardarToolStripButton.PerformClick()
+                Dim Gasto = Sub(strCta As String, strDoc As String)
+                                frm.NuevoToolStripButton.PerformClick()
+                                frm.txtPrv.Text = "50002"
+                                frm.txtTip.Text = "501"
+                                EnDialogo(Sub() frm.txtAlm.ContextMenu.MenuItems(3).PerformClick(),
+                                          Sub(d)
+                                              Dim cat = DirectCast(d, frmCxp_CatCtaDesMay2)
+                                              cat.txtCta.Text = strCta
+                                              Invoca(cat, "grdCuenta_DoubleClick", cat.grdCuenta, EventArgs.Empty)
+                                          End Sub)
+                                frm.txtDoc.Text = strDoc
+                                Enter(frm, frm.txtDoc)
+                                frm.txtImp.Text = "1160"
+                                Enter(frm, frm.txtImp)
+                                frm.btnZro.PerformClick()
+                                Assert.Equal(strCta, DirectCast(frm.grdCdx2.DataSource, DataView)(0)("aCta").ToString)
+                                frm.GuardarToolStripButton.PerformClick()
+                            End Sub
+                Gasto("9505-0003", "V5903")
                 Assert.Contains("excede el presupuesto mensual en 1,060.00", msj.ToString)
                 Assert.Equal(0, CInt(Escalar(modstrcnnBDCxp, "SELECT COUNT(*) FROM CxpDoc WHERE CxpDoc_Doc = @p0", "V5903")))
+
+                ' Yearly budget: 9505-0002's extension of 5,000 is not 9505-0003's, which has no extension row.
+                Ejecutar(modstrcnnBDCnt, "INSERT INTO CntCatAdi (CntCatAdi_Cta, CntCatAdi_AdiAnu) VALUES (@p0, 5000)", "9505-0002")
+                Mid(modVecCxp, 29, 1) = "0" : Opcion(24)
+                Gasto("9505-0002", "V5904")
+                Gasto("9505-0003", "V5905")
+                Assert.Contains("excede el presupuesto mensual en 1,160.00", msj.ToString)
+                Assert.Equal(1, CInt(Escalar(modstrcnnBDCxp, "SELECT COUNT(*) FROM CxpDoc WHERE CxpDoc_Doc IN ('V5904', 'V5905')")))
             End Using
         Finally
             If bolAlm Then Ejecutar(modstrcnnBDOpe, "DELETE FROM OpeAlm WHERE OpeAlm_Clave = '100'")
@@ -523,12 +535,14 @@ Public Class MovimientosTests
     ''' <summary>
     ''' The split of a net 1,000 (frmCxp_Prorrateo opened as frmCxp_Movimientos opens it): a share
     ''' over the account's monthly budget is refused with the excess; a share whose account is not
-    ''' picked is not counted; a double-clicked share is the one removed; Nuevo hands nothing back.
+    ''' picked is not counted; an account without an extension row has no yearly extension, whatever
+    ''' the account before had; a double-clicked share is the one removed; Nuevo hands nothing back.
     ''' </summary>
     <Fact>
     Public Sub Prorrateo_PresupuestoCuentaSinElegirQuitarYCancelar()
         Opcion(26) : Opcion(29)
         mdecImpTot = 1000 : mRes = 1
+        Ejecutar(modstrcnnBDCnt, "INSERT INTO CntCatAdi (CntCatAdi_Cta, CntCatAdi_AdiAnu) VALUES (@p0, 5000)", "9505-0001")
         Using msj As New Mensajes
             EnDialogo(Sub() Call New frmCxp_Prorrateo().ShowDialog(),
                       Sub(d)
@@ -543,7 +557,11 @@ Public Class MovimientosTests
                           Parte("300", "")
                           Assert.EndsWith("No existe la cuenta contable", msj.ToString)
                           Assert.Equal("0.00", pro.lblTotReg.Text)
+                          Mid(modVecCxp, 24, 1) = "1"
                           Parte("600", "9505-0001")
+                          Parte("150", "9505-0003")
+                          Assert.Contains("excede el presupuesto anual en 50.00", msj.ToString)
+                          Mid(modVecCxp, 24, 1) = "0"
                           Parte("400", "9505-0002")
                           Assert.True(pro.GuardarToolStripButton.Enabled)
                           pro.grdCdx.CurrentRowIndex = 1
