@@ -64,6 +64,10 @@ Partial Public Class frmCxp_Movimientos
         cnnBDCnt.Open()
 
         Try
+            ' Zeroed first, so that an account with no CntCat row has no budget instead of the
+            ' previous lookup's.
+            ReDim decMes(12)
+            decPreAnual = 0
             bolExisteCnt = False
 
             strCuenta = "SELECT * FROM CntCat " & _

@@ -650,8 +650,10 @@ Public Class frmCxp_Prorrateo
     Private Sub Leer_Presupuestado()
 
         Try
-            ' When the account has no CntCat row, decMes and decPreAnual keep the values from the
-            ' previous lookup. They are not zeroed here.
+            ' Zeroed first, so that an account with no CntCat row has no budget instead of the
+            ' previous lookup's.
+            ReDim decMes(12)
+            decPreAnual = 0
             bolExisteCnt = False
 
             cnnBDCnt.ConnectionString = modstrcnnBDCnt

@@ -535,8 +535,9 @@ Public Class MovimientosTests
     ''' <summary>
     ''' The split of a net 1,000 (frmCxp_Prorrateo opened as frmCxp_Movimientos opens it): a share
     ''' over the account's monthly budget is refused with the excess; a share whose account is not
-    ''' picked is not counted; an account without an extension row has no yearly extension, whatever
-    ''' the account before had; a double-clicked share is the one removed; Nuevo hands nothing back.
+    ''' picked is not counted, nor held to the budget of the account before; an account without an
+    ''' extension row has no yearly extension, whatever the account before had; a double-clicked
+    ''' share is the one removed; Nuevo hands nothing back.
     ''' </summary>
     <Fact>
     Public Sub Prorrateo_PresupuestoCuentaSinElegirQuitarYCancelar()
@@ -553,6 +554,8 @@ Public Class MovimientosTests
                                       End Sub
                           Parte("500", "9505-0003")
                           Assert.Contains("excede el presupuesto mensual en 400.00", msj.ToString)
+                          Parte("50", "")
+                          Assert.EndsWith("excede el presupuesto mensual en 50.00" & vbCr, msj.ToString)
                           Mid(modVecCxp, 29, 1) = "0"
                           Parte("300", "")
                           Assert.EndsWith("No existe la cuenta contable", msj.ToString)
