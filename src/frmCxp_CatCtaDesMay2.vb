@@ -440,6 +440,8 @@ Public Class frmCxp_CatCtaDesMay2
     Private Sub txtCc_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCc.TextChanged
         ' It acts only when the full 3-character code has been entered.
         If Len(txtCc.Text) = txtCc.MaxLength Then
+            ' A code above 050 has no position in the vector (Asignar_strCC): it is refused as missing.
+            If Val(txtCc.Text) > 50 Then lblCec.Text = "" : Beep() : ErrorProv.SetError(Me.txtCc, "No existe la localizacioón") : Exit Sub
             Asignar_strCC()
             Leer_CenCosto()
             If bolExisteCec = True Then
@@ -505,8 +507,8 @@ Public Class frmCxp_CatCtaDesMay2
     End Sub
     ''' <summary>
     ''' Maps the 3-digit department code to a position in the 100-character vector. "050" maps to
-    ''' 100, and codes 000-049 map to 50-99, e.g. "012" becomes "062", position 62. Any other prefix
-    ''' leaves strCc at its previous value.
+    ''' 100, and codes 000-049 map to 50-99, e.g. "012" becomes "062", position 62. txtCc_TextChanged
+    ''' refuses codes above 050, so every code that reaches here is mapped.
     ''' </summary>
     Private Sub Asignar_strCC()
 

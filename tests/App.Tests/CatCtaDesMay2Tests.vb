@@ -44,6 +44,10 @@ Public Class CatCtaDesMay2Tests
             Assert.Contains("9001:0", Marcas(frm))
             frm.txtCc.Text = "049"
             Assert.Equal("No existe la localizacioón", frm.ErrorProv.GetError(frm.txtCc))
+            ' A code with no position is no location, not the one before it.
+            frm.txtCc.Text = "045"
+            frm.txtCc.Text = "060"
+            Assert.Equal({"No existe la localizacioón", ""}, {frm.ErrorProv.GetError(frm.txtCc), frm.lblCec.Text})
         End Using
     End Sub
 
