@@ -96,6 +96,8 @@ Public Class frmCxp_AsigCtaCnt
             cmbAsig.Visible = False
             cmbMay.Visible = False
             cmbAsig.SelectedIndex = 1
+            ' Its change handler waits for a department; the assigned flag (strCc) needs none.
+            Procesa_grid()
             Me.Text = "Sistema de Cuentas por Pagar - Cuentas contables de gastos asignadas"
         Else
             chkAsi.Visible = True

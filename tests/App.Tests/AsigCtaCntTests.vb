@@ -31,6 +31,13 @@ Public Class AsigCtaCntTests
             Assert.Equal(6, Cuentas(frm).Length)
             Assert.Equal(CType(Campo(frm, "davCuenta"), DataView).Count.ToString, frm.lblTot1.Text)
         End Using
+        ' Mode 1 lists only the assigned (expense) accounts, with no department typed.
+        mStaGto = 1
+        Using frm As New frmCxp_AsigCtaCnt
+            frm.Show()
+            Assert.Equal({"9001", "9002-0001"}, Cuentas(frm))
+        End Using
+        mStaGto = 0
     End Sub
 
     <Fact>
